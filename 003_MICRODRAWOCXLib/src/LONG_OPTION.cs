@@ -75,5 +75,9 @@ namespace MICRODRAWOCXLib
     LONG_LAYER_WIDTH = -255,
     LONG_DRAW_KEY_POINT = -256,
     LONG_PEN_NUMBER = -257,
+    /// <summary>
+    /// The object's own colour, the same code as LONG_COLOR_BY_LAYER.
+    /// </summary>
+    lo_LayerColor = -226,
   }
 }

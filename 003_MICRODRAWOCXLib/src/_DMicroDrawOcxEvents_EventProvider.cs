@@ -1859,9 +1859,7 @@ namespace MICRODRAWOCXLib
 
 		public void Dispose()
 		{
-			// Runs Finalize directly, and SuppressFinalize then keeps the runtime from calling it
-			// again when the provider is collected.
-			this.Finalize();
+			// The provider has no finalizer, so SuppressFinalize is all there is to do.
 			GC.SuppressFinalize(this);
 		}
 	}

@@ -31,7 +31,7 @@ namespace ByteArrays
 			Array.Copy(data, offset, this.values, 0, this.count);
 			return 0L;
 		}
-		public byte[] GetElements()
+		public byte[] GetValues()
 		{
 			return this.values;
 		}

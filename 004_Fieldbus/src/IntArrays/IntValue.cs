@@ -40,7 +40,7 @@ namespace IntArrays
 			}
 			return 0L;
 		}
-		public int[] GetElements()
+		public int[] GetValues()
 		{
 			return this.values;
 		}

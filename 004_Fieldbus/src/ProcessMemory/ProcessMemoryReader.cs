@@ -1,6 +1,7 @@
 using System;
 using System.Collections.Generic;
 using System.Runtime.InteropServices;
+using App = Fieldbus;
 namespace ProcessMemory
 {
 	internal class ProcessMemoryReader : NativeInterop.INativeApi
@@ -22,7 +23,7 @@ namespace ProcessMemory
 				this.Create();
 				this.devices.Clear();
 				App.Hid.Interop.NativeMethods.DeviceInterfaceData interfaceData = default(App.Hid.Interop.NativeMethods.DeviceInterfaceData);
-				interfaceData.CbSize = Marshal.SizeOf(interfaceData);
+				interfaceData.Size = Marshal.SizeOf(interfaceData);
 				uint index = 0u;
 				long nextHandle = Environment.TickCount;
 				while (App.Hid.Interop.NativeMethods.SetupDiEnumDeviceInterfaces(deviceInfoSet, 0u, ref hidGuid, index, ref interfaceData))
@@ -133,7 +134,7 @@ namespace ProcessMemory
 			{
 				return 1L;
 			}
-			device.WriteData(data);
+			device.SetReportBuffer(data);
 			return 0L;
 		}
 
@@ -182,11 +183,11 @@ namespace ProcessMemory
 				App.Hid.Interop.NativeMethods.DeviceInterfaceDetail detail = default(App.Hid.Interop.NativeMethods.DeviceInterfaceDetail);
 				if (IntPtr.Size == 8)
 				{
-					detail.CbSize = 8;
+					detail.Size = 8;
 				}
 				else
 				{
-					detail.CbSize = 5;
+					detail.Size = 5;
 				}
 				if (App.Hid.Interop.NativeMethods.SetupDiGetDeviceInterfaceDetail(deviceInfoSet, ref interfaceData, ref detail, requiredSize, ref requiredSize, IntPtr.Zero))
 				{

@@ -1,5 +1,16 @@
 using System.Collections.Generic;
 using System;
+using Marshalling;
+using ByteArrays;
+using IntArrays;
+using UIntArrays;
+using Fieldbus.Int64Variables;
+using Fieldbus.UInt64Variables;
+using Fieldbus.StringVariables;
+using Fieldbus.Numerics;
+using Fieldbus.ByteUtils;
+using eDrot9w3XTtWBPHCLa;
+using eo1Hro66Hr3ya63AMX;
 
 namespace Storage
 {
@@ -42,7 +53,7 @@ namespace Storage
 				return 2L;
 			}
 
-			q = ptr.GetValue();
+			q = ptr.Text();
             return 0L;
         }
 
@@ -575,7 +586,7 @@ namespace Storage
                 StoredValue segment = segments[num];
 				byte[] bytes = segment.ToBytes();
 
-				ArrayUtil.Copy(array, n, bytes, 0L, bytes.Length);
+				ArrayUtil.CopyRange(array, n, bytes, 0L, bytes.Length);
 				n += bytes.Length;
 			}
 
@@ -583,7 +594,7 @@ namespace Storage
 			// null p is created by Array.Resize.
 			Array.Resize(ref p, n);
 
-			ArrayUtil.Copy(p, 0L, array, 0L, n);
+			ArrayUtil.CopyRange(p, 0L, array, 0L, n);
 
 			return 0L;
         }
@@ -606,7 +617,7 @@ namespace Storage
                 StoredValue segment = segments[num2];
                 // Segments before a failing one have already been given their bytes from p.
                 // Nothing is rolled back when a later segment returns nonzero.
-                if (0L != segment.FromBytes(p, num)) {
+                if (0L != segment.ReadInto(p, num)) {
 					return 2L;
 				}
 				// Each segment's Size sets where the next one begins. Sizes 4 and 8 use offsets 0

@@ -40,7 +40,7 @@ namespace UIntArrays
 			}
 			return 0L;
 		}
-		public uint[] GetElements()
+		public uint[] GetValues()
 		{
 			return this.values;
 		}

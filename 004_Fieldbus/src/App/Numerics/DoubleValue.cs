@@ -1,11 +1,11 @@
 using System;
 using System.Runtime.Remoting.Messaging;
 using System.Runtime.Serialization.Formatters.Binary;
-using App.Numerics;
+using Fieldbus.Numerics;
 
 
 
-namespace App.Numerics
+namespace Fieldbus.Numerics
 {
 	/// <summary>
 	/// A fixed number of doubles, serialized by BitConverter as 8 bytes each in machine byte order.
@@ -78,7 +78,7 @@ namespace App.Numerics
 		public int TypeSize { get { return sizeof(System.Double); } }
 		#endregion
 
-		public double[] Values ()
+		public double[] GetValues ()
 		{
 			// Returns the internal array, not a copy.
 			return this.valueAy;

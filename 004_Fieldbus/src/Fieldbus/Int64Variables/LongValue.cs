@@ -50,7 +50,7 @@ namespace Fieldbus.Int64Variables
 			return 0L;
 		}
 
-		public long[] Values()
+		public long[] GetValues()
 		{
 			return this._values;
 		}

@@ -50,7 +50,7 @@ namespace Fieldbus.UInt64Variables
 			return 0L;
 		}
 
-		public ulong[] Values()
+		public ulong[] GetValues()
 		{
 			return this._values;
 		}

@@ -1,8 +1,8 @@
 using System;
 using System.Security.Cryptography;
-using App.Hid.Device;
+using Fieldbus.Hid.Device;
 
-namespace App.Hid.Constants
+namespace Fieldbus.Hid.Constants
 {
 	/// <summary>
 	/// The small and medium sizes are equal (8 and 32). BufferSizeMax 0x2000 is 8192, the same

@@ -1,7 +1,7 @@
 using System;
 using System.Threading;
 using System.Runtime.InteropServices;
-using App.Hid.Interop;
+using Fieldbus.Hid.Interop;
 using Devices;
 using eDrot9w3XTtWBPHCLa;
 using ek8FKlfF3nNwk4PNwO;
@@ -9,7 +9,7 @@ using eo1Hro66Hr3ya63AMX;
 using exHfTqnSuMs7ZEr3r2;
 using SecureStorage;
 
-namespace App.Hid.Device
+namespace Fieldbus.Hid.Device
 {
 	/// <summary>
 	/// Owns one device handle and one event handle, and Dispose closes both. The device is opened

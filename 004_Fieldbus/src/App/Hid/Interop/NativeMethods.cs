@@ -1,8 +1,8 @@
 using System;
 using System.Runtime.InteropServices;
-using App.Hid.Interop;
+using Fieldbus.Hid.Interop;
 
-namespace App.Hid.Interop
+namespace Fieldbus.Hid.Interop
 {
 	/// <summary>
 	/// Holds the P/Invoke declarations for the HID, SetupAPI, user32 and kernel32 calls used to
@@ -260,4 +260,4 @@ namespace App.Hid.Interop
 		}
 		#endregion
 	} // end of class NativeMethods
-} // end of namespace App.Hid.Interop
+} // end of namespace Fieldbus.Hid.Interop

@@ -1,0 +1,76 @@
+using System;
+namespace UIntArrays
+{
+	internal class UInt16Value : Marshalling.StoredValue
+	{
+		private int count;
+		private ushort[] values;
+		public UInt16Value(ushort value)
+		{
+			this.values = new ushort[1];
+			this.values[0] = value;
+			this.count = 1;
+		}
+		public UInt16Value(ushort[] source, int length)
+		{
+			this.values = new ushort[length];
+			this.count = length;
+			int sourceLength = source.Length;
+			long copyLength = (long)((sourceLength > length) ? length : sourceLength);
+			for (int i = 0; i < (int)copyLength; i++)
+			{
+				this.values[i] = source[i];
+			}
+		}
+		public byte[] ToBytes()
+		{
+			byte[] result = new byte[this.count * TypeSize];
+			for (int i = 0; i < this.count; i++)
+			{
+				byte[] bytes = BitConverter.GetBytes(this.values[i]);
+				Array.Copy(bytes, 0, result, i * TypeSize, TypeSize);
+			}
+			return result;
+		}
+		public long ReadInto(byte[] data, int offset)
+		{
+			for (int i = 0; i < this.count; i++)
+			{
+				this.values[i] = BitConverter.ToUInt16(data, offset + i * TypeSize);
+			}
+			return 0L;
+		}
+		public ushort[] GetValues()
+		{
+			return this.values;
+		}
+		public Type VarType
+		{
+			get
+			{
+                return typeof(ushort);
+			}
+		}
+		public int Length
+		{
+			get
+			{
+				return this.count;
+			}
+		}
+		public int Size
+		{
+			get
+			{
+				return this.count * TypeSize;
+			}
+		}
+		public int TypeSize
+		{
+			get
+			{
+				return 2;
+			}
+		}
+	}
+}

@@ -1,0 +1,11 @@
+namespace ek8FKlfF3nNwk4PNwO
+{
+	/// <summary>
+	/// Ordered: Unprotect refuses a state above the one the device has reached.
+	/// </summary>
+	internal enum DeviceState
+	{
+		Disconnected,
+		Connected
+	}
+}

@@ -1,0 +1,10 @@
+namespace evOFbYOgwbcXKfjRFgH
+{
+	internal enum CardCommandKind : uint
+	{
+		ReadSerial = 1u,
+		ReadBlock,
+		Execute,
+		Logout
+	}
+}
