@@ -360,7 +360,7 @@ Public Class MaterialBox
     End Property
     Private Sub MaterialBox_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Enter
         Me.Items.Clear()
-        For e_n As EmeryMaterial = EmeryMaterial.金钢轮 To EmeryMaterial.绿碳化硅砂轮
+        For e_n As EmeryMaterial = EmeryMaterial.金钢轮 To EmeryMaterial.树脂轮
             Try
                 If General.MyLanguage IsNot Nothing Then
                     Select Case e_n
@@ -368,9 +368,9 @@ Public Class MaterialBox
                             ' Names come from the 常用词汇 language group, row 2, entries 1 to 3. The
                             ' enum name is used when no language is loaded or the lookup throws.
                             Me.Items.Add(General.MyLanguage.GetString(MyLanguageKeys.常用词汇, 2, 1))
-                        Case EmeryMaterial.白刚玉砂轮
+                        Case EmeryMaterial.抛光轮
                             Me.Items.Add(General.MyLanguage.GetString(MyLanguageKeys.常用词汇, 2, 2))
-                        Case EmeryMaterial.绿碳化硅砂轮
+                        Case EmeryMaterial.树脂轮
                             Me.Items.Add(General.MyLanguage.GetString(MyLanguageKeys.常用词汇, 2, 3))
                     End Select
                 Else

@@ -33,11 +33,30 @@ Public Enum AngleType
 End Enum
 Public Enum DeepType
     SingleDeep = 0
-    WaveDeepNum = 1
-    WaveDeepLen = 2
-    LispDeep = 3
+    NumWaveDeep = 1
+    LenWaveDeep = 2
+    TwoDeep = 3
 End Enum
 Public Enum LeadType
     Length = 0
     Sacle = 1
+End Enum
+''' <summary>
+''' Corner of the plate that G-code coordinates are measured from; 左下角点 is LeftDown. The
+''' number is stored in Setting.sav and is the StartPointSet combo index.
+''' </summary>
+Public Enum StartPointType
+    左下角点 = 0
+    LeftDown = 0
+    LeftTop = 1
+    RightDown = 2
+    RightTop = 3
+End Enum
+''' <summary>
+''' Language groups named in code: 常用词汇 holds the material names (3.2.x, beside Tools_Edit's
+''' 3.x captions), 车刀设置 the tool-list columns (10.1.x, beside ToolSelect's 10.x captions).
+''' </summary>
+Public Enum MyLanguageKeys
+    常用词汇 = 3
+    车刀设置 = 10
 End Enum

@@ -192,8 +192,8 @@ Module Graphic
         Try
             ' An empty list throws here and the error is caught, so Maxp and Minp are left as they
             ' were passed in.
-            Maxp = New xPoint(Inps(0))
-            Minp = New xPoint(Inps(0))
+            Maxp = New xPoint(CType(Inps(0), xPoint))
+            Minp = New xPoint(CType(Inps(0), xPoint))
             If Inps.Count > 1 Then
                 For I = 1 To Inps.Count - 1
                     Xp = Inps(I)
@@ -207,6 +207,31 @@ Module Graphic
             ErrInfo = ex
         End Try
     End Sub
+    ''' <summary>
+    ''' Picture of the shapes, each flattened by its GetMZX and scaled into 300 x 225 with y
+    ''' upwards; the last shape is drawn in red over the others in white.
+    ''' </summary>
+    Function ShapesToImage(ByVal Shapes As ArrayList) As Image
+        Dim Img As New Bitmap(300, 225)
+        Dim Pls As New ArrayList, AllPs As New ArrayList
+        Dim Maxp As New xPoint(0, 0), Minp As New xPoint(0, 0)
+        For Each Sh As Object In Shapes
+            Pls.Add(Sh.GetMZX())
+            AllPs.AddRange(Pls(Pls.Count - 1))
+        Next
+        PsToMaxpMinp(AllPs, Maxp, Minp)
+        Dim Sc As Double = Min(280 / Max(Maxp.X - Minp.X, 0.001), 205 / Max(Maxp.Y - Minp.Y, 0.001))
+        Dim G As Graphics = Graphics.FromImage(Img)
+        For i As Integer = 0 To Pls.Count - 1
+            Dim Pts As New List(Of PointF)
+            For Each P As xPoint In Pls(i)
+                Pts.Add(New PointF(10 + (P.X - Minp.X) * Sc, 215 - (P.Y - Minp.Y) * Sc))
+            Next
+            If Pts.Count > 1 Then G.DrawLines(If(i = Pls.Count - 1, Pens.Red, Pens.White), Pts.ToArray)
+        Next
+        G.Dispose()
+        Return Img
+    End Function
     Function PpptoCenter(ByVal Sp As xPoint, ByVal Mp As xPoint, ByVal Ep As xPoint) As xPoint
         '求出不在同一直线上的三个点确定的 圆 的圆心
         Dim Op As New xPoint(0, 0)

@@ -42,7 +42,7 @@ Partial Public Class Main
             ' redrawn after SetFX.
             If RevsCurPl Then
                 DrawBox.DeleteObject(mypl.ID)
-                General.DeleteInsertsByName(DrawBox, mypl.ID)
+                RemoveInsertByName(mypl.ID)
                 mypl.SetFX()
                 mypl.DrawMe(DrawBox)
                 mypl.DrawMillingToBox(DrawBox)
@@ -77,7 +77,7 @@ Partial Public Class Main
                 mypl = InPls(MinIndex)
                 If RevsCurPl Then
                     DrawBox.DeleteObject(mypl.ID)
-                    General.DeleteInsertsByName(DrawBox, mypl.ID)
+                    RemoveInsertByName(mypl.ID)
                     mypl.SetFX()
                     mypl.DrawMe(DrawBox)
                     mypl.DrawMillingToBox(DrawBox)
@@ -181,7 +181,7 @@ Partial Public Class Main
             mypl = InPls(MinIndex)
             If RevsCurPl Then
                 DrawBox.DeleteObject(mypl.ID)
-                General.DeleteInsertsByName(DrawBox, mypl.ID)
+                RemoveInsertByName(mypl.ID)
                 mypl.SetFX()
                 mypl.DrawMe(DrawBox)
                 mypl.DrawMillingToBox(DrawBox)
@@ -209,7 +209,7 @@ Partial Public Class Main
                 mypl = InPls(MinIndex)
                 If RevsCurPl Then
                     DrawBox.DeleteObject(mypl.ID)
-                    General.DeleteInsertsByName(DrawBox, mypl.ID)
+                    RemoveInsertByName(mypl.ID)
                     mypl.SetFX()
                     mypl.DrawMe(DrawBox)
                     mypl.DrawMillingToBox(DrawBox)

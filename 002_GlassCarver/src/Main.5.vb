@@ -282,7 +282,7 @@ Partial Public Class Main
                     ' The plate's drawn object and its inserts are removed first. SetFX then
                     ' recomputes the plate before it and its milling path are drawn again.
                     DrawBox.DeleteObject(Plate.ID)
-                    DeleteInsertsByName(DrawBox, Plate.ID)
+                    RemoveInsertByName(Plate.ID)
 
                     Plate.SetFX()
                     Plate.DrawMe(DrawBox)

@@ -99,6 +99,12 @@ Partial Public Class xPart
         End Set
     End Property
     ''' <summary>
+    ''' Picture of the part's shapes with the last one in red, for PolyLineSetting.
+    ''' </summary>
+    Public Function GetImage() As Image
+        Return Graphic.ShapesToImage(_Shapes)
+    End Function
+    ''' <summary>
     ''' Returns a copy of the shape list. Texts and points go through their copy constructors. Every
     ''' other shape is read as an xPolyline and rebuilt with new points and the same bulges and
     ''' layer; its Closed flag and Note are not carried over. Changing the copy leaves _Shapes as it
@@ -133,7 +139,7 @@ Partial Public Class xPart
                         _Bulges = New ArrayList
                         If SpartPolyline.Points.Count > 0 Then
                             For i = 0 To SpartPolyline.Points.Count - 1
-                                Ptemp = New xPoint(SpartPolyline.Points(i))
+                                Ptemp = New xPoint(CType(SpartPolyline.Points(i), xPoint))
                                 _Points.Add(Ptemp)
                             Next
                         End If

@@ -236,7 +236,7 @@ Partial Public Class xPolyline
     ''' </summary>
     Public Function SpandEptoArc(ByVal Sp As xPoint, ByVal Ep As xPoint, ByVal Bulge As Double) As xArc
         Dim alpha, beta, deltb, ra, Rele, Sag, AgToNextP As Double
-        Dim Arc As New xArc(0, 0, 0, 0, 0, )
+        Dim Arc As New xArc(0, 0, 0, 0, 0)
         Dim ra2 As Double
         Dim Ptmp As New xPoint(0, 0)
 

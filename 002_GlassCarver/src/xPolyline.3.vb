@@ -313,7 +313,7 @@ Partial Public Class xPolyline
         If _Points.Count > 0 Then
             For L = 0 To _Points.Count - 1
                 ' Points are copied first, so mirroring leaves this polyline's points unchanged.
-                P1 = New xPoint(_Points(L))
+                P1 = New xPoint(CType(_Points(L), xPoint))
                 P1.SetMir(Bp)
                 AL.Add(P1)
             Next
@@ -384,8 +384,8 @@ Partial Public Class xPolyline
 
             For i As Long = 0 To _Points.Count - 2
 
-                Dim sp As New xPoint(_Points(i))
-                Dim ep As New xPoint(_Points(i + 1))
+                Dim sp As New xPoint(CType(_Points(i), xPoint))
+                Dim ep As New xPoint(CType(_Points(i + 1), xPoint))
                 Dim B As Double = _Bulges(i)
 
                 ' Zero-length segments produce no shape.

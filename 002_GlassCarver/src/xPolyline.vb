@@ -121,6 +121,15 @@ Partial Public Class xPolyline : Inherits xShape
         End If
         Return zeropoint
     End Function
+    ''' <summary>
+    ''' Picture of the polyline with segment Num (from 1, clamped as in GetSpeed) in red, for
+    ''' PolyLineLenSpeedEdit.
+    ''' </summary>
+    Public Function GetImage(ByVal Num As Integer) As Image
+        Num = Max(1, Min(Num, _Points.Count - 1))
+        Dim Seg As New xPolyline(New ArrayList From {_Points(Num - 1), _Points(Num)}, New ArrayList From {_Bulges(Num - 1)})
+        Return Graphic.ShapesToImage(New ArrayList From {Me, Seg})
+    End Function
 
     Public Sub SetSpeed(ByVal Num As Integer, ByVal Speed As Double)
         ' Speeds is first padded with 0 (default milling) or trimmed to Points.Count - 1 entries.

@@ -20,7 +20,7 @@ Public Class xSetting
     ''' The field is kept in the Radian form. Degree reads pass through General.Rtoa and Degree
     ''' writes through General.Ator. The sign is always dropped. The default is Math.PI / 18.
     ''' </summary>
-    Public Property MaxAng(Optional ByVal AngType As AngleType = AngleType.Radian) As Double
+    Default Public Property MaxAng(ByVal AngType As AngleType) As Double
         Get
             If AngType = AngleType.Degree Then
                 Return General.Rtoa(_MaxAng)

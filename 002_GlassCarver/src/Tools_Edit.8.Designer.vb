@@ -1,4 +1,0 @@
-Partial Class Tools_Edit
-    Inherits System.Windows.Forms.Form
-
-End Class

@@ -1,0 +1,113 @@
+Imports System.Threading
+Imports System.Collections.Concurrent
+
+''' <summary>
+''' Runs every form of the tests on one UI thread, and answers the dialogs and message boxes that
+''' the program opens, as a user would, by clicking a button on them.
+''' </summary>
+Public Module Ui
+    Private ReadOnly Jobs As New BlockingCollection(Of Action)
+    Private ReadOnly Answers As New ConcurrentQueue(Of Answer)
+    Private ReadOnly Unexpected As New List(Of String)
+    Private UiThread As Thread
+
+    Private Class Answer
+        Public Button As String
+        Public Look As Action(Of Form)
+    End Class
+
+    ''' <summary>Runs a job on the UI thread and waits for it; a dialog nobody expected is closed and fails the job.</summary>
+    Public Sub Run(job As Action)
+        If UiThread Is Nothing Then
+            UiThread = New Thread(AddressOf Pump) With {.IsBackground = True}
+            UiThread.SetApartmentState(ApartmentState.STA)
+            UiThread.Start()
+        End If
+        Dim failure As Exception = Nothing
+        Dim done As New ManualResetEventSlim
+        Jobs.Add(Sub()
+                     Try
+                         job()
+                     Catch ex As Exception
+                         failure = ex
+                     Finally
+                         done.Set()
+                     End Try
+                 End Sub)
+        If Not done.Wait(TimeSpan.FromMinutes(2)) Then Throw New TimeoutException("the UI job did not end")
+        Dim left As Answer = Nothing
+        Dim pending = Answers.Count
+        While Answers.TryDequeue(left) : End While
+        If failure IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(failure).Throw()
+        SyncLock Unexpected
+            If Unexpected.Count > 0 Then
+                Dim text = String.Join(" | ", Unexpected)
+                Unexpected.Clear()
+                Throw New Exception("unexpected dialog: " & text)
+            End If
+        End SyncLock
+        If pending > 0 Then Throw New Exception(pending & " expected dialog(s) never opened")
+    End Sub
+
+    ''' <summary>The next dialog that opens gets its button with this text clicked, after look has seen it.</summary>
+    Public Sub Expect(button As String, Optional look As Action(Of Form) = Nothing)
+        Answers.Enqueue(New Answer With {.Button = button, .Look = look})
+    End Sub
+
+    ''' <summary>The text a message box shows.</summary>
+    Public Function MessageOf(box As Form) As String
+        Dim field = box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Return If(field Is Nothing, box.Text, CStr(field.GetValue(box)))
+    End Function
+
+    Private Sub Pump()
+        Dim watch As New Windows.Forms.Timer With {.Interval = 100}
+        Dim seen As New Dictionary(Of Form, Integer)
+        AddHandler watch.Tick, Sub() Look(seen)
+        watch.Start()
+        For Each job In Jobs.GetConsumingEnumerable()
+            job()
+        Next
+    End Sub
+
+    Private Sub Look(seen As Dictionary(Of Form, Integer))
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+            If Not f.Visible OrElse Not f.Modal Then Continue For
+            Dim ticks As Integer
+            seen.TryGetValue(f, ticks)
+            seen(f) = ticks + 1
+            If ticks < 2 Then Continue For
+            Dim next1 As Answer = Nothing
+            If Answers.TryDequeue(next1) Then
+                If next1.Look IsNot Nothing Then next1.Look(f)
+                Dim b = FindButton(f, next1.Button)
+                If b Is Nothing Then
+                    SyncLock Unexpected
+                        Unexpected.Add("no button " & next1.Button & " on " & f.Text & ": " & MessageOf(f))
+                    End SyncLock
+                    f.DialogResult = DialogResult.Cancel
+                Else
+                    b.PerformClick()
+                End If
+            ElseIf ticks > 20 Then
+                SyncLock Unexpected
+                    Unexpected.Add(f.Text & ": " & MessageOf(f))
+                End SyncLock
+                f.Close()
+            Else
+                Continue For
+            End If
+            seen.Remove(f)
+            Exit For
+        Next
+    End Sub
+
+    Private Function FindButton(parent As Control, text As String) As Button
+        For Each c As Control In parent.Controls
+            If TypeOf c Is Button AndAlso c.Text.Replace("&", "") = text Then Return DirectCast(c, Button)
+            Dim inner = FindButton(c, text)
+            If inner IsNot Nothing Then Return inner
+        Next
+        Return Nothing
+    End Function
+End Module
