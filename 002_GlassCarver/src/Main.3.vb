@@ -222,11 +222,11 @@ Partial Public Class Main
         End If
     End Sub
 
-    Private Sub ExitToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ExitToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExitToolStripMenuItem.Click
         Me.Close()
     End Sub
 
-    Private Sub DrawBox_AfterMouseUp(ByVal sender As Object, ByVal e As AxMICRODRAWOCXLib._DMicroDrawOcxEvents_AfterMouseUpEvent)
+    Private Sub DrawBox_AfterMouseUp(ByVal sender As Object, ByVal e As AxMICRODRAWOCXLib._DMicroDrawOcxEvents_AfterMouseUpEvent) Handles DrawBox.AfterMouseUp
         Dim SelObjs As New ArrayList
         Dim LayerSegs As ArrayList = New ArrayList, TextBoxes As ArrayList = New ArrayList
         Dim LayerIDs As New ArrayList, TextIDs As New ArrayList

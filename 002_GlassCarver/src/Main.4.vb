@@ -1,7 +1,7 @@
 Partial Public Class Main
     Inherits System.Windows.Forms.Form
 
-    Private Sub DrawBox_MouseUpEvent(ByVal sender As System.Object, ByVal e As AxMICRODRAWOCXLib._DMicroDrawOcxEvents_MouseUpEvent)
+    Private Sub DrawBox_MouseUpEvent(ByVal sender As System.Object, ByVal e As AxMICRODRAWOCXLib._DMicroDrawOcxEvents_MouseUpEvent) Handles DrawBox.MouseUpEvent
         ' Button 2 opens the context menu. Button 1 does nothing here.
         If e.button = 2 Then
             ' RightMenu: Show right menu
@@ -16,23 +16,23 @@ Partial Public Class Main
 
 
     'Help-This App Help
-    Private Sub AboutToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub AboutToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AboutToolStripMenuItem.Click
         Dim aboutbox As New AboutBox1
         Call aboutbox.ShowDialog()
     End Sub
 
     'Help-Help
-    Private Sub HelpToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub HelpToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HelpToolStripMenuItem1.Click
         HelpShow()
     End Sub
 
-    Private Sub EmeryCuttersToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub EmeryCuttersToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EmeryCuttersToolStripMenuItem.Click
         Dim Dia As Emery_Cutter_Edit = New Emery_Cutter_Edit
         If Dia.ShowDialog() = Windows.Forms.DialogResult.OK Then
         End If
     End Sub
 
-    Private Sub ToolsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolsToolStripMenuItem.Click
         Dim Dia As Tools_Edit = New Tools_Edit
         If Dia.ShowDialog() = Windows.Forms.DialogResult.OK Then
         End If
@@ -42,7 +42,7 @@ Partial Public Class Main
     ''' Applies the milling settings to every held path and point, reading their geometry back from
     ''' the drawing first.
     ''' </summary>
-    Private Sub SetAllLinesToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SetAllLinesToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SetAllLinesToolStripMenuItem.Click
         Dim Mypls As ArrayList = New ArrayList
         Dim Balls As ArrayList = New ArrayList
         Dim i As Integer
@@ -180,7 +180,7 @@ Partial Public Class Main
     ''' Opens the milling dialog for the selection. Confirming deletes pending objects, draws the
     ''' new paths, and gives every selected and new object its own copy of the chosen settings.
     ''' </summary>
-    Private Sub SetLineToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SetLineToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SetLineToolStripMenuItem.Click
 
         Dim SelObjects As ArrayList = New ArrayList
 
@@ -380,7 +380,7 @@ Partial Public Class Main
     ''' <summary>
     ''' Same flow as SetLineToolStripMenuItem_Click, using the speed step dialog.
     ''' </summary>
-    Private Sub SetSpeedToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SetSpeedToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SetSpeedToolStripMenuItem.Click
         Dim SelObjects As ArrayList = New ArrayList
 
         Dim MyP As xPoint
@@ -478,7 +478,7 @@ Partial Public Class Main
     ''' <summary>
     ''' Sets the closing ratio on held paths only. New paths and points are left unchanged.
     ''' </summary>
-    Private Sub SetClosedToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SetClosedToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SetClosedToolStripMenuItem.Click
         Dim SelObjects As ArrayList = New ArrayList
 
         Dim MyPL As xPolyline
@@ -535,7 +535,7 @@ Partial Public Class Main
     ''' Uses only positions 0 and 1 of the selection. Items in the second list are drawn, given the
     ''' settings along with the first list, and added to _MyPolylines.
     ''' </summary>
-    Private Sub SetLeadToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SetLeadToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SetLeadToolStripMenuItem.Click
 
         Dim SelObjects As ArrayList = New ArrayList
 

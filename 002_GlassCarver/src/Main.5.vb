@@ -262,7 +262,7 @@ Partial Public Class Main
     End Function
 #End Region
 
-    Private Sub PathReviserToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub PathReviserToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles PathReviserToolStripMenuItem.Click
         Dim SelectObjects As New ArrayList
         Dim ResultObjects As New ArrayList
 
@@ -293,7 +293,7 @@ Partial Public Class Main
         End If
     End Sub
 
-    Private Sub ReturnGcodeFromFile_Click(sender As Object, e As EventArgs)
+    Private Sub ReturnGcodeFromFile_Click(sender As Object, e As EventArgs) Handles ReturnGcodeFromFile.Click
         Dim OpenDialog As New OpenFileDialog With {.Filter = "Gcode file(*.nc)|*.nc|All file(*.*)|*.*", .CheckFileExists = True}
 
         If OpenDialog.ShowDialog = DialogResult.OK Then
@@ -307,7 +307,7 @@ Partial Public Class Main
         End If
     End Sub
 
-    Private Sub StartSimulate_Click(sender As Object, e As EventArgs)
+    Private Sub StartSimulate_Click(sender As Object, e As EventArgs) Handles StartSimulate.Click
         If MillingGcodeList.Gcodes.Count > 0 Then
             ' The caption doubles as the run state: string 5 is idle and string 6 is running.
             If StartSimulate.Text = MyLanguage.GetString(1, 8, 5) Then
@@ -342,7 +342,7 @@ Partial Public Class Main
         End If
     End Sub
 
-    Private Sub SimulateSpeedBar_Scroll(sender As Object, e As EventArgs)
+    Private Sub SimulateSpeedBar_Scroll(sender As Object, e As EventArgs) Handles SimulateSpeedBar.Scroll
         ' A higher bar value gives a shorter step delay in the preview.
         MySet.CutSimulateSpeed = SimulateSpeedBar.Value
     End Sub

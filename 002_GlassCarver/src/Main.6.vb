@@ -10,7 +10,7 @@ Partial Public Class Main
     ''' ends with M02. Whenever any shape exists, the result is stored in MillingGcodeList. It is
     ''' saved to a file only when the hardware key is found.
     ''' </summary>
-    Private Sub SaveGcodeToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SaveGcodeToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveGcodeToolStripMenuItem1.Click
 
         Dim mind As New xPoint(0, 0) '最下点
         Dim maxd As New xPoint(0, 0) '最上点

@@ -36,15 +36,15 @@ Partial Public Class Main
         End Set
     End Property
 
-    Private Sub CreateGcode_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CreateGcode_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CreateGcode.Click
         SaveGcodeToolStripMenuItem1_Click(Nothing, Nothing)
     End Sub
 
-    Private Sub ReturnGcodeToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ReturnGcodeToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ReturnGcodeToolStripMenuItem.Click
         ReturnGcodeFromFile_Click(Nothing, Nothing)
     End Sub
 
-    Private Sub SettingToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SettingToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SettingToolStripMenuItem.Click
         Dim MySetForm As New MySetting
         MySetForm.ShowDialog()
     End Sub
@@ -174,7 +174,7 @@ Partial Public Class Main
             End If
         End If
     End Sub
-    Private Sub OpenToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OpenToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OpenToolStripMenuItem.Click
         Dim OpenFile1 As New OpenFileDialog
         OpenFile1.Filter = "CAD file(*.dxf)|*.dxf|Glass carver file(*.gcb)|*.gcb|CAD file(*.dwg)|*.dwg|All file(*.*)|*.*"
         OpenFile1.Multiselect = False
@@ -202,7 +202,7 @@ Partial Public Class Main
             End If
         End If
     End Sub
-    Private Sub SaveToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SaveToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveToolStripMenuItem.Click
         ' With no name in the title, Save falls back to Save As. Otherwise the extension chooses
         ' between project format and CAD format.
         If Me.MyFileName = "" Then
@@ -218,7 +218,7 @@ Partial Public Class Main
         End If
     End Sub
 
-    Private Sub SaveAsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SaveAsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveAsToolStripMenuItem.Click
         Dim SaveFile1 As New SaveFileDialog
         ' The dialog opens only when _MyPolylines has entries. With none, Save As does nothing.
         If _MyPolylines.Count > 0 Then
@@ -245,7 +245,7 @@ Partial Public Class Main
     ''' <summary>
     ''' Clears the title name and the G-code, then starts a blank drawing with the carving layers.
     ''' </summary>
-    Private Sub NewToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub NewToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NewToolStripMenuItem.Click
         Me.MyFileName = ""
         MillingGcodeList.Gcodes = New ArrayList
         DrawBox.NewFile("")
@@ -274,7 +274,7 @@ Partial Public Class Main
         End If
     End Sub
 
-    Private Sub NewTool_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub NewTool_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NewTool.Click
         NewToolStripMenuItem_Click(Nothing, Nothing)
     End Sub
     Private Sub OpenTool_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OpenTool.Click
@@ -337,7 +337,7 @@ Partial Public Class Main
         AboutToolStripMenuItem_Click(Nothing, Nothing)
     End Sub
 
-    Private Sub LinkLinesToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub LinkLinesToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLinesToolStripMenuItem.Click
         Dim AllObjects As New ArrayList
         Dim AllEnptyObjects As New ArrayList
         Dim RetObjects As New ArrayList

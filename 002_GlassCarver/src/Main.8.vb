@@ -104,7 +104,7 @@ Partial Public Class Main
             End If
         End If
     End Sub
-    Private Sub DrawBox_PreviewKeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PreviewKeyDownEventArgs)
+    Private Sub DrawBox_PreviewKeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PreviewKeyDownEventArgs) Handles DrawBox.PreviewKeyDown
         If e.KeyCode = Keys.Escape Then
             ' Escape reuses the mouse-up handler with Nothing for both arguments, so that handler
             ' must accept null sender and e.

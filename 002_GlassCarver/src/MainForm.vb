@@ -10,7 +10,7 @@ Partial Public Class Main
     ''' point. The originals are deleted and redrawn from the converted shapes. Then it optionally
     ''' links paths, finds or asks for the plate and zooms to fit.
     ''' </summary>
-    Private Sub DrawBox_DoEventOK(ByVal sender As System.Object, ByVal e As AxMICRODRAWOCXLib._DMicroDrawOcxEvents_DoEventOKEvent)
+    Private Sub DrawBox_DoEventOK(ByVal sender As System.Object, ByVal e As AxMICRODRAWOCXLib._DMicroDrawOcxEvents_DoEventOKEvent) Handles DrawBox.DoEventOK
         Dim i&, j&
         Dim objID&
         General.CreateLayers(Me.DrawBox)
@@ -590,12 +590,12 @@ Partial Public Class Main
 
     End Sub
 #End Region
-    Private Sub LinkAllToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub LinkAllToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkAllToolStripMenuItem.Click
 
         ' This needs _MyPolylines set by a read.
         LinkAll()
     End Sub
-    Private Sub DrawBox_MouseMoveEvent(ByVal sender As System.Object, ByVal e As AxMICRODRAWOCXLib._DMicroDrawOcxEvents_MouseMoveEvent)
+    Private Sub DrawBox_MouseMoveEvent(ByVal sender As System.Object, ByVal e As AxMICRODRAWOCXLib._DMicroDrawOcxEvents_MouseMoveEvent) Handles DrawBox.MouseMoveEvent
         Dim tPt As AsPt = DrawBox.GetCurrentPoint()
         ' The cursor position is shown with five decimals.
         MousePos.Text = "X:" + tPt.x.ToString("0.00000") + ",Y:" + tPt.y.ToString("0.00000")
