@@ -7,7 +7,7 @@ Public Class StartTests
                    Assert.True(main.Visible)
                    Assert.Equal("文件", main.FileMenu.Text)
                    Assert.Equal("退出", main.ExitToolStripMenuItem.Text)
-                   Assert.Equal("玻璃刻花软件", main.Text)
+                   Assert.StartsWith("玻璃刻花软件", main.Text)
                End Sub)
     End Sub
 

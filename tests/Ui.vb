@@ -1,6 +1,8 @@
 Imports System.Threading
 Imports System.Collections.Concurrent
 
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' Runs every form of the tests on one UI thread, and answers the dialogs and message boxes that
 ''' the program opens, as a user would, by clicking a button on them.
@@ -54,9 +56,20 @@ Public Module Ui
         Answers.Enqueue(New Answer With {.Button = button, .Look = look})
     End Sub
 
+    ''' <summary>The next file dialog gets this file name typed in, and its Open or Save button clicked.</summary>
+    Public Sub ExpectFile(fileName As String)
+        Expect(Nothing, Sub(f)
+                            Dim dialog = f.GetType().GetField("owner", Flags).GetValue(f)
+                            CType(GetType(FileDialog).GetField("fileNameComboBox", Flags).GetValue(dialog), ComboBox).Text = fileName
+                            GetType(FileDialog).GetMethod("OnClickOpenSaveButton", Flags).Invoke(dialog, {Nothing, EventArgs.Empty})
+                        End Sub)
+    End Sub
+
+    Private Const Flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+
     ''' <summary>The text a message box shows.</summary>
     Public Function MessageOf(box As Form) As String
-        Dim field = box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Dim field = box.GetType().GetField("msgbox_text", Flags)
         Return If(field Is Nothing, box.Text, CStr(field.GetValue(box)))
     End Function
 
@@ -79,9 +92,16 @@ Public Module Ui
             If ticks < 2 Then Continue For
             Dim next1 As Answer = Nothing
             If Answers.TryDequeue(next1) Then
-                If next1.Look IsNot Nothing Then next1.Look(f)
-                Dim b = FindButton(f, next1.Button)
-                If b Is Nothing Then
+                Try
+                    If next1.Look IsNot Nothing Then next1.Look(f)
+                Catch ex As Exception
+                    SyncLock Unexpected
+                        Unexpected.Add("looking at " & f.Text & ": " & ex.ToString())
+                    End SyncLock
+                End Try
+                Dim b = If(next1.Button Is Nothing, Nothing, FindButton(f, next1.Button))
+                If next1.Button Is Nothing Then
+                ElseIf b Is Nothing Then
                     SyncLock Unexpected
                         Unexpected.Add("no button " & next1.Button & " on " & f.Text & ": " & MessageOf(f))
                     End SyncLock
