@@ -84,7 +84,7 @@ Public Module Ui
     End Sub
 
     Private Sub Look(seen As Dictionary(Of Form, Integer))
-        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+        For Each f As Form In Application.OpenForms.Cast(Of Form).Reverse().ToList()
             If Not f.Visible OrElse Not f.Modal Then Continue For
             Dim ticks As Integer
             seen.TryGetValue(f, ticks)

@@ -112,12 +112,15 @@ Public Module General
     End Sub
 
     ''' <summary>
-    ''' Writes Tools in the format ReadTools reads. "" is the program's own tool file.
+    ''' Writes Tools in the format ReadTools reads. "" is the program's own tool file. Each slot is
+    ''' named by its place, T1 to T20, as ToolsList names them: a tool taken from the cutter library
+    ''' comes without its slot's name.
     ''' </summary>
     Public Sub WriteTools(ByVal FileName As String)
         If FileName = "" Then FileName = GetPath() & "\Data\Tools.txt"
         Dim Lines As New ArrayList
         For Each Tool As xTool In Tools
+            Tool.MyToolName = "T" & (Tools.IndexOf(Tool) + 1)
             Lines.AddRange(Tool.Strings)
         Next
         WriteFile(Lines, FileName)
