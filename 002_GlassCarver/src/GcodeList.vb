@@ -132,6 +132,7 @@ Public Class GcodeList
                         ' first.
                         Dim Carc As New xArc(Cp.x, Cp.y, Cp.Distance(Pp), Cp.GetAngle(MidP), Cp.GetAngle(Pp))
                         Dim tmpPl As xPolyline = Carc.ToPolyline
+                        tmpPl.SetFX()
                         Sl.Add(tmpPl)
                         _Points.Add(Sl)
                         Pp = New xPoint(NGx, NGy)
@@ -142,7 +143,6 @@ Public Class GcodeList
                         Dim MidP As New xPoint(NGx, NGy)
                         Dim Carc As New xArc(Cp.x, Cp.y, Cp.Distance(Pp), Cp.GetAngle(Pp), Cp.GetAngle(MidP))
                         Dim tmpPl As xPolyline = Carc.ToPolyline
-                        tmpPl.SetFX()
                         Sl.Add(tmpPl)
                         _Points.Add(Sl)
                         Pp = New xPoint(NGx, NGy)
@@ -262,7 +262,7 @@ Public Class GcodeList
                 CreateLayers(DrawBox)
                 CreateHacksawDrawing() 'create tools 
                 'find gcode index current 
-                If SI < _Points.Count - 1 Then
+                If SI < _Points.Count Then
                     If _Objects.Count - 1 > SI Then
                         System.Windows.Forms.Application.DoEvents()
                         ' Stepping back deletes from the end down to SI + 1, so RemoveAt never

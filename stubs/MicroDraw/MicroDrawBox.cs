@@ -432,7 +432,7 @@ namespace AxMICRODRAWOCXLib
             Modify(id, s => s.Color = color);
         }
 
-        /// <summary>Deletes an object or a block definition; -2 deletes every selected object as one undo step.</summary>
+        /// <summary>Deletes an object, or a block definition with its inserts; -2 deletes every selected object as one undo step.</summary>
         public void DeleteObject(int id)
         {
             if (id == (int)ENTITY_OPTION.ENTLIST_SELECTED)
@@ -448,7 +448,10 @@ namespace AxMICRODRAWOCXLib
             }
             else if (doc.Blocks.ContainsKey(id))
             {
+                doc.Begin();
+                foreach (int s in doc.Shapes.Where(p => p.Value.Type == Shape.Insert && string.Equals(p.Value.Block, doc.Blocks[id].Name, StringComparison.OrdinalIgnoreCase)).Select(p => p.Key).ToList()) doc.Set(doc.Shapes, s, null);
                 doc.Set(doc.Blocks, id, null);
+                doc.End();
             }
             Invalidate();
         }
