@@ -22,6 +22,7 @@ Partial Public Class Main
         Dim Bulges As New ArrayList
 
         Dim Count As Integer = DrawBox.GetSelectCount
+        Deletes.Clear()
 
         If Count > 0 Then
             For I As Integer = 0 To Count - 1
@@ -151,7 +152,7 @@ Partial Public Class Main
                         ReturnCAD.Add(Circle.ToPolyline)
 
                     Case 7
-                        Dim Arc As New xArc(DrawBox.GetPointX(SelectObject, -3), DrawBox.GetPointY(SelectObject, -3), DrawBox.GetReal(SelectObject, -103), DrawBox.GetReal(SelectObject, -120), DrawBox.GetReal(SelectObject, -121)) With {.Layer = DrawBox.GetString(SelectObject, -310)}
+                        Dim Arc As New xArc(DrawBox.GetPointX(SelectObject, -3), DrawBox.GetPointY(SelectObject, -3), DrawBox.GetReal(SelectObject, -103), DrawBox.GetReal(SelectObject, -120), DrawBox.GetReal(SelectObject, -121)) With {.Layer = DrawBox.GetString(SelectObject, -310), .ID = SelectObject}
                         ReturnCAD.Add(Arc.ToPolyline)
 
                     Case 8
@@ -193,8 +194,8 @@ Partial Public Class Main
                         ReturnCAD.Add(Spline.ToPolyline(0.1))
                 End Select
 
-                ' Deletes is a field and is only appended to here. Objects that map to an existing
-                ' plate or point are never added.
+                ' Deletes is a field; it holds the raw objects of this selection only. Objects that
+                ' map to an existing plate or point are never added.
                 If CanDelete = True Then
                     Deletes.Add(SelectObject)
                 End If

@@ -181,9 +181,10 @@ Partial Public Class Main
         OpenFile1.CheckFileExists = True
         OpenFile1.ShowHelp = False
         If OpenFile1.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
-            ' Plate, polylines and G-code are cleared before either kind of file is loaded.
+            ' Plate, polylines, points and G-code are cleared before either kind of file is loaded.
             _MyPlate = Nothing
             _MyPolylines = New ArrayList
+            _Balls = New ArrayList
             MillingGcodeList.ClearAllObjects()
             MillingGcodeList.Gcodes = New ArrayList
             Dim MyFileInfo As System.IO.FileInfo
@@ -243,10 +244,13 @@ Partial Public Class Main
     End Sub
 
     ''' <summary>
-    ''' Clears the title name and the G-code, then starts a blank drawing with the carving layers.
+    ''' Clears the title name, the held objects and the G-code, then starts a blank drawing with the carving layers.
     ''' </summary>
     Private Sub NewToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NewToolStripMenuItem.Click
         Me.MyFileName = ""
+        _MyPlate = Nothing
+        _MyPolylines = New ArrayList
+        _Balls = New ArrayList
         MillingGcodeList.Gcodes = New ArrayList
         DrawBox.NewFile("")
         General.CreateLayers(DrawBox)

@@ -592,8 +592,16 @@ Partial Public Class Main
 #End Region
     Private Sub LinkAllToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkAllToolStripMenuItem.Click
 
-        ' This needs _MyPolylines set by a read.
+        ' This needs _MyPolylines set by a read. The held paths are drawn again, joined.
+        For Each pl As xPolyline In _MyPolylines
+            RemoveInsertByName(pl.ID)
+            DrawBox.DeleteObject(pl.ID)
+        Next
         LinkAll()
+        For Each pl As xPolyline In _MyPolylines
+            pl.DrawMe(DrawBox)
+            If pl.MillingSet IsNot Nothing Then pl.DrawMillingToBox(DrawBox)
+        Next
     End Sub
     Private Sub DrawBox_MouseMoveEvent(ByVal sender As System.Object, ByVal e As AxMICRODRAWOCXLib._DMicroDrawOcxEvents_MouseMoveEvent) Handles DrawBox.MouseMoveEvent
         Dim tPt As AsPt = DrawBox.GetCurrentPoint()

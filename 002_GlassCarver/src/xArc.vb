@@ -452,6 +452,7 @@ Public Class xArc
         Dim NewPline As New xPolyline
         NewPline.AddArctoNow(Me)
         NewPline.Layer = Me.Layer
+        NewPline.ID = Me.ID
         Return NewPline
     End Function
 

@@ -275,6 +275,7 @@ Public Class xCircle
         Dim Returner As New xPolyline(Vert_, Bv)
 		Returner.Closed = True
 		Returner.Layer = Layer
+		Returner.ID = ID
         Return Returner
     End Function
 	

@@ -63,6 +63,7 @@ Public Class xEllipse
         Vert = SetPs(1440)
         Hr = GlassCarver.Graphic.Setpointstopolyline(Vert, Finess)
         Hr.Layer = Layer
+        Hr.ID = ID
 
         Return Hr
     End Function

@@ -71,6 +71,7 @@ Public Class xEllipseArc
         p = SetPs(1440)
         r = Graphic.Setpointstopolyline(p, Finess)
         r.Layer = Layer
+        r.ID = ID
         Return r
     End Function
 

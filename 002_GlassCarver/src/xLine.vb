@@ -124,6 +124,7 @@ Public Class xLine
             Ccol.Add(0)
             Ext = New xPolyline(Pcol, Ccol, 0, False)
             Ext.Layer = Me.Layer
+            Ext.ID = Me.ID
             Ext.Note = Me.Note
             Ext.Attribute = Me.Attribute
         Catch ex As Exception

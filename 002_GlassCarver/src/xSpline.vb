@@ -148,6 +148,7 @@ Public Class xSpline
         ' result takes this spline's layer.
         Dim Polyline As xPolyline = Graphic.Setpointstopolyline(_EdgePs, Finess)
         Polyline.Layer = Layer
+        Polyline.ID = ID
         Return Polyline
     End Function
     Public Function DrawMe(ByRef DrawBox As Object) As Long
