@@ -24,6 +24,10 @@ Public Module Ui
             UiThread = New Thread(AddressOf Pump) With {.IsBackground = True}
             UiThread.SetApartmentState(ApartmentState.STA)
             UiThread.Start()
+            ' The program's windows are disposed on their own thread when the tests end, before
+            ' the finalizers would dispose them from another.
+            AddHandler AppDomain.CurrentDomain.DomainUnload,
+                Sub() Run(Sub() Application.OpenForms.Cast(Of Form).ToList().ForEach(Sub(f) f.Dispose()))
         End If
         Dim failure As Exception = Nothing
         Dim done As New ManualResetEventSlim
