@@ -31,9 +31,21 @@ Public Module Drawing
         Return String.Join(vbLf, parts)
     End Function
 
+    Private Folder As String
+
+    ''' <summary>A new file name in the tests' own folder, which each run starts empty, so the file dialogs list few files.</summary>
+    Public Function TempFile(extension As String) As String
+        If Folder Is Nothing Then
+            Folder = Path.Combine(Path.GetTempPath(), "glasscarver-tests")
+            If Directory.Exists(Folder) Then Directory.Delete(Folder, True)
+            Directory.CreateDirectory(Folder)
+        End If
+        Return Path.Combine(Folder, Guid.NewGuid().ToString("N") & extension)
+    End Function
+
     ''' <summary>A drawing of these entities in a new file; returns its path.</summary>
     Public Function Dxf(ParamArray entities() As String) As String
-        Dim file = Path.Combine(Path.GetTempPath(), "glasscarver-" & Guid.NewGuid().ToString("N") & ".dxf")
+        Dim file = TempFile(".dxf")
         IO.File.WriteAllText(file, String.Join(vbLf, "0", "SECTION", "2", "ENTITIES", String.Join(vbLf, entities), "0", "ENDSEC", "0", "EOF") & vbLf)
         Return file
     End Function

@@ -75,10 +75,6 @@ Public Class FileAndDrawingTests
         Return name
     End Function
 
-    Private Shared Function TempFile(extension As String) As String
-        Return Path.Combine(Path.GetTempPath(), "glasscarver-" & Guid.NewGuid().ToString("N") & extension)
-    End Function
-
     <Fact>
     Public Sub FileNewEmptiesTheDrawingAndForgetsWhatWasHeld()
         Dim main = Import(Drawing.Dxf(Plate, A, Entity("POINT", 10, 300, 20, 350)), "No")
@@ -110,7 +106,7 @@ Public Class FileAndDrawingTests
     Public Sub SaveAsDxfWritesTheDrawingAndSaveWritesItAgainUnderTheNameInTheTitle()
         Dim main = Import(Drawing.Dxf(Plate, A, Drawing.Circle(450, 100, 40)), "No")
         Dim drawn = Sorted(Paths(main))
-        Dim file = TempFile(".dxf")
+        Dim file = Drawing.TempFile(".dxf")
         Ui.ExpectFile(file)
         Ui.Run(Sub() main.SaveAsToolStripMenuItem.PerformClick())
         Assert.Equal(file, Title(main))
@@ -262,7 +258,7 @@ Public Class FileAndDrawingTests
     Public Sub AProjectSavedAsGcbOpensAgainWithTheSamePathsBallsPlateAndMillingSets()
         Dim main = Import(Drawing.Dxf(Plate, A, Drawing.Arc(300, 250, 50, 0, 180), Entity("POINT", 10, 300, 20, 350)), "No",
                           Sub(f) CType(f, MillingSetting).MillingDeep.MyValue = 1.5)
-        Dim file = TempFile(".gcb")
+        Dim file = Drawing.TempFile(".gcb")
         Ui.ExpectFile(file)
         Ui.Run(Sub() main.SaveAsToolStripMenuItem.PerformClick())
         Dim saved = IO.File.ReadAllText(file)

@@ -27,7 +27,7 @@ Public Class GcodeTests
     End Function
 
     Private Shared Function NcFile(ParamArray lines() As String) As String
-        Dim file = Path.Combine(Path.GetTempPath(), "glasscarver-" & Guid.NewGuid().ToString("N") & ".nc")
+        Dim file = Drawing.TempFile(".nc")
         IO.File.WriteAllLines(file, lines)
         Return file
     End Function

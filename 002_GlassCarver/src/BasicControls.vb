@@ -461,6 +461,7 @@ Public Class ToolsBox
 #End Region
     Private Sub ToolsBox_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Enter
         Try
+            Dim Sel As Integer = Math.Max(Me.SelectedIndex, 0)
             Me.Items.Clear()
             If General.Tools.Count > 0 Then
                 Dim i As Integer
@@ -479,7 +480,7 @@ Public Class ToolsBox
                     If _ShowOffset Then s &= ",O=" & t.Offset_Dis
                     Me.Items.Add(s)
                 Next
-                If Me.Items.Count > 0 Then Me.SelectedIndex = 0
+                If Me.Items.Count > 0 Then Me.SelectedIndex = Sel
             End If
         Catch ex As Exception
 

@@ -222,6 +222,7 @@ Module Graphic
         PsToMaxpMinp(AllPs, Maxp, Minp)
         Dim Sc As Double = Min(280 / Max(Maxp.X - Minp.X, 0.001), 205 / Max(Maxp.Y - Minp.Y, 0.001))
         Dim G As Graphics = Graphics.FromImage(Img)
+        G.Clear(Color.Black)
         For i As Integer = 0 To Pls.Count - 1
             Dim Pts As New List(Of PointF)
             For Each P As xPoint In Pls(i)

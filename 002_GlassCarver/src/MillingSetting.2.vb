@@ -65,8 +65,9 @@ Partial Public Class MillingSetting
     ''' matching line in the other, or it will not survive a round trip.
     ''' </summary>
     Private Sub MillingSetToBoxs()
+        Dim LoadedTool As xTool = _MyMillingSet.MyTool
         ToolsBox1.SelectedIndex = 0
-        ToolsBox1.NowTool = _MyMillingSet.MyTool
+        ToolsBox1.NowTool = LoadedTool
         ' The handler is called directly with Nothing for sender and e, so it must not rely on
         ' either argument. It runs after NowTool is assigned, so it sees the loaded tool.
         ToolsBox1_SelectedIndexChanged(Nothing, Nothing)

@@ -19,7 +19,7 @@ Public Class PlateEdit
         LengthStr.Text = General.MyLanguage.GetString(1, 11, 1)
         WidthStr.Text = General.MyLanguage.GetString(1, 11, 2)
         OK_Button.Text = General.MyLanguage.GetString(1, 11, 5)
-        Cancel_Button.Text = General.MyLanguage.GetString(1, 11, 5)
+        Cancel_Button.Text = General.MyLanguage.GetString(1, 11, 6)
     End Sub
 
     Private _NowPlate As xPolyline = Nothing
