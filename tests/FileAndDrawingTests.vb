@@ -25,23 +25,6 @@ Public Class FileAndDrawingTests
         Return main
     End Function
 
-    Private Shared Function N(v As Double) As String
-        Return Math.Round(v, 3).ToString(CultureInfo.InvariantCulture)
-    End Function
-
-    ''' <summary>The IDs of the drawing's objects of a type (-1: all).</summary>
-    Private Shared Function Ids(main As Main, Optional type As Integer = -1) As List(Of Integer)
-        Dim found As New List(Of Integer)
-        Ui.Run(Sub()
-                   Dim id = main.DrawBox.GetFirstObject(-1)
-                   While id <> 0
-                       If type = -1 OrElse main.DrawBox.GetObjectType(id) = type Then found.Add(id)
-                       id = main.DrawBox.GetNextObject(id)
-                   End While
-               End Sub)
-        Return found
-    End Function
-
     ''' <summary>The polylines drawn on a layer, by ID, each as its vertices "x,y" with "(bulge)" after a bulged one.</summary>
     Private Shared Function Paths(main As Main, Optional layer As String = "CARVER") As Dictionary(Of Integer, String)
         Dim found As New Dictionary(Of Integer, String)
@@ -55,15 +38,6 @@ Public Class FileAndDrawingTests
         Next
         Return found
     End Function
-
-    Private Shared Sub [Select](main As Main, ParamArray ids() As Integer)
-        Ui.Run(Sub()
-                   main.DrawBox.ClearSelectlist(0)
-                   For Each id In ids
-                       main.DrawBox.AddObjectToSelectList(id, 0)
-                   Next
-               End Sub)
-    End Sub
 
     Private Shared Function Sorted(paths As Dictionary(Of Integer, String)) As String()
         Return paths.Values.OrderBy(Function(v) v, StringComparer.Ordinal).ToArray()
@@ -198,7 +172,7 @@ Public Class FileAndDrawingTests
         Dim main = Program.Main()
         Drawing.Open(Drawing.Dxf(A, B, Drawing.Line(100, 200, 200, 200)))
         Dim lines = Ids(main, 1)
-        [Select](main, lines(0), lines(1))
+        SelectOnly(main, {lines(0), lines(1)})
         Ui.Run(Sub() main.LinkLinesToolStripMenuItem.PerformClick())
         Assert.Equal({lines(2)}, Ids(main, 1))
         Assert.Equal({"100,100 200,100 300,102"}, Paths(main, "0").Values)
@@ -216,7 +190,7 @@ Public Class FileAndDrawingTests
     <Fact>
     Public Sub ExplodeSplitsTheSelectedPathIntoItsSegments()
         Dim main = Import(Drawing.Dxf(Plate, Drawing.Polyline(False, 50, 50, 0, 150, 50, 0, 150, 60, 0.4, 250, 60, 0)), "No")
-        [Select](main, Paths(main).Keys.Single())
+        SelectOnly(main, {Paths(main).Keys.Single()})
         Ui.Run(Sub() main.ExplainToolStripMenuItem.PerformClick())
         Assert.Equal({"150,50 150,60", "150,60(0.4) 250,60", "50,50 150,50"}, Sorted(Paths(main)))
         Assert.Equal(3, Ids(main, 22).Count)
@@ -236,9 +210,9 @@ Public Class FileAndDrawingTests
         Drawing.Open(Drawing.Dxf(A, Drawing.Line(100, 200, 200, 200)))
         Dim lines = Ids(main, 1)
         ' Explode leaves a lone line as it is; setting the other line afterwards leaves the first in place.
-        [Select](main, lines(0))
+        SelectOnly(main, {lines(0)})
         Ui.Run(Sub() main.ExplainToolStripMenuItem.PerformClick())
-        [Select](main, lines(1))
+        SelectOnly(main, {lines(1)})
         Ui.Expect("确定")
         Ui.Run(Sub() main.SetLineToolStripMenuItem.PerformClick())
         Assert.Equal({lines(0)}, Ids(main, 1))
@@ -248,7 +222,7 @@ Public Class FileAndDrawingTests
     <Fact>
     Public Sub PathReverseFromTheRightClickMenuTurnsTheSelectedPathAround()
         Dim main = Import(Drawing.Dxf(Plate, Drawing.Polyline(False, 50, 50, 0, 150, 50, 0, 150, 60, 0.4, 250, 60, 0)), "No")
-        [Select](main, Paths(main).Keys.Single())
+        SelectOnly(main, {Paths(main).Keys.Single()})
         Ui.Run(Sub() main.PathReviserToolStripMenuItem.PerformClick())
         Assert.Equal({"250,60(-0.4) 150,60 150,50 50,50"}, Paths(main).Values)
         Assert.Single(Ids(main, 22))

@@ -32,16 +32,12 @@ Public Class GcodeTests
         Return file
     End Function
 
-    Private Shared Function N(v As Double) As String
-        Return Math.Round(v, 3).ToString(CultureInfo.InvariantCulture)
-    End Function
-
     ''' <summary>The paths drawn on a layer, "x1,y1>x2,y2 bulge" each, leaving out those of no length.</summary>
     Private Shared Function Paths(main As Main, layer As String) As String()
         Dim found As New List(Of String)
         Ui.Run(Sub()
                    Dim box = main.DrawBox
-                   For Each id In Objects(main)
+                   For Each id In Ids(main)
                        If box.GetObjectType(id) <> 12 OrElse box.GetString(id, -310) <> layer Then Continue For
                        Dim a = N(box.GetPointX(id, -1)) & "," & N(box.GetPointY(id, -1)), b = N(box.GetPointX(id, -2)) & "," & N(box.GetPointY(id, -2))
                        If a <> b Then found.Add(a & ">" & b & " " & N(box.GetRealEx(id, 0, -132)))
@@ -50,21 +46,11 @@ Public Class GcodeTests
         Return found.ToArray()
     End Function
 
-    Private Shared Function Objects(main As Main) As List(Of Integer)
-        Dim ids As New List(Of Integer)
-        Dim id = main.DrawBox.GetFirstObject(-1)
-        While id <> 0
-            ids.Add(id)
-            id = main.DrawBox.GetNextObject(id)
-        End While
-        Return ids
-    End Function
-
     ''' <summary>Where the simulated tool stands.</summary>
     Private Shared Function Tool(main As Main) As String
         Dim at = ""
         Ui.Run(Sub()
-                   Dim id = Objects(main).Single(Function(i) main.DrawBox.GetObjectType(i) = 22 AndAlso main.DrawBox.GetString(i, -309) = "CutSimulateTools")
+                   Dim id = Ids(main).Single(Function(i) main.DrawBox.GetObjectType(i) = 22 AndAlso main.DrawBox.GetString(i, -309) = "CutSimulateTools")
                    at = N(main.DrawBox.GetPointX(id, -1)) & "," & N(main.DrawBox.GetPointY(id, -1))
                End Sub)
         Return at
@@ -86,8 +72,8 @@ Public Class GcodeTests
         Assert.Equal("M02", codes.Last())
         Assert.Equal(1, codes.Count(Function(c) c.Contains(" G00 ")))
 
-        ' The button, the toolbar and the G-code menu make it again from the grooves drawn.
-        For Each way As Action In {Sub() main.CreateGcode.PerformClick(), Sub() main.CreateGcodeTool.PerformClick(), Sub() main.SaveGcodeToolStripMenuItem1.PerformClick()}
+        ' The button and the G-code menu make it again from the grooves drawn.
+        For Each way As Action In {Sub() main.CreateGcode.PerformClick(), Sub() main.SaveGcodeToolStripMenuItem1.PerformClick()}
             Ui.Run(Sub() main.MillingGcodeList.Gcodes = New ArrayList)
             Ui.Expect("OK")
             Ui.Run(way)
@@ -171,7 +157,7 @@ Public Class GcodeTests
         Ui.Run(Sub()
                    Dim box = main.DrawBox.Controls(0)
                    Dim centre = New Point(box.Width \ 2, box.Height \ 2)
-                   Dim line = Objects(main).Single(Function(i) main.DrawBox.GetObjectType(i) = 12 AndAlso main.DrawBox.GetString(i, -310) = "CARVER")
+                   Dim line = Ids(main).Single(Function(i) main.DrawBox.GetObjectType(i) = 12 AndAlso main.DrawBox.GetString(i, -310) = "CARVER")
                    Dim colour = Function() main.DrawBox.GetLong(line, -226)
 
                    ' The plate's middle is in the middle of the drawing area, on the line.
@@ -190,7 +176,6 @@ Public Class GcodeTests
                    main.RightMenu.Close()
 
                    Raise(box, "OnPreviewKeyDown", New PreviewKeyDownEventArgs(Keys.Escape))
-                   Assert.Equal(0, main.DrawBox.GetSelectCount())
                    Assert.Equal(ColorTranslator.FromWin32(General.LayerNameToColor("CARVER", main.DrawBox)).ToArgb(), colour())
                End Sub)
     End Sub

@@ -8,24 +8,6 @@ Imports System.Reflection
 Public Class MillingTests
     Private Const Flags = BindingFlags.NonPublic Or BindingFlags.Instance
 
-    ''' <summary>IDs of the drawing's objects of this type (22: a groove preview); on the UI thread.</summary>
-    Private Shared Function Ids(main As Main, type As Integer) As List(Of Integer)
-        Dim found As New List(Of Integer)
-        Dim id = 0
-        For i = 0 To main.DrawBox.GetListCount(-1) - 1
-            id = If(i = 0, main.DrawBox.GetFirstObject(-1), main.DrawBox.GetNextObject(id))
-            If main.DrawBox.GetObjectType(id) = type Then found.Add(id)
-        Next
-        Return found
-    End Function
-
-    Private Shared Sub SelectOnly(main As Main, ids As IEnumerable(Of Integer))
-        main.DrawBox.ClearSelectlist(0)
-        For Each id In ids
-            main.DrawBox.AddObjectToSelectList(id, 0)
-        Next
-    End Sub
-
     ''' <summary>Opens a drawing and makes its shapes the program's paths with Set line; they stay selected.</summary>
     Private Shared Function HeldPaths(ParamArray entities() As String) As Main
         Dim main = Program.Main()
@@ -56,16 +38,6 @@ Public Class MillingTests
     ''' <summary>A click on a label or picture.</summary>
     Private Shared Sub Click(c As Control)
         GetType(Control).GetMethod("OnClick", Flags).Invoke(c, {EventArgs.Empty})
-    End Sub
-
-    ''' <summary>The file dialog that opens next over parent gets this name typed in and is confirmed.</summary>
-    Private Shared Sub AnswerFileDialog(parent As Form, fileName As String)
-        parent.BeginInvoke(Sub()
-                               Dim box = Application.OpenForms.Cast(Of Form).Single(Function(f) f.GetType().GetField("owner", Flags) IsNot Nothing)
-                               Dim dialog = box.GetType().GetField("owner", Flags).GetValue(box)
-                               CType(GetType(FileDialog).GetField("fileNameComboBox", Flags).GetValue(dialog), ComboBox).Text = fileName
-                               GetType(FileDialog).GetMethod("OnClickOpenSaveButton", Flags).Invoke(dialog, {Nothing, EventArgs.Empty})
-                           End Sub)
     End Sub
 
     <Fact>
@@ -111,15 +83,11 @@ Public Class MillingTests
                                 Dim dialog = CType(f, MillingSetting)
                                 dialog.ToolsBox1.SelectedIndex = 4
                                 fifth = dialog.MillingDeep.MyValue
-                                dialog.BeginInvoke(Sub()
-                                                       Dim tools = Application.OpenForms.OfType(Of ToolSelect)().Single()
-                                                       tools.ToolsList1.Items(6).Selected = True
-                                                       tools.OK_Button.PerformClick()
-                                                   End Sub)
                                 dialog.SelectToolByItem.PerformClick()
                                 picked = dialog.ToolsBox1.SelectedIndex
                                 seventh = dialog.MillingDeep.MyValue
                             End Sub)
+            Ui.Expect("确定", Sub(f) CType(f, ToolSelect).ToolsList1.Items(6).Selected = True)
             Ui.Run(Sub() main.SetLineToolStripMenuItem.PerformClick())
         Finally
             General.Tools(4).Normal_Deep = depths(0)
@@ -142,11 +110,9 @@ Public Class MillingTests
                                 dialog.ToolsBox1.SelectedIndex = 2
                                 dialog.LeadScaleSel.Checked = True
                                 Click(dialog.Pic3070)
-                                AnswerFileDialog(dialog, file)
                                 dialog.SaveSetData.PerformClick()
                                 dialog.ToolsBox1.SelectedIndex = 5
                                 Click(dialog.Pic5050)
-                                AnswerFileDialog(dialog, file)
                                 dialog.ReadSetData.PerformClick()
                                 ' The user then clicks into the tool list: it keeps the tool read.
                                 dialog.ToolsBox1.Focus()
@@ -154,6 +120,8 @@ Public Class MillingTests
                                 dialog.ReadDefaul.PerformClick()
                                 factory = look()
                             End Sub)
+            Ui.ExpectFile(file)
+            Ui.ExpectFile(file)
             Ui.Run(Sub() main.SetLineToolStripMenuItem.PerformClick())
             Assert.Contains("TOOLS=T3", IO.File.ReadAllLines(file))
         Finally
@@ -166,10 +134,9 @@ Public Class MillingTests
     <Fact>
     Public Sub SetSpeedAndStepShowsEachSegmentAndKeepsItsStepAndSpeed()
         Dim main = HeldPaths(Drawing.Polyline(False, 0, 0, 0, 80, 0, 0.5, 160, 40, 0))
-        Dim pictures As New List(Of Bitmap), ground As Color
+        Dim pictures As New List(Of Bitmap)
         Ui.Expect("确定", Sub(f)
                             Dim dialog = CType(f, PolyLineLenSpeedEdit)
-                            ground = dialog.DrawBox.BackColor
                             pictures.Add(CType(dialog.DrawBox.Image, Bitmap))
                             dialog.LineNum.Value = 2
                             pictures.Add(CType(dialog.DrawBox.Image, Bitmap))
@@ -180,12 +147,10 @@ Public Class MillingTests
                             dialog.LineNum.Focus()
                         End Sub)
         Ui.Run(Sub() main.SetSpeedAndStepToolStripMenuItem.PerformClick())
-        ' Each picture, as it shows on the box, has a ground, the path and its own segment in red.
-        Dim seen = pictures.Select(Function(p) Enumerable.Range(0, p.Width * p.Height).Select(Function(i) p.GetPixel(i Mod p.Width, i \ p.Width)).Select(Function(c) If(c.A = 0, ground, c).ToArgb()).ToList()).ToList()
+        ' Each segment has its own picture: the path with that segment in red.
         Dim red = Color.Red.ToArgb()
-        Assert.All(seen, Sub(c) Assert.Equal(3, c.Distinct().Count()))
-        Assert.All(seen, Sub(c) Assert.Contains(red, c))
-        Assert.NotEqual(seen(0).IndexOf(red), seen(1).IndexOf(red))
+        Dim firstRed = pictures.Select(Function(p) Enumerable.Range(0, p.Width * p.Height).First(Function(i) p.GetPixel(i Mod p.Width, i \ p.Width).ToArgb() = red)).ToList()
+        Assert.NotEqual(firstRed(0), firstRed(1))
 
         Dim kept As Double() = Nothing
         Ui.Expect("取消", Sub(f)

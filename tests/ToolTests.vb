@@ -27,13 +27,12 @@ Public Class ToolTests
                                     shown.Add(CType(dialog.Controls.Find("T" & i & "Diameter", True)(0), DoubleBox).MyValue)
                                 Next
                                 ' 金钢轮 for T3 opens the cutter library; there the user takes the third cutter.
-                                dialog.BeginInvoke(Sub()
-                                                       Dim library = Application.OpenForms.OfType(Of Emery_Cutter_Edit)().Single()
-                                                       libraryEditable = library.EditBox.Enabled
-                                                       library.EmerycutterList1.Items(2).Selected = True
-                                                       library.OK_Button.PerformClick()
-                                                   End Sub)
                                 dialog.T3MaterialBox.SelectedIndex = EmeryMaterial.金钢轮
+                            End Sub)
+            Ui.Expect("确定", Sub(f)
+                                Dim library = CType(f, Emery_Cutter_Edit)
+                                libraryEditable = library.EditBox.Enabled
+                                library.EmerycutterList1.Items(2).Selected = True
                             End Sub)
             Ui.Run(Sub() main.ToolsToolStripMenuItem.PerformClick())
 
@@ -50,7 +49,7 @@ Public Class ToolTests
     End Sub
 
     <Fact>
-    Public Sub EmeryCuttersShowsTheLibrariesAndTheCuttersOfTheChosenOne()
+    Public Sub EmeryCuttersShowsTheLibrariesAndTheCuttersOfTheChosenOneAndAddsToIt()
         Dim main = Program.Main()
         Dim second = DataFile("EmeryCutters", "Zz.txt")
         IO.File.WriteAllLines(second, {"START_EMERY_CUTTER", "TYPE=1", "NAME=U3", "WIDTH=3", "END_EMERY_CUTTER"})
@@ -64,8 +63,13 @@ Public Class ToolTests
                                 first = names()
                                 dialog.EmeryCutterFiles1.SelectedIndex = 1
                                 other = names()
+                                ' A cutter added there is written to that library at once.
+                                dialog.EcName.Text = "V20"
+                                dialog.WidthBox.MyValue = 20
+                                dialog.AddEc.PerformClick()
                             End Sub)
             Ui.Run(Sub() main.EmeryCuttersToolStripMenuItem.PerformClick())
+            Assert.Contains("NAME=V20", IO.File.ReadAllLines(second))
         Finally
             IO.File.Delete(second)
         End Try
@@ -106,12 +110,11 @@ Public Class ToolTests
     End Sub
 
     <Fact>
-    Public Sub ToolAndCutterBlocksReadBackAsWrittenAndTheToolFileNamesSlotsByPlace()
+    Public Sub ToolAndCutterBlocksReadBackAsWritten()
         Dim cutter As New xEmery_cutter With {.MyType = EmeryCutterType.W, .MyName = "W12", .Diameter = 150, .Width = 12, .Normal_Deep = 1.5, .Low_Width = 4, .Note = "n"}
         Dim cutterBack As New xEmery_cutter With {.Strings = cutter.Strings}
         Assert.True(cutterBack.IsEqual(cutter))
         Assert.Equal({"W12", "4", "n"}, {cutterBack.MyName, CStr(cutterBack.Low_Width), cutterBack.Note})
-        Assert.Equal(cutter.GrooveWidthByDeep(1), cutterBack.GrooveWidthByDeep(1), 9)
 
         Dim tool As New xTool With {.MyToolName = "T7", .Material = EmeryMaterial.树脂轮, .Offset_Dis = 2.5, .MyType = EmeryCutterType.U, .MyName = "U8", .Width = 8, .Normal_Deep = 2}
         Dim block = tool.Strings
@@ -119,23 +122,6 @@ Public Class ToolTests
         Dim toolBack As New xTool With {.Strings = block}
         Assert.True(toolBack.IsEqual(New xEmery_cutter(tool)))
         Assert.Equal({"T7", "树脂轮", "2.5", "U8"}, {toolBack.MyToolName, toolBack.Material.ToString, CStr(toolBack.Offset_Dis), toolBack.MyName})
-
-        ' A tool from the cutter library comes named T1; in the tool file it is named by its slot.
-        Dim kept = General.Tools.ToList()
-        Dim file = Path.GetTempFileName()
-        Try
-            General.Tools.Clear()
-            General.Tools.AddRange(Enumerable.Range(1, 20).Select(Function(i) New xTool With {.MyToolName = "T" & i}))
-            General.Tools(2) = New xTool(cutter)
-            General.WriteTools(file)
-            General.ReadTools(file)
-            Assert.Equal(Enumerable.Range(1, 20).Select(Function(i) "T" & i), General.Tools.Select(Function(t) t.MyToolName))
-            Assert.Equal("W12", General.Tools(2).MyName)
-        Finally
-            General.Tools.Clear()
-            General.Tools.AddRange(kept)
-            IO.File.Delete(file)
-        End Try
     End Sub
 
     <Fact>

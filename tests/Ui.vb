@@ -20,6 +20,10 @@ Public Module Ui
 
     ''' <summary>Runs a job on the UI thread and waits for it; a dialog nobody expected is closed and fails the job.</summary>
     Public Sub Run(job As Action)
+        If Thread.CurrentThread Is UiThread Then
+            job()
+            Return
+        End If
         If UiThread Is Nothing Then
             UiThread = New Thread(AddressOf Pump) With {.IsBackground = True}
             UiThread.SetApartmentState(ApartmentState.STA)
@@ -87,43 +91,45 @@ Public Module Ui
         Next
     End Sub
 
+    ''' <summary>
+    ''' Answers the topmost dialog once it has shown for a moment. The answer runs after the timer's
+    ''' tick, so a dialog that it opens in turn is answered by the next one queued.
+    ''' </summary>
     Private Sub Look(seen As Dictionary(Of Form, Integer))
-        For Each f As Form In Application.OpenForms.Cast(Of Form).Reverse().ToList()
-            If Not f.Visible OrElse Not f.Modal Then Continue For
-            Dim ticks As Integer
-            seen.TryGetValue(f, ticks)
-            seen(f) = ticks + 1
-            If ticks < 2 Then Continue For
-            Dim next1 As Answer = Nothing
-            If Answers.TryDequeue(next1) Then
-                Try
-                    If next1.Look IsNot Nothing Then next1.Look(f)
-                Catch ex As Exception
-                    SyncLock Unexpected
-                        Unexpected.Add("looking at " & f.Text & ": " & ex.ToString())
-                    End SyncLock
-                End Try
-                Dim b = If(next1.Button Is Nothing, Nothing, FindButton(f, next1.Button))
-                If next1.Button Is Nothing Then
-                ElseIf b Is Nothing Then
-                    SyncLock Unexpected
-                        Unexpected.Add("no button " & next1.Button & " on " & f.Text & ": " & MessageOf(f))
-                    End SyncLock
-                    f.DialogResult = DialogResult.Cancel
-                Else
-                    b.PerformClick()
-                End If
-            ElseIf ticks > 20 Then
-                SyncLock Unexpected
-                    Unexpected.Add(f.Text & ": " & MessageOf(f))
-                End SyncLock
-                f.Close()
-            Else
-                Continue For
-            End If
-            seen.Remove(f)
-            Exit For
-        Next
+        Dim f = Application.OpenForms.Cast(Of Form).Reverse().FirstOrDefault(Function(x) x.Visible AndAlso x.Modal)
+        If f Is Nothing Then Return
+        Dim ticks As Integer
+        seen.TryGetValue(f, ticks)
+        seen(f) = ticks + 1
+        Dim next1 As Answer = Nothing
+        If ticks = 2 AndAlso Answers.TryDequeue(next1) Then
+            f.BeginInvoke(Sub() Reply(f, next1))
+        ElseIf ticks = 22 Then
+            Fail(f.Text & ": " & MessageOf(f))
+            f.Close()
+        End If
+    End Sub
+
+    Private Sub Reply(f As Form, answer As Answer)
+        Try
+            If answer.Look IsNot Nothing Then answer.Look(f)
+        Catch ex As Exception
+            Fail("looking at " & f.Text & ": " & ex.ToString())
+        End Try
+        If answer.Button Is Nothing OrElse f.IsDisposed OrElse Not f.Visible Then Return
+        Dim b = FindButton(f, answer.Button)
+        If b Is Nothing Then
+            Fail("no button " & answer.Button & " on " & f.Text & ": " & MessageOf(f))
+            f.Close()
+        Else
+            b.PerformClick()
+        End If
+    End Sub
+
+    Private Sub Fail(text As String)
+        SyncLock Unexpected
+            Unexpected.Add(text)
+        End SyncLock
     End Sub
 
     Private Function FindButton(parent As Control, text As String) As Button

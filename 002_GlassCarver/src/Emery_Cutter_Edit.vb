@@ -4,8 +4,6 @@
 ''' library file at once. After OK the caller reads the chosen cutter from NowEmeryCutter.
 ''' </summary>
 Public Class Emery_Cutter_Edit
-    Private _CanModify As Boolean = True
-
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
         ' Without a chosen cutter there is nothing to hand back, so OK counts as Cancel.
         If NowEmeryCutter IsNot Nothing Then
@@ -24,12 +22,8 @@ Public Class Emery_Cutter_Edit
     ''' <summary>
     ''' False only lets the user pick a cutter; the edit boxes and buttons are disabled.
     ''' </summary>
-    Public Property CanModify() As Boolean
-        Get
-            Return _CanModify
-        End Get
+    Public WriteOnly Property CanModify() As Boolean
         Set(ByVal value As Boolean)
-            _CanModify = value
             EditBox.Enabled = value
         End Set
     End Property

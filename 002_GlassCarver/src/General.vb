@@ -119,9 +119,9 @@ Public Module General
     Public Sub WriteTools(ByVal FileName As String)
         If FileName = "" Then FileName = GetPath() & "\Data\Tools.txt"
         Dim Lines As New ArrayList
-        For Each Tool As xTool In Tools
-            Tool.MyToolName = "T" & (Tools.IndexOf(Tool) + 1)
-            Lines.AddRange(Tool.Strings)
+        For i As Integer = 0 To Tools.Count - 1
+            Tools(i).MyToolName = "T" & (i + 1)
+            Lines.AddRange(Tools(i).Strings)
         Next
         WriteFile(Lines, FileName)
     End Sub

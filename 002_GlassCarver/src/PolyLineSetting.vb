@@ -17,10 +17,7 @@ Public Class PolyLineSetting
     ''' <summary>
     ''' The picture of the polyline shown beside the choices.
     ''' </summary>
-    Public Property Img() As Image
-        Get
-            Return Me.PictureBox1.Image
-        End Get
+    Public WriteOnly Property Img() As Image
         Set(ByVal value As Image)
             Me.PictureBox1.Image = value
         End Set

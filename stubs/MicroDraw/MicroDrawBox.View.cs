@@ -18,7 +18,6 @@ namespace AxMICRODRAWOCXLib
         internal AxMicroDrawOcx Host;
         double scale = 1, viewX, viewY;
         Vertex cursor;
-        Point? panFrom;
         Color activeColor = Color.Yellow;
         string waterText, waterFont;
         int waterSize, waterAlpha;
@@ -164,29 +163,20 @@ namespace AxMICRODRAWOCXLib
         {
             base.OnMouseDown(e);
             Focus();
-            if (e.Button == MouseButtons.Middle) panFrom = e.Location;
             if (Events != null) Events.MouseDown(Button(e.Button), Shift(), e.X, e.Y);
         }
 
         protected override void OnMouseMove(MouseEventArgs e)
         {
             base.OnMouseMove(e);
-            if (panFrom.HasValue)
-            {
-                viewX -= (e.X - panFrom.Value.X) / scale;
-                viewY += (e.Y - panFrom.Value.Y) / scale;
-                panFrom = e.Location;
-                Invalidate();
-            }
             cursor = ToDrawing(e.X, e.Y);
             if (Events != null) Events.MouseMove(Button(e.Button), Shift(), e.X, e.Y);
         }
 
-        /// <summary>Tells of the button, then a left click picks the nearest object (Shift: drops it) and AfterMouseUp follows.</summary>
+        /// <summary>Tells of the button, then a left click picks the nearest object and AfterMouseUp follows.</summary>
         protected override void OnMouseUp(MouseEventArgs e)
         {
             base.OnMouseUp(e);
-            if (e.Button == MouseButtons.Middle) panFrom = null;
             short button = Button(e.Button);
             if (Events != null) Events.MouseUp(button, Shift(), e.X, e.Y);
             if (e.Button != MouseButtons.Left) return;
@@ -207,21 +197,7 @@ namespace AxMICRODRAWOCXLib
                 hit = item.Key;
             }
             if (hit == 0) return;
-            if ((ModifierKeys & Keys.Shift) != 0)
-                selection.Remove(hit);
-            else if (!selection.Contains(hit))
-                selection.Add(hit);
-            Invalidate();
-        }
-
-        /// <summary>The wheel zooms about the cursor.</summary>
-        protected override void OnMouseWheel(MouseEventArgs e)
-        {
-            base.OnMouseWheel(e);
-            Vertex at = ToDrawing(e.X, e.Y);
-            scale *= e.Delta > 0 ? 1.25 : 0.8;
-            viewX = at.X - (e.X - Width / 2.0) / scale;
-            viewY = at.Y + (e.Y - Height / 2.0) / scale;
+            if (!selection.Contains(hit)) selection.Add(hit);
             Invalidate();
         }
 
