@@ -86,7 +86,7 @@ namespace Fieldbus.Hid.Device
 				NativeMethods.ShareWrite | NativeMethods.ShareRead, 
 				IntPtr.Zero, 
 				NativeMethods.CreateOpenExisting, 
-				0, 
+				0x40000000, // FILE_FLAG_OVERLAPPED
 				IntPtr.Zero );
 			
 
