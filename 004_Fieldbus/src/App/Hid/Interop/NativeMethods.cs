@@ -105,8 +105,8 @@ namespace Fieldbus.Hid.Interop
 		public const UInt32 FileShareWrite = 0x00000002;    
 		public const UInt32 FileShareDelete = 0x00000004;    
 		public const UInt32 FileShareExtra = 0x00000008;    
-		public const UInt32 GenericWrite = 0x80000000;    
-		public const UInt32 GenericRead = 0x40000000;    
+		public const UInt32 GenericWrite = 0x40000000;    
+		public const UInt32 GenericRead = 0x80000000;    
 		/// <summary>
 		/// FILE_SHARE_WRITE and FILE_SHARE_READ. Open passes both so other handles to the same
 		/// device can still read and write.
