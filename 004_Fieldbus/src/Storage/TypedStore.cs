@@ -570,8 +570,8 @@ namespace Storage
             if (CheckAllKeysPresent() != 0L) {
                 return 1L;
             }
-			// The joined bytes are staged in this fixed 2048-byte buffer before p is sized to fit
-			// them.
+			// The joined bytes are staged in this buffer, which starts at 2048 bytes and grows as
+			// needed, before p is sized to fit them.
 			byte[] array = new byte[2048];
 
 			// Order follows the keys, not the order of insertion. Segments of 4 and 8 bytes under
@@ -585,6 +585,9 @@ namespace Storage
 
                 StoredValue segment = segments[num];
 				byte[] bytes = segment.ToBytes();
+				if (n + bytes.Length > array.Length) {
+					Array.Resize(ref array, Math.Max(array.Length * 2, n + bytes.Length));
+				}
 
 				ArrayUtil.CopyRange(array, n, bytes, 0L, bytes.Length);
 				n += bytes.Length;
