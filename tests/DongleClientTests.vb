@@ -2,7 +2,7 @@ Imports DongleApp = SmartX3.Net.App
 
 ''' <summary>
 ''' The dongle client's variables, which the licence check hands to the key and reads back:
-''' kept by number and type until cleared.
+''' kept by number and type until cleared, and handed on whole however large.
 ''' </summary>
 Public Class DongleClientTests
     <Fact>
@@ -20,5 +20,8 @@ Public Class DongleClientTests
         Assert.Equal(2L, DongleApp.SmartX3GetVarResult(1, whole))
         Assert.Equal(0L, DongleApp.SmartX3ClearVar())
         Assert.Equal(1L, DongleApp.SmartX3GetVarResult(0, whole))
+        Assert.Equal(0L, DongleApp.SmartX3SetVarValue(0, New Byte(2999) {}, 3000))
+        Assert.Equal(2L, DongleApp.SmartX3Execute(0, 0, whole))
+        DongleApp.SmartX3ClearVar()
     End Sub
 End Class

@@ -34,7 +34,8 @@ namespace PacketBuilding
 			Fieldbus.ByteUtils.ArrayUtil.CopyRange(packet, offset, field, 0L, (long)field.Length);
 			offset += field.Length;
 			byte[] headerBytes = this.header.ToBytes();
-			if (headerBytes.Length == 0)
+			// The header and its payload must end before the nonce at 1052.
+			if (headerBytes.Length == 0 || offset + headerBytes.Length > 1052)
 			{
                 return null;
 			}
