@@ -23,7 +23,7 @@ namespace MemoryGateway
         public long ComputeHash(long handle, ref string hashText)
 		{
 			byte[] serial = new byte[32];
-			if (0L != this.context.SendSecureCommand(handle, evOFbYOgwbcXKfjRFgH.CardCommandKind.ReadSerial, 0u, 0u, null, serial))
+			if (0L != this.context.SendSecureCommand(handle, CardCommands.CardCommandKind.ReadSerial, 0u, 0u, null, serial))
 			{
 				return 1L;
 			}
@@ -51,7 +51,7 @@ namespace MemoryGateway
 		}
 		private long Logout(long handle)
 		{
-			return this.context.SendSecureCommand(handle, evOFbYOgwbcXKfjRFgH.CardCommandKind.Logout, 0u, 1u, null, null);
+			return this.context.SendSecureCommand(handle, CardCommands.CardCommandKind.Logout, 0u, 1u, null, null);
 		}
 	}
 }

@@ -16,7 +16,7 @@ namespace NativeInterop
         long GetRegion(long handle, ref int region, ref int start, ref int length, ref int mode);
         long Write(long handle, byte[] data);
         byte[] Read(long handle);
-        long Protect(long handle, ek8FKlfF3nNwk4PNwO.DeviceState state);
-        long Unprotect(long handle, ek8FKlfF3nNwk4PNwO.DeviceState state);
+        long Protect(long handle, DeviceStates.DeviceState state);
+        long Unprotect(long handle, DeviceStates.DeviceState state);
     }
 }

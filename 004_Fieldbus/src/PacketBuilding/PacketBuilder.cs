@@ -53,7 +53,7 @@ namespace PacketBuilding
 			}
 			return packet;
 		}
-		internal long Validate(eDNmGQl6VFZMRtD3bP.CardSession session)
+		internal long Validate(CardSessions.CardSession session)
 		{
 			if (session.GetCommandId() != this.commandId)
 			{
@@ -67,7 +67,7 @@ namespace PacketBuilding
 		}
 		private long EncryptPacket(byte[] packet, byte[] key, byte[] iv)
 		{
-			if (0L != eQNRGddBL59aLcj7iB.DesCipher.Encrypt(packet, key, iv))
+			if (0L != Encryption.DesCipher.Encrypt(packet, key, iv))
 			{
 				return 1L;
 			}
@@ -75,7 +75,7 @@ namespace PacketBuilding
 		}
 		private long DecryptPacket(byte[] packet, byte[] key, byte[] iv)
 		{
-			if (0L != eQNRGddBL59aLcj7iB.DesCipher.Decrypt(packet, key, iv))
+			if (0L != Encryption.DesCipher.Decrypt(packet, key, iv))
 			{
 				return 1L;
 			}

@@ -88,20 +88,20 @@ namespace ProcessMemory
 			App.Hid.Device.OverlappedHidDevice device = this.FindDevice(handle);
 			if (device == null)
 			{
-                eo1Hro66Hr3ya63AMX.ErrorReporter.PushOrClear(eDrot9w3XTtWBPHCLa.ErrorCode.DeviceNotFound);
+                ErrorReporting.ErrorReporter.PushOrClear(ErrorCodes.ErrorCode.DeviceNotFound);
 				return 1L;
 			}
 			if (0L != device.WriteReport(request, length))
 			{
-                eo1Hro66Hr3ya63AMX.ErrorReporter.PushOrClear(eDrot9w3XTtWBPHCLa.ErrorCode.WriteFailed);
+                ErrorReporting.ErrorReporter.PushOrClear(ErrorCodes.ErrorCode.WriteFailed);
 				return 2L;
 			}
 			if (0L != device.ReadReport(response, length))
 			{
-                eo1Hro66Hr3ya63AMX.ErrorReporter.PushOrClear(eDrot9w3XTtWBPHCLa.ErrorCode.ReadFailed);
+                ErrorReporting.ErrorReporter.PushOrClear(ErrorCodes.ErrorCode.ReadFailed);
 				return 3L;
 			}
-            eo1Hro66Hr3ya63AMX.ErrorReporter.PushOrClear(eDrot9w3XTtWBPHCLa.ErrorCode.Success);
+            ErrorReporting.ErrorReporter.PushOrClear(ErrorCodes.ErrorCode.Success);
 			return 0L;
 		}
 
@@ -148,7 +148,7 @@ namespace ProcessMemory
 			return device.GetReportBuffer();
 		}
 
-		public long Protect(long handle, ek8FKlfF3nNwk4PNwO.DeviceState state)
+		public long Protect(long handle, DeviceStates.DeviceState state)
 		{
 			App.Hid.Device.OverlappedHidDevice device = this.FindDevice(handle);
 			if (device == null)
@@ -159,17 +159,17 @@ namespace ProcessMemory
 			return 0L;
 		}
 
-		public long Unprotect(long handle, ek8FKlfF3nNwk4PNwO.DeviceState state)
+		public long Unprotect(long handle, DeviceStates.DeviceState state)
 		{
 			App.Hid.Device.OverlappedHidDevice device = this.FindDevice(handle);
 			if (device == null)
 			{
-                eo1Hro66Hr3ya63AMX.ErrorReporter.PushOrClear(eDrot9w3XTtWBPHCLa.ErrorCode.DeviceNotFound);
+                ErrorReporting.ErrorReporter.PushOrClear(ErrorCodes.ErrorCode.DeviceNotFound);
 				return 1L;
 			}
-			if (state > (ek8FKlfF3nNwk4PNwO.DeviceState)device.GetState())
+			if (state > (DeviceStates.DeviceState)device.GetState())
 			{
-                eo1Hro66Hr3ya63AMX.ErrorReporter.PushOrClear(eDrot9w3XTtWBPHCLa.ErrorCode.AccessDenied);
+                ErrorReporting.ErrorReporter.PushOrClear(ErrorCodes.ErrorCode.AccessDenied);
 				return 2L;
 			}
 			return 0L;
@@ -201,7 +201,7 @@ namespace ProcessMemory
 		{
 			if (handle == 0L)
 			{
-                eo1Hro66Hr3ya63AMX.ErrorReporter.PushOrClear(eDrot9w3XTtWBPHCLa.ErrorCode.InvalidHandle);
+                ErrorReporting.ErrorReporter.PushOrClear(ErrorCodes.ErrorCode.InvalidHandle);
 				return null;
 			}
 			foreach (App.Hid.Device.OverlappedHidDevice current in this.devices)
@@ -211,7 +211,7 @@ namespace ProcessMemory
 					return current;
 				}
 			}
-            eo1Hro66Hr3ya63AMX.ErrorReporter.PushOrClear(eDrot9w3XTtWBPHCLa.ErrorCode.DeviceNotFound);
+            ErrorReporting.ErrorReporter.PushOrClear(ErrorCodes.ErrorCode.DeviceNotFound);
 			return null;
 		}
 	}

@@ -1,7 +1,7 @@
 using System;
 using Fieldbus.Hid.Constants;
-using evOFbYOgwbcXKfjRFgH;
-using ek8FKlfF3nNwk4PNwO;
+using CardCommands;
+using DeviceStates;
 namespace SmartCardClient
 {
 	/// <summary>
@@ -50,11 +50,11 @@ namespace SmartCardClient
 			{
 				return 2L;
 			}
-			if (0L != eQNRGddBL59aLcj7iB.DesCipher.Decrypt(response, this.key, this.iv))
+			if (0L != Encryption.DesCipher.Decrypt(response, this.key, this.iv))
 			{
 				return 3L;
 			}
-			if (0L != builder.Validate(new eDNmGQl6VFZMRtD3bP.CardSession(response)))
+			if (0L != builder.Validate(new CardSessions.CardSession(response)))
 			{
 				return 4L;
 			}

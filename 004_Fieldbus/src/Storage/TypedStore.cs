@@ -9,8 +9,8 @@ using Fieldbus.UInt64Variables;
 using Fieldbus.StringVariables;
 using Fieldbus.Numerics;
 using Fieldbus.ByteUtils;
-using eDrot9w3XTtWBPHCLa;
-using eo1Hro66Hr3ya63AMX;
+using ErrorCodes;
+using ErrorReporting;
 
 namespace Storage
 {

@@ -1,5 +1,5 @@
 using System;
-using evOFbYOgwbcXKfjRFgH;
+using CardCommands;
 namespace SmartX3.Net
 {
 	/// <summary>

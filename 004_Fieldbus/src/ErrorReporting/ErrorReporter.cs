@@ -1,5 +1,5 @@
-using eDrot9w3XTtWBPHCLa;
-namespace eo1Hro66Hr3ya63AMX
+using ErrorCodes;
+namespace ErrorReporting
 {
 	/// <summary>
 	/// Keeps the error of the last step; a success code clears it.

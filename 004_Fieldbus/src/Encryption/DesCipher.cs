@@ -1,6 +1,6 @@
 using System;
 using System.Security.Cryptography;
-namespace eQNRGddBL59aLcj7iB
+namespace Encryption
 {
 	/// <summary>
 	/// DES in CBC mode, done by the framework, in place over the whole 8-byte blocks of the buffer;

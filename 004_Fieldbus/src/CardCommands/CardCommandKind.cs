@@ -1,4 +1,4 @@
-namespace evOFbYOgwbcXKfjRFgH
+namespace CardCommands
 {
 	internal enum CardCommandKind : uint
 	{

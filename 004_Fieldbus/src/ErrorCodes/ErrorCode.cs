@@ -1,4 +1,4 @@
-namespace eDrot9w3XTtWBPHCLa
+namespace ErrorCodes
 {
 	internal enum ErrorCode
 	{

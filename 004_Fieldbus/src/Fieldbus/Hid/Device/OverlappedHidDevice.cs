@@ -3,10 +3,10 @@ using System.Threading;
 using System.Runtime.InteropServices;
 using Fieldbus.Hid.Interop;
 using Devices;
-using eDrot9w3XTtWBPHCLa;
-using ek8FKlfF3nNwk4PNwO;
-using eo1Hro66Hr3ya63AMX;
-using exHfTqnSuMs7ZEr3r2;
+using ErrorCodes;
+using DeviceStates;
+using ErrorReporting;
+using ValueBuffers;
 using SecureStorage;
 
 namespace Fieldbus.Hid.Device

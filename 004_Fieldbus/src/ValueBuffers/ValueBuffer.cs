@@ -1,4 +1,4 @@
-namespace exHfTqnSuMs7ZEr3r2
+namespace ValueBuffers
 {
 	/// <summary>
 	/// Four int values, kept for a device by SetChannels and GetChannels.

@@ -1,4 +1,4 @@
-namespace ek8FKlfF3nNwk4PNwO
+namespace DeviceStates
 {
 	/// <summary>
 	/// Ordered: Unprotect refuses a state above the one the device has reached.

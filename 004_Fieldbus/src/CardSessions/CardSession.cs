@@ -1,5 +1,5 @@
 using System;
-namespace eDNmGQl6VFZMRtD3bP
+namespace CardSessions
 {
 	/// <summary>
 	/// Command id and nonce of a decrypted answer, read where PacketBuilder.Build puts them in a
