@@ -143,9 +143,9 @@ namespace AxMICRODRAWOCXLib
         /// </summary>
         internal void RaiseOnMouseDownEvent(object sender, _DMicroDrawOcxEvents_MouseDownEvent e)
         {
-            if ((this.a != null))
+            if ((this.mouseDownEvent != null))
             {
-                this.a(sender, e);
+                this.mouseDownEvent(sender, e);
             }
         }
 
@@ -154,41 +154,41 @@ namespace AxMICRODRAWOCXLib
         /// </summary>
         internal void RaiseOnMouseMoveEvent(object sender, _DMicroDrawOcxEvents_MouseMoveEvent e)
         {
-            if ((this.b != null))
+            if ((this.mouseMoveEvent != null))
             {
-                this.b(sender, e);
+                this.mouseMoveEvent(sender, e);
             }
         }
 
         internal void RaiseOnMouseUpEvent(object sender, _DMicroDrawOcxEvents_MouseUpEvent e)
         {
-            if ((this.c != null))
+            if ((this.mouseUpEvent != null))
             {
-                this.c(sender, e);
+                this.mouseUpEvent(sender, e);
             }
         }
 
         internal void RaiseOnKeyDownEvent(object sender, _DMicroDrawOcxEvents_KeyDownEvent e)
         {
-            if ((this.d != null))
+            if ((this.keyDownEvent != null))
             {
-                this.d(sender, e);
+                this.keyDownEvent(sender, e);
             }
         }
 
         internal void RaiseOnKeyPressEvent(object sender, _DMicroDrawOcxEvents_KeyPressEvent e)
         {
-            if ((this.f != null))
+            if ((this.keyPressEvent != null))
             {
-                this.f(sender, e);
+                this.keyPressEvent(sender, e);
             }
         }
 
         internal void RaiseOnKeyUpEvent(object sender, _DMicroDrawOcxEvents_KeyUpEvent e)
         {
-            if ((this.g != null))
+            if ((this.keyUpEvent != null))
             {
-                this.g(sender, e);
+                this.keyUpEvent(sender, e);
             }
         }
 
@@ -198,89 +198,89 @@ namespace AxMICRODRAWOCXLib
         /// </summary>
         internal void RaiseOnDblClick(object sender, System.EventArgs e)
         {
-            if ((this.h != null))
+            if ((this.dblClick != null))
             {
-                this.h(sender, e);
+                this.dblClick(sender, e);
             }
         }
 
         internal void RaiseOnDoEventOK(object sender, _DMicroDrawOcxEvents_DoEventOKEvent e)
         {
-            if ((this.i != null))
+            if ((this.doEventOK != null))
             {
-                this.i(sender, e);
+                this.doEventOK(sender, e);
             }
         }
 
         internal void RaiseOnOpEvent(object sender, _DMicroDrawOcxEvents_OpEventEvent e)
         {
-            if ((this.j != null))
+            if ((this.opEvent != null))
             {
-                this.j(sender, e);
+                this.opEvent(sender, e);
             }
         }
 
         internal void RaiseOnAcceleratorKeyEvent(object sender, _DMicroDrawOcxEvents_AcceleratorKeyEvent e)
         {
-            if ((this.k != null))
+            if ((this.acceleratorKeyEvent != null))
             {
-                this.k(sender, e);
+                this.acceleratorKeyEvent(sender, e);
             }
         }
 
         internal void RaiseOnDragEnterEx(object sender, _DMicroDrawOcxEvents_DragEnterExEvent e)
         {
-            if ((this.l != null))
+            if ((this.dragEnterEx != null))
             {
-                this.l(sender, e);
+                this.dragEnterEx(sender, e);
             }
         }
 
         internal void RaiseOnDragOverEx(object sender, _DMicroDrawOcxEvents_DragOverExEvent e)
         {
-            if ((this.m != null))
+            if ((this.dragOverEx != null))
             {
-                this.m(sender, e);
+                this.dragOverEx(sender, e);
             }
         }
 
         internal void RaiseOnDragLeaveEx(object sender, _DMicroDrawOcxEvents_DragLeaveExEvent e)
         {
-            if ((this.n != null))
+            if ((this.dragLeaveEx != null))
             {
-                this.n(sender, e);
+                this.dragLeaveEx(sender, e);
             }
         }
 
         internal void RaiseOnDragDropEx(object sender, _DMicroDrawOcxEvents_DragDropExEvent e)
         {
-            if ((this.o != null))
+            if ((this.dragDropEx != null))
             {
-                this.o(sender, e);
+                this.dragDropEx(sender, e);
             }
         }
 
         internal void RaiseOnBeforeSave(object sender, _DMicroDrawOcxEvents_BeforeSaveEvent e)
         {
-            if ((this.p != null))
+            if ((this.beforeSave != null))
             {
-                this.p(sender, e);
+                this.beforeSave(sender, e);
             }
         }
 
         internal void RaiseOnAfterSave(object sender, _DMicroDrawOcxEvents_AfterSaveEvent e)
         {
-            if ((this.q != null))
+            if ((this.afterSave != null))
             {
-                this.q(sender, e);
+                this.afterSave(sender, e);
             }
         }
 
         internal void RaiseOnGetNcData(object sender, _DMicroDrawOcxEvents_GetNcDataEvent e)
         {
-            if ((this.r != null))
+            if ((this.getNcData != null))
             {
-                this.r(sender, e);
+                this.getNcData(sender, e);
             }
         }
 
@@ -290,57 +290,57 @@ namespace AxMICRODRAWOCXLib
         /// </summary>
         internal void RaiseOnDeleteQuaer(object sender, _DMicroDrawOcxEvents_DeleteQuaerEvent e)
         {
-            if ((this.s != null))
+            if ((this.deleteQuaer != null))
             {
-                this.s(sender, e);
+                this.deleteQuaer(sender, e);
             }
         }
 
         internal void RaiseOnMenuEvent(object sender, _DMicroDrawOcxEvents_MenuEventEvent e)
         {
-            if ((this.t != null))
+            if ((this.menuEvent != null))
             {
-                this.t(sender, e);
+                this.menuEvent(sender, e);
             }
         }
 
         internal void RaiseOnOnPaint(object sender, _DMicroDrawOcxEvents_OnPaintEvent e)
         {
-            if ((this.u != null))
+            if ((this.onPaint != null))
             {
-                this.u(sender, e);
+                this.onPaint(sender, e);
             }
         }
 
         internal void RaiseOnAfterMouseUp(object sender, _DMicroDrawOcxEvents_AfterMouseUpEvent e)
         {
-            if ((this.v != null))
+            if ((this.afterMouseUp != null))
             {
-                this.v(sender, e);
+                this.afterMouseUp(sender, e);
             }
         }
 
         internal void RaiseOnAfterDraw(object sender, _DMicroDrawOcxEvents_AfterDrawEvent e)
         {
-            if ((this.w != null))
+            if ((this.afterDraw != null))
             {
-                this.w(sender, e);
+                this.afterDraw(sender, e);
             }
         }
 
         internal void RaiseOnPostPrint(object sender, _DMicroDrawOcxEvents_PostPrintEvent e)
         {
-            if ((this.z != null))
+            if ((this.postPrint != null))
             {
-                this.z(sender, e);
+                this.postPrint(sender, e);
             }
         }
 
         internal void RaiseOnPostPrintEmpty(object sender, _DMicroDrawOcxEvents_PostPrintEmptyEvent e)
         {
-            if ((this.aa != null))
+            if ((this.postPrintEmpty != null))
             {
-                this.aa(sender, e);
+                this.postPrintEmpty(sender, e);
             }
         }
 
@@ -349,9 +349,9 @@ namespace AxMICRODRAWOCXLib
         /// </summary>
         internal void RaiseOnMouseWheelEX(object sender, _DMicroDrawOcxEvents_MouseWheelEXEvent e)
         {
-            if ((this.ab != null))
+            if ((this.mouseWheelEX != null))
             {
-                this.ab(sender, e);
+                this.mouseWheelEX(sender, e);
             }
         }
     }

@@ -10,55 +10,55 @@ namespace AxMICRODRAWOCXLib
 
         private System.Windows.Forms.AxHost.ConnectionPointCookie cookie;
 
-        private _DMicroDrawOcxEvents_MouseDownEventHandler a;
+        private _DMicroDrawOcxEvents_MouseDownEventHandler mouseDownEvent;
 
-        private _DMicroDrawOcxEvents_MouseMoveEventHandler b;
+        private _DMicroDrawOcxEvents_MouseMoveEventHandler mouseMoveEvent;
 
-        private _DMicroDrawOcxEvents_MouseUpEventHandler c;
+        private _DMicroDrawOcxEvents_MouseUpEventHandler mouseUpEvent;
 
-        private _DMicroDrawOcxEvents_KeyDownEventHandler d;
+        private _DMicroDrawOcxEvents_KeyDownEventHandler keyDownEvent;
 
-        private _DMicroDrawOcxEvents_KeyPressEventHandler f;
+        private _DMicroDrawOcxEvents_KeyPressEventHandler keyPressEvent;
 
-        private _DMicroDrawOcxEvents_KeyUpEventHandler g;
+        private _DMicroDrawOcxEvents_KeyUpEventHandler keyUpEvent;
 
-        private System.EventHandler h;
+        private System.EventHandler dblClick;
 
-        private _DMicroDrawOcxEvents_DoEventOKEventHandler i;
+        private _DMicroDrawOcxEvents_DoEventOKEventHandler doEventOK;
 
-        private _DMicroDrawOcxEvents_OpEventEventHandler j;
+        private _DMicroDrawOcxEvents_OpEventEventHandler opEvent;
 
-        private _DMicroDrawOcxEvents_AcceleratorKeyEventHandler k;
+        private _DMicroDrawOcxEvents_AcceleratorKeyEventHandler acceleratorKeyEvent;
 
-        private _DMicroDrawOcxEvents_DragEnterExEventHandler l;
+        private _DMicroDrawOcxEvents_DragEnterExEventHandler dragEnterEx;
 
-        private _DMicroDrawOcxEvents_DragOverExEventHandler m;
+        private _DMicroDrawOcxEvents_DragOverExEventHandler dragOverEx;
 
-        private _DMicroDrawOcxEvents_DragLeaveExEventHandler n;
+        private _DMicroDrawOcxEvents_DragLeaveExEventHandler dragLeaveEx;
 
-        private _DMicroDrawOcxEvents_DragDropExEventHandler o;
+        private _DMicroDrawOcxEvents_DragDropExEventHandler dragDropEx;
 
-        private _DMicroDrawOcxEvents_BeforeSaveEventHandler p;
+        private _DMicroDrawOcxEvents_BeforeSaveEventHandler beforeSave;
 
-        private _DMicroDrawOcxEvents_AfterSaveEventHandler q;
+        private _DMicroDrawOcxEvents_AfterSaveEventHandler afterSave;
 
-        private _DMicroDrawOcxEvents_GetNcDataEventHandler r;
+        private _DMicroDrawOcxEvents_GetNcDataEventHandler getNcData;
 
-        private _DMicroDrawOcxEvents_DeleteQuaerEventHandler s;
+        private _DMicroDrawOcxEvents_DeleteQuaerEventHandler deleteQuaer;
 
-        private _DMicroDrawOcxEvents_MenuEventEventHandler t;
+        private _DMicroDrawOcxEvents_MenuEventEventHandler menuEvent;
 
-        private _DMicroDrawOcxEvents_OnPaintEventHandler u;
+        private _DMicroDrawOcxEvents_OnPaintEventHandler onPaint;
 
-        private _DMicroDrawOcxEvents_AfterMouseUpEventHandler v;
+        private _DMicroDrawOcxEvents_AfterMouseUpEventHandler afterMouseUp;
 
-        private _DMicroDrawOcxEvents_AfterDrawEventHandler w;
+        private _DMicroDrawOcxEvents_AfterDrawEventHandler afterDraw;
 
-        private _DMicroDrawOcxEvents_PostPrintEventHandler z;
+        private _DMicroDrawOcxEvents_PostPrintEventHandler postPrint;
 
-        private _DMicroDrawOcxEvents_PostPrintEmptyEventHandler aa;
+        private _DMicroDrawOcxEvents_PostPrintEmptyEventHandler postPrintEmpty;
 
-        private _DMicroDrawOcxEvents_MouseWheelEXEventHandler ab;
+        private _DMicroDrawOcxEvents_MouseWheelEXEventHandler mouseWheelEX;
 
         /// <summary>
         /// The control's CLSID is not in this project; the GUID is the project's own and only
@@ -73,11 +73,11 @@ namespace AxMICRODRAWOCXLib
         {
             add
             {
-                this.a += value;
+                this.mouseDownEvent += value;
             }
             remove
             {
-                this.a -= value;
+                this.mouseDownEvent -= value;
             }
         }
 
@@ -85,11 +85,11 @@ namespace AxMICRODRAWOCXLib
         {
             add
             {
-                this.b += value;
+                this.mouseMoveEvent += value;
             }
             remove
             {
-                this.b -= value;
+                this.mouseMoveEvent -= value;
             }
         }
 
@@ -97,11 +97,11 @@ namespace AxMICRODRAWOCXLib
         {
             add
             {
-                this.c += value;
+                this.mouseUpEvent += value;
             }
             remove
             {
-                this.c -= value;
+                this.mouseUpEvent -= value;
             }
         }
 
@@ -109,11 +109,11 @@ namespace AxMICRODRAWOCXLib
         {
             add
             {
-                this.d += value;
+                this.keyDownEvent += value;
             }
             remove
             {
-                this.d -= value;
+                this.keyDownEvent -= value;
             }
         }
 
@@ -121,11 +121,11 @@ namespace AxMICRODRAWOCXLib
         {
             add
             {
-                this.f += value;
+                this.keyPressEvent += value;
             }
             remove
             {
-                this.f -= value;
+                this.keyPressEvent -= value;
             }
         }
 
@@ -133,11 +133,11 @@ namespace AxMICRODRAWOCXLib
         {
             add
             {
-                this.g += value;
+                this.keyUpEvent += value;
             }
             remove
             {
-                this.g -= value;
+                this.keyUpEvent -= value;
             }
         }
 
@@ -145,11 +145,11 @@ namespace AxMICRODRAWOCXLib
         {
             add
             {
-                this.h += value;
+                this.dblClick += value;
             }
             remove
             {
-                this.h -= value;
+                this.dblClick -= value;
             }
         }
 
@@ -157,11 +157,11 @@ namespace AxMICRODRAWOCXLib
         {
             add
             {
-                this.i += value;
+                this.doEventOK += value;
             }
             remove
             {
-                this.i -= value;
+                this.doEventOK -= value;
             }
         }
 
@@ -169,11 +169,11 @@ namespace AxMICRODRAWOCXLib
         {
             add
             {
-                this.j += value;
+                this.opEvent += value;
             }
             remove
             {
-                this.j -= value;
+                this.opEvent -= value;
             }
         }
 
@@ -181,11 +181,11 @@ namespace AxMICRODRAWOCXLib
         {
             add
             {
-                this.k += value;
+                this.acceleratorKeyEvent += value;
             }
             remove
             {
-                this.k -= value;
+                this.acceleratorKeyEvent -= value;
             }
         }
 
@@ -193,11 +193,11 @@ namespace AxMICRODRAWOCXLib
         {
             add
             {
-                this.l += value;
+                this.dragEnterEx += value;
             }
             remove
             {
-                this.l -= value;
+                this.dragEnterEx -= value;
             }
         }
 
@@ -205,11 +205,11 @@ namespace AxMICRODRAWOCXLib
         {
             add
             {
-                this.m += value;
+                this.dragOverEx += value;
             }
             remove
             {
-                this.m -= value;
+                this.dragOverEx -= value;
             }
         }
 
@@ -217,11 +217,11 @@ namespace AxMICRODRAWOCXLib
         {
             add
             {
-                this.n += value;
+                this.dragLeaveEx += value;
             }
             remove
             {
-                this.n -= value;
+                this.dragLeaveEx -= value;
             }
         }
 
@@ -229,11 +229,11 @@ namespace AxMICRODRAWOCXLib
         {
             add
             {
-                this.o += value;
+                this.dragDropEx += value;
             }
             remove
             {
-                this.o -= value;
+                this.dragDropEx -= value;
             }
         }
 
@@ -241,11 +241,11 @@ namespace AxMICRODRAWOCXLib
         {
             add
             {
-                this.p += value;
+                this.beforeSave += value;
             }
             remove
             {
-                this.p -= value;
+                this.beforeSave -= value;
             }
         }
 
@@ -253,11 +253,11 @@ namespace AxMICRODRAWOCXLib
         {
             add
             {
-                this.q += value;
+                this.afterSave += value;
             }
             remove
             {
-                this.q -= value;
+                this.afterSave -= value;
             }
         }
 
@@ -265,11 +265,11 @@ namespace AxMICRODRAWOCXLib
         {
             add
             {
-                this.r += value;
+                this.getNcData += value;
             }
             remove
             {
-                this.r -= value;
+                this.getNcData -= value;
             }
         }
 
@@ -277,11 +277,11 @@ namespace AxMICRODRAWOCXLib
         {
             add
             {
-                this.s += value;
+                this.deleteQuaer += value;
             }
             remove
             {
-                this.s -= value;
+                this.deleteQuaer -= value;
             }
         }
 
@@ -289,11 +289,11 @@ namespace AxMICRODRAWOCXLib
         {
             add
             {
-                this.t += value;
+                this.menuEvent += value;
             }
             remove
             {
-                this.t -= value;
+                this.menuEvent -= value;
             }
         }
 
@@ -301,11 +301,11 @@ namespace AxMICRODRAWOCXLib
         {
             add
             {
-                this.u += value;
+                this.onPaint += value;
             }
             remove
             {
-                this.u -= value;
+                this.onPaint -= value;
             }
         }
 
@@ -313,11 +313,11 @@ namespace AxMICRODRAWOCXLib
         {
             add
             {
-                this.v += value;
+                this.afterMouseUp += value;
             }
             remove
             {
-                this.v -= value;
+                this.afterMouseUp -= value;
             }
         }
 
@@ -325,11 +325,11 @@ namespace AxMICRODRAWOCXLib
         {
             add
             {
-                this.w += value;
+                this.afterDraw += value;
             }
             remove
             {
-                this.w -= value;
+                this.afterDraw -= value;
             }
         }
 
@@ -337,11 +337,11 @@ namespace AxMICRODRAWOCXLib
         {
             add
             {
-                this.z += value;
+                this.postPrint += value;
             }
             remove
             {
-                this.z -= value;
+                this.postPrint -= value;
             }
         }
 
@@ -349,11 +349,11 @@ namespace AxMICRODRAWOCXLib
         {
             add
             {
-                this.aa += value;
+                this.postPrintEmpty += value;
             }
             remove
             {
-                this.aa -= value;
+                this.postPrintEmpty -= value;
             }
         }
 
@@ -361,11 +361,11 @@ namespace AxMICRODRAWOCXLib
         {
             add
             {
-                this.ab += value;
+                this.mouseWheelEX += value;
             }
             remove
             {
-                this.ab -= value;
+                this.mouseWheelEX -= value;
             }
         }
 
