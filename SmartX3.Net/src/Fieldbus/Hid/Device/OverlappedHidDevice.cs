@@ -169,16 +169,15 @@ namespace Fieldbus.Hid.Device
 			int waitResult = 0;
 			Int64 result = 0 ;
 
-			// GetOutputReportLength returns the input report length, so this buffer holds one
-			// whole input report, including its report ID byte.
-			buff = Marshal.AllocHGlobal(( int ) this.GetOutputReportLength() );
+			// This buffer holds one whole input report, including its report ID byte.
+			buff = Marshal.AllocHGlobal(( int ) this.GetInputReportLength() );
 
 			//copy the overlapped structure to unmanaged memory
 			ptrOvl = Marshal.AllocHGlobal( Marshal.SizeOf( this.overlapped  ));
 			Marshal.StructureToPtr(this.overlapped, ptrOvl, false);
 
 			// Request an input report from the device.  Instead of sending overlap as an out param, uses unmanaged memory
-			Boolean success = DeviceIo.ReadFile(this.deviceHandle, buff, ( int )this.GetOutputReportLength(), ref BytesRead, ptrOvl);	
+			Boolean success = DeviceIo.ReadFile(this.deviceHandle, buff, ( int )this.GetInputReportLength(), ref BytesRead, ptrOvl);	
 
 			if (!success)
 			{
@@ -216,7 +215,7 @@ namespace Fieldbus.Hid.Device
 				byte[] report = new byte[BytesRead+1];
 
 				Marshal.Copy(buff, report, 0, BytesRead);					
-				Array.Copy( report, 1, buffer, 0, ( int )this.GetOutputReportLength()-1 );   //copy everything after the first byte, which is the Report ID	
+				Array.Copy( report, 1, buffer, 0, ( int )this.GetInputReportLength()-1 );   //copy everything after the first byte, which is the Report ID	
 			}
 			
 			//free the unmanaged memory
@@ -305,7 +304,7 @@ namespace Fieldbus.Hid.Device
 			return this.outputReportLength;
 		}
 
-		public uint GetOutputReportLength ()
+		public uint GetInputReportLength ()
 		{
 			return this.inputReportLength;
 		}		

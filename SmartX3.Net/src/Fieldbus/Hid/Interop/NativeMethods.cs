@@ -93,8 +93,8 @@ namespace Fieldbus.Hid.Interop
 		/// removed.
 		/// </summary>
 		public const int WmDeviceChange = 0x219;      // HID device change
-		public const int FileFlagOverlapped = unchecked((int)0x8000);  // Change event type 
-		public const int FileFlagOverlappedExtended = 0x8004; // Change event type
+		public const int DeviceArrival = unchecked((int)0x8000);  // Change event type 
+		public const int DeviceRemoveComplete = 0x8004; // Change event type
 		public const int DigcfPresent = 2;          // DIGCF_PRESENT
 		public const int DigcfDeviceInterface = 0x10;          // DIGCF_DEVICEINTERFACE
 		public const int OpenExisting = 5;          // Device interface type
