@@ -218,14 +218,14 @@ Public Class GcodeList
         Dim ObJList As New ArrayList
         Dim i As Integer
         If Not DrawBox Is Nothing Then
-            Dim doc_loop_count As Integer = DrawBox.GetListCount(-1)
+            Dim doc_loop_count As Integer = DrawBox.GetListCount(MICRODRAWOCXLib.ENTITY_OPTION.ENTLIST_ALL)
             If doc_loop_count > 0 Then
                 Dim Obj_id As Long
                 ' Collects the IDs of every object now on DrawBox, so only objects still present
                 ' are deleted.
                 For i = 0 To doc_loop_count - 1
                     If i = 0 Then
-                        Obj_id = DrawBox.GetFirstObject(-1)
+                        Obj_id = DrawBox.GetFirstObject(MICRODRAWOCXLib.ENTITY_OPTION.ENTLIST_ALL)
                         ObJList.Add(Obj_id)
                     Else
                         Obj_id = DrawBox.GetNextObject(Obj_id)
@@ -394,17 +394,17 @@ Public Class GcodeList
         Dim No As Long
         Dim Obj_id As Long
         FindBlockByName = False
-        L = DrawBox.GetListCount(-5)  ' Get origin Object's layers count
+        L = DrawBox.GetListCount(MICRODRAWOCXLib.ENTITY_OPTION.ENTLIST_BLOCK)  ' Get origin Object's layers count
         If L > 0 Then
-            Obj_id = DrawBox.GetFirstObject(-5)
-            OnamePre = DrawBox.GetString(Obj_id, -309)
+            Obj_id = DrawBox.GetFirstObject(MICRODRAWOCXLib.ENTITY_OPTION.ENTLIST_BLOCK)
+            OnamePre = DrawBox.GetString(Obj_id, MICRODRAWOCXLib.STRING_OPTION.STRING_BLOCK_NAME)
 
             If OnamePre = BlockName Then
                 FindBlockByName = True
             Else
                 For No = 0 To L - 1
                     Obj_id = DrawBox.GetNextObject(Obj_id)
-                    OnamePre = DrawBox.GetString(Obj_id, -309)
+                    OnamePre = DrawBox.GetString(Obj_id, MICRODRAWOCXLib.STRING_OPTION.STRING_BLOCK_NAME)
                     If OnamePre = BlockName Then
                         FindBlockByName = True
                         Exit For

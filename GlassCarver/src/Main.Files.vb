@@ -456,14 +456,14 @@ Partial Public Class Main
         ' GetFirstObject/GetNextObject walk. If GetListCount throws, cou stays 0 and nothing is
         ' scanned.
         Try
-            cou = DrawBox.GetListCount(-1)
+            cou = DrawBox.GetListCount(MICRODRAWOCXLib.ENTITY_OPTION.ENTLIST_ALL)
         Catch ex As Exception
 
         Finally
             If cou > 0 Then
                 For i = 0 To cou - 1
                     If i = 0 Then
-                        svid = DrawBox.GetFirstObject(-1)
+                        svid = DrawBox.GetFirstObject(MICRODRAWOCXLib.ENTITY_OPTION.ENTLIST_ALL)
                     Else
                         svid = DrawBox.GetNextObject(svid)
                     End If
@@ -475,7 +475,7 @@ Partial Public Class Main
                 For Each svid In alist
                     If svid > 0 Then
                         If DrawBox.GetObjectType(svid) = 22 Then
-                            If DrawBox.GetString(svid, -309) = Bname Then
+                            If DrawBox.GetString(svid, MICRODRAWOCXLib.STRING_OPTION.STRING_BLOCK_NAME) = Bname Then
                                 bl = True
                                 DrawBox.DeleteObject(svid)
                             End If
@@ -535,14 +535,14 @@ Partial Public Class Main
                 ' afterwards.
                 Try
                     For Each Ball1 In _Balls
-                        DrawBox.SetString(Ball1.ID, CType(-310, MICRODRAWOCXLib.STRING_OPTION), "CARVER")
-                        DrawBox.SetLong(Ball1.ID, CType(-226, MICRODRAWOCXLib.LONG_OPTION), System.Drawing.Color.Green.ToArgb())
+                        DrawBox.SetString(Ball1.ID, MICRODRAWOCXLib.STRING_OPTION.STRING_LAYER, "CARVER")
+                        DrawBox.SetLong(Ball1.ID, MICRODRAWOCXLib.LONG_OPTION.LONG_COLOR_BY_LAYER, System.Drawing.Color.Green.ToArgb())
                         Ball1.DrawMillingToBox(DrawBox)
                     Next
 
                     For Each polyline1 In _MyPolylines
-                        DrawBox.SetString(polyline1.ID, CType(-310, MICRODRAWOCXLib.STRING_OPTION), "CARVER")
-                        DrawBox.SetLong(polyline1.ID, CType(-226, MICRODRAWOCXLib.LONG_OPTION), System.Drawing.Color.Green.ToArgb())
+                        DrawBox.SetString(polyline1.ID, MICRODRAWOCXLib.STRING_OPTION.STRING_LAYER, "CARVER")
+                        DrawBox.SetLong(polyline1.ID, MICRODRAWOCXLib.LONG_OPTION.LONG_COLOR_BY_LAYER, System.Drawing.Color.Green.ToArgb())
                         polyline1.DrawMillingToBox(DrawBox)
                     Next
                 Catch ex As Exception

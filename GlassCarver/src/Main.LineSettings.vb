@@ -77,8 +77,8 @@ Partial Public Class Main
                     ' Objects no longer in the drawing are skipped but still count toward
                     ' progress.
                     If FindObjectByID(MyP.ID) Then
-                        Call DrawBox.SetString(MyP.ID, CType(-310, MICRODRAWOCXLib.STRING_OPTION), "CARVER")
-                        Call DrawBox.SetLong(MyP.ID, CType(-226, MICRODRAWOCXLib.LONG_OPTION), System.Drawing.Color.Green.ToArgb)
+                        Call DrawBox.SetString(MyP.ID, MICRODRAWOCXLib.STRING_OPTION.STRING_LAYER, "CARVER")
+                        Call DrawBox.SetLong(MyP.ID, MICRODRAWOCXLib.LONG_OPTION.LONG_COLOR_BY_LAYER, System.Drawing.Color.Green.ToArgb)
 
                         ' The point position is re-read from the drawing so the preview follows
                         ' any move made since it was stored.
@@ -93,12 +93,12 @@ Partial Public Class Main
                 Dim PL As xPolyline
                 For Each PL In _MyPolylines
                     If FindObjectByID(PL.ID) Then
-                        Call DrawBox.SetString(PL.ID, CType(-310, MICRODRAWOCXLib.STRING_OPTION), "CARVER")
-                        Call DrawBox.SetLong(PL.ID, CType(-226, MICRODRAWOCXLib.LONG_OPTION), System.Drawing.Color.Green.ToArgb)
+                        Call DrawBox.SetString(PL.ID, MICRODRAWOCXLib.STRING_OPTION.STRING_LAYER, "CARVER")
+                        Call DrawBox.SetLong(PL.ID, MICRODRAWOCXLib.LONG_OPTION.LONG_COLOR_BY_LAYER, System.Drawing.Color.Green.ToArgb)
 
                         ' This count is the vertex loop bound. With zero, the path keeps its
                         ' previous Points, Bulges and Closed values.
-                        PLen = DrawBox.GetLong(PL.ID, CType(-204, MICRODRAWOCXLib.LONG_OPTION))
+                        PLen = DrawBox.GetLong(PL.ID, MICRODRAWOCXLib.LONG_OPTION.LONG_PTCOUNT)
                         If PLen > 0 Then
                             ' Fresh lists per polyline, so no two polylines are handed the same
                             ' list.
@@ -154,7 +154,7 @@ Partial Public Class Main
         FindObjectByID = False
         Try
 
-            Length = DrawBox.GetListCount(-1)
+            Length = DrawBox.GetListCount(MICRODRAWOCXLib.ENTITY_OPTION.ENTLIST_ALL)
 
         Catch ex As Exception
 
@@ -162,7 +162,7 @@ Partial Public Class Main
             If Length > 0 Then
                 For i = 0 To Length - 1
                     If i = 0 Then
-                        OID = DrawBox.GetFirstObject(-1)
+                        OID = DrawBox.GetFirstObject(MICRODRAWOCXLib.ENTITY_OPTION.ENTLIST_ALL)
                     Else
                         OID = DrawBox.GetNextObject(OID)
                     End If
@@ -330,17 +330,17 @@ Partial Public Class Main
         Dim Length As Long
         Dim i As Long
         FindBlockByName = False
-        Length = DrawBox.GetListCount(-5)
+        Length = DrawBox.GetListCount(MICRODRAWOCXLib.ENTITY_OPTION.ENTLIST_BLOCK)
 
         If Length > 0 Then
-            MyButtonID = DrawBox.GetFirstObject(-5)
-            str = DrawBox.GetString(MyButtonID, -309)
+            MyButtonID = DrawBox.GetFirstObject(MICRODRAWOCXLib.ENTITY_OPTION.ENTLIST_BLOCK)
+            str = DrawBox.GetString(MyButtonID, MICRODRAWOCXLib.STRING_OPTION.STRING_BLOCK_NAME)
             If str = BlockName Then
                 FindBlockByName = True
             Else
                 For i = 0 To Length - 1
                     MyButtonID = DrawBox.GetNextObject(MyButtonID)
-                    str = DrawBox.GetString(MyButtonID, -309)
+                    str = DrawBox.GetString(MyButtonID, MICRODRAWOCXLib.STRING_OPTION.STRING_BLOCK_NAME)
                     If str = BlockName Then
                         FindBlockByName = True
                         Exit For
@@ -358,17 +358,17 @@ Partial Public Class Main
         Dim Length As Long
         Dim j As Long
         GetBlockIDByName = 0
-        Length = DrawBox.GetListCount(-5)
+        Length = DrawBox.GetListCount(MICRODRAWOCXLib.ENTITY_OPTION.ENTLIST_BLOCK)
 
         If Length > 0 Then
-            PolylineID = DrawBox.GetFirstObject(-5)
-            str = DrawBox.GetString(PolylineID, -309)
+            PolylineID = DrawBox.GetFirstObject(MICRODRAWOCXLib.ENTITY_OPTION.ENTLIST_BLOCK)
+            str = DrawBox.GetString(PolylineID, MICRODRAWOCXLib.STRING_OPTION.STRING_BLOCK_NAME)
             If str = BlockName Then
                 GetBlockIDByName = PolylineID
             Else
                 For j = 0 To Length - 1
                     PolylineID = DrawBox.GetNextObject(PolylineID)
-                    str = DrawBox.GetString(PolylineID, -309)
+                    str = DrawBox.GetString(PolylineID, MICRODRAWOCXLib.STRING_OPTION.STRING_BLOCK_NAME)
                     If str = BlockName Then
                         GetBlockIDByName = PolylineID
                         Exit For
@@ -633,14 +633,14 @@ Partial Public Class Main
             Next
         Else
             Try
-                Length = DrawBox.GetListCount(-1)
+                Length = DrawBox.GetListCount(MICRODRAWOCXLib.ENTITY_OPTION.ENTLIST_ALL)
             Catch ex As Exception
 
             Finally
                 If Length > 0 Then
                     For i = 0 To Length - 1
                         If i = 0 Then
-                            OID = DrawBox.GetFirstObject(-1)
+                            OID = DrawBox.GetFirstObject(MICRODRAWOCXLib.ENTITY_OPTION.ENTLIST_ALL)
                         Else
                             OID = DrawBox.GetNextObject(OID)
                         End If
@@ -656,7 +656,7 @@ Partial Public Class Main
                 ' Only type 22 objects are considered. Their string option -309 holds the ID, read
                 ' with Val, so "12" gives 12 and text without a leading number gives 0.
                 If DrawBox.GetObjectType(OID) = 22 Then
-                    Strs = DrawBox.GetString(OID, -309)
+                    Strs = DrawBox.GetString(OID, MICRODRAWOCXLib.STRING_OPTION.STRING_BLOCK_NAME)
                     PolyLine = GetPLByID(Val(Strs))
                     ' A path match wins, and the point list is searched only when no path has that
                     ' ID. Objects matching neither are dropped, and two objects holding the same

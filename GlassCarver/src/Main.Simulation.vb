@@ -46,7 +46,7 @@ Partial Public Class Main
                             PtList.Add(ExistsObj)
                         Else
                             ExistsObj = New xPoint(DrawBox.GetPointX(SelectObject, -1), DrawBox.GetPointY(SelectObject, -1))
-                            ExistsObj.Layer = DrawBox.GetString(SelectObject, -310)
+                            ExistsObj.Layer = DrawBox.GetString(SelectObject, STRING_OPTION.STRING_LAYER)
                             ExistsObj.ID = SelectObject
                             myPtList.Add(ExistsObj)
                         End If
@@ -60,7 +60,7 @@ Partial Public Class Main
                             Points = New ArrayList
                             Bulges = New ArrayList
 
-                            Dim PointCount As Integer = DrawBox.GetLong(SelectObject, -204)
+                            Dim PointCount As Integer = DrawBox.GetLong(SelectObject, LONG_OPTION.LONG_PTCOUNT)
 
                             For I As Integer = 0 To PointCount - 1
                                 Points.Add(New xPoint(DrawBox.GetPointX(SelectObject, I), DrawBox.GetPointY(SelectObject, I)))
@@ -91,7 +91,7 @@ Partial Public Class Main
 
                             ' A polyline with no vertices is not returned but is still queued for
                             ' deletion.
-                            Dim PointCount As Integer = DrawBox.GetLong(SelectObject, -204)
+                            Dim PointCount As Integer = DrawBox.GetLong(SelectObject, LONG_OPTION.LONG_PTCOUNT)
 
                             If PointCount > 0 Then
                                 Points = New ArrayList
@@ -116,7 +116,7 @@ Partial Public Class Main
                     Case 22
                         ' This object stores a plate ID as text. Val turns a non-numeric string
                         ' into 0.
-                        Dim Trim As String = DrawBox.GetString(SelectObject, -309)
+                        Dim Trim As String = DrawBox.GetString(SelectObject, STRING_OPTION.STRING_BLOCK_NAME)
                         Dim ExistsObj As xPolyline = GetPLByID(Val(Trim))
 
                         If ExistsObj IsNot Nothing Then
@@ -144,27 +144,27 @@ Partial Public Class Main
                             Next
                         End If
 
-                        Dim FreeHand As New xPolyline(Points, Bulges, 0, False) With {.Layer = DrawBox.GetString(SelectObject, -310), .ID = SelectObject}
+                        Dim FreeHand As New xPolyline(Points, Bulges, 0, False) With {.Layer = DrawBox.GetString(SelectObject, STRING_OPTION.STRING_LAYER), .ID = SelectObject}
                         ReturnCAD.Add(FreeHand)
 
                     Case 6
-                        Dim Circle As New xCircle(DrawBox.GetPointX(SelectObject, -3), DrawBox.GetPointY(SelectObject, -3), DrawBox.GetReal(SelectObject, -103)) With {.Layer = DrawBox.GetString(SelectObject, -310), .ID = SelectObject}
+                        Dim Circle As New xCircle(DrawBox.GetPointX(SelectObject, -3), DrawBox.GetPointY(SelectObject, -3), DrawBox.GetReal(SelectObject, -103)) With {.Layer = DrawBox.GetString(SelectObject, STRING_OPTION.STRING_LAYER), .ID = SelectObject}
                         ReturnCAD.Add(Circle.ToPolyline)
 
                     Case 7
-                        Dim Arc As New xArc(DrawBox.GetPointX(SelectObject, -3), DrawBox.GetPointY(SelectObject, -3), DrawBox.GetReal(SelectObject, -103), DrawBox.GetReal(SelectObject, -120), DrawBox.GetReal(SelectObject, -121)) With {.Layer = DrawBox.GetString(SelectObject, -310), .ID = SelectObject}
+                        Dim Arc As New xArc(DrawBox.GetPointX(SelectObject, -3), DrawBox.GetPointY(SelectObject, -3), DrawBox.GetReal(SelectObject, -103), DrawBox.GetReal(SelectObject, -120), DrawBox.GetReal(SelectObject, -121)) With {.Layer = DrawBox.GetString(SelectObject, STRING_OPTION.STRING_LAYER), .ID = SelectObject}
                         ReturnCAD.Add(Arc.ToPolyline)
 
                     Case 8
-                        Dim Ellipse As New xEllipse(DrawBox.GetPointX(SelectObject, -3), DrawBox.GetPointY(SelectObject, -3), DrawBox.GetReal(SelectObject, -103), DrawBox.GetReal(SelectObject, -104), DrawBox.GetReal(SelectObject, -102)) With {.Layer = DrawBox.GetString(SelectObject, -310), .ID = SelectObject}
+                        Dim Ellipse As New xEllipse(DrawBox.GetPointX(SelectObject, -3), DrawBox.GetPointY(SelectObject, -3), DrawBox.GetReal(SelectObject, -103), DrawBox.GetReal(SelectObject, -104), DrawBox.GetReal(SelectObject, -102)) With {.Layer = DrawBox.GetString(SelectObject, STRING_OPTION.STRING_LAYER), .ID = SelectObject}
                         ReturnCAD.Add(Ellipse.ToPolyline(0.25))
 
                     Case 9
-                        Dim EllipseArc As New xEllipseArc(DrawBox.GetPointX(SelectObject, -3), DrawBox.GetPointY(SelectObject, -3), DrawBox.GetReal(SelectObject, -103), DrawBox.GetReal(SelectObject, -104), DrawBox.GetReal(SelectObject, -102), DrawBox.GetReal(SelectObject, -120), DrawBox.GetReal(SelectObject, -121)) With {.Layer = DrawBox.GetString(SelectObject, -310), .ID = SelectObject}
+                        Dim EllipseArc As New xEllipseArc(DrawBox.GetPointX(SelectObject, -3), DrawBox.GetPointY(SelectObject, -3), DrawBox.GetReal(SelectObject, -103), DrawBox.GetReal(SelectObject, -104), DrawBox.GetReal(SelectObject, -102), DrawBox.GetReal(SelectObject, -120), DrawBox.GetReal(SelectObject, -121)) With {.Layer = DrawBox.GetString(SelectObject, STRING_OPTION.STRING_LAYER), .ID = SelectObject}
                         ReturnCAD.Add(EllipseArc.ToPolyline(0.25))
 
                     Case 10
-                        Dim CtrlPointCount As Integer = DrawBox.GetLong(SelectObject, -209)
+                        Dim CtrlPointCount As Integer = DrawBox.GetLong(SelectObject, LONG_OPTION.LONG_FIT_PTCOUNT)
 
                         If CtrlPointCount > 0 Then
                             Points = New ArrayList
@@ -177,10 +177,10 @@ Partial Public Class Main
 
                         Dim Spline As New xSpline(Points, New xPoint(0, 0), New xPoint(0, 0)) With {.StartVector = New xPoint(DrawBox.GetPointX(SelectObject, -15), DrawBox.GetPointY(SelectObject, -15)), .EndVector = New xPoint(DrawBox.GetPointX(SelectObject, -16), DrawBox.GetPointY(SelectObject, -16))}
 
-                        Spline.k = DrawBox.GetLong(SelectObject, -247)
+                        Spline.k = DrawBox.GetLong(SelectObject, LONG_OPTION.LONG_BSPLINE_DEGREE)
                         Spline.Fittol = DrawBox.GetReal(SelectObject, -135)
                         Spline.LengthNum = DrawBox.GetReal(SelectObject, -100)
-                        Dim EdgePointCount As Integer = DrawBox.GetLong(SelectObject, -249)
+                        Dim EdgePointCount As Integer = DrawBox.GetLong(SelectObject, LONG_OPTION.LONG_POS_EDGE_SIZE)
                         If EdgePointCount > 0 Then
                             Points = New ArrayList
                             For n = 0 To EdgePointCount - 1
@@ -189,7 +189,7 @@ Partial Public Class Main
                         End If
                         Spline.EdgePs = Points
 
-                        Spline.Layer = DrawBox.GetString(SelectObject, -310)
+                        Spline.Layer = DrawBox.GetString(SelectObject, STRING_OPTION.STRING_LAYER)
                         Spline.ID = SelectObject
                         ReturnCAD.Add(Spline.ToPolyline(0.1))
                 End Select

@@ -38,7 +38,7 @@ Partial Public Class Main
         Try
             ' If GetListCount throws, Exit Sub still runs the Finally block. shapeCount is then
             ' still 0, so nothing below runs.
-            shapeCount = Me.DrawBox.GetListCount(-1)
+            shapeCount = Me.DrawBox.GetListCount(ENTITY_OPTION.ENTLIST_ALL)
         Catch ex As Exception
             Exit Sub
         Finally
@@ -48,7 +48,7 @@ Partial Public Class Main
                 ' on the control.
                 For j = 0 To shapeCount - 1
                     If j = 0 Then
-                        objID = Me.DrawBox.GetFirstObject(-1)
+                        objID = Me.DrawBox.GetFirstObject(ENTITY_OPTION.ENTLIST_ALL)
                     Else
                         objID = Me.DrawBox.GetNextObject(objID)
                     End If
@@ -63,7 +63,7 @@ Partial Public Class Main
                             Select Case Me.DrawBox.GetObjectType(objID)
                                 Case 0
                                     tmpShape = New xPoint(Me.DrawBox.GetPointX(objID, -1), Me.DrawBox.GetPointY(objID, -1))
-                                    tmpShape.Layer = Me.DrawBox.GetString(objID, -310)
+                                    tmpShape.Layer = Me.DrawBox.GetString(objID, STRING_OPTION.STRING_LAYER)
                                     tmpShape.ID = objID
                                     ListShapes.Add(tmpShape)
                                 Case 1
@@ -72,7 +72,7 @@ Partial Public Class Main
                                     ePt(0) = Me.DrawBox.GetPointX(objID, -2)
                                     ePt(1) = Me.DrawBox.GetPointY(objID, -2)
                                     tmpShape = New xLine(sPt(0), sPt(1), ePt(0), ePt(1))
-                                    tmpShape.Layer = Me.DrawBox.GetString(objID, -310)
+                                    tmpShape.Layer = Me.DrawBox.GetString(objID, STRING_OPTION.STRING_LAYER)
                                     tmpShape.ID = objID
                                     ListShapes.Add(tmpShape)
 
@@ -92,7 +92,7 @@ Partial Public Class Main
                                         Next
                                     End If
                                     tmpShape = New xPolyline(tmpPtList, tmpAexList)
-                                    tmpShape.Layer = Me.DrawBox.GetString(objID, -310)
+                                    tmpShape.Layer = Me.DrawBox.GetString(objID, STRING_OPTION.STRING_LAYER)
                                     tmpShape.ID = objID
                                     ListShapes.Add(tmpShape)
 
@@ -107,21 +107,21 @@ Partial Public Class Main
                                     sPt(1) = Me.DrawBox.GetPointY(objID, -3)
                                     sPt(2) = Me.DrawBox.GetReal(objID, -103)
                                     tmpShape = New xCircle(sPt(0), sPt(1), sPt(2))
-                                    tmpShape.Layer = Me.DrawBox.GetString(objID, -310)
+                                    tmpShape.Layer = Me.DrawBox.GetString(objID, STRING_OPTION.STRING_LAYER)
                                     ' Circles on A3, A5 or A7 move to the next layer up, on the
                                     ' control as well. A radius line from the centre to (cx + r,
                                     ' cy) is added on the original layer. For example, centre
                                     ' (10,20) with r = 5 gives the line (10,20)-(15,20).
                                     If tmpShape.Layer = "A3" Then
                                         tmpShape.Layer = "A4"
-                                        Me.DrawBox.SetString(objID, -310, "A4")
+                                        Me.DrawBox.SetString(objID, STRING_OPTION.STRING_LAYER, "A4")
                                         tmpLine = New xLine(New xPoint(sPt(0), sPt(1)), New xPoint(sPt(0) + sPt(2), sPt(1)))
                                         tmpLine.Layer = "A3"
                                         ListShapes.Add(tmpLine)
                                         tmpLine.DrawMe(Me.DrawBox)
                                     ElseIf tmpShape.Layer = "A5" Then
                                         tmpShape.Layer = "A6"
-                                        Me.DrawBox.SetString(objID, -310, "A6")
+                                        Me.DrawBox.SetString(objID, STRING_OPTION.STRING_LAYER, "A6")
 
                                         tmpLine = New xLine(New xPoint(sPt(0), sPt(1)), New xPoint(sPt(0) + sPt(2), sPt(1)))
                                         tmpLine.Layer = "A5"
@@ -129,7 +129,7 @@ Partial Public Class Main
                                         tmpLine.DrawMe(Me.DrawBox)
                                     ElseIf tmpShape.Layer = "A7" Then
                                         tmpShape.Layer = "A8"
-                                        Me.DrawBox.SetString(objID, -310, "A8")
+                                        Me.DrawBox.SetString(objID, STRING_OPTION.STRING_LAYER, "A8")
 
                                         tmpLine = New xLine(New xPoint(sPt(0), sPt(1)), New xPoint(sPt(0) + sPt(2), sPt(1)))
                                         tmpLine.Layer = "A7"
@@ -151,7 +151,7 @@ Partial Public Class Main
                                     tmpShape = New xArc(sPt(0), sPt(1), sPt(2), ePt(0), ePt(1))
 
 
-                                    tmpShape.Layer = Me.DrawBox.GetString(objID, -310)
+                                    tmpShape.Layer = Me.DrawBox.GetString(objID, STRING_OPTION.STRING_LAYER)
 
                                     tmpShape.ID = objID
                                     ListShapes.Add(tmpShape)
@@ -164,7 +164,7 @@ Partial Public Class Main
                                     tmpShape = New xEllipse(sPt(0), sPt(1), sPt(2), ePt(0), ePt(2))
 
 
-                                    tmpShape.Layer = Me.DrawBox.GetString(objID, -310)
+                                    tmpShape.Layer = Me.DrawBox.GetString(objID, STRING_OPTION.STRING_LAYER)
                                     tmpShape.ID = objID
                                     ListShapes.Add(tmpShape)
                                 Case 9
@@ -177,12 +177,12 @@ Partial Public Class Main
                                     rPt(1) = Me.DrawBox.GetReal(objID, -121)
                                     tmpShape = New xEllipseArc(sPt(0), sPt(1), ePt(0), ePt(1), ePt(2), rPt(0), rPt(1))
 
-                                    tmpShape.Layer = Me.DrawBox.GetString(objID, -310)
+                                    tmpShape.Layer = Me.DrawBox.GetString(objID, STRING_OPTION.STRING_LAYER)
                                     tmpShape.ID = objID
                                     ListShapes.Add(tmpShape)
 
                                 Case 10
-                                    EdgePsCount = Me.DrawBox.GetLong(objID, -209)
+                                    EdgePsCount = Me.DrawBox.GetLong(objID, LONG_OPTION.LONG_FIT_PTCOUNT)
                                     If EdgePsCount > 0 Then
                                         tmpPtList = New ArrayList
                                         tmpAexList = New ArrayList
@@ -196,13 +196,13 @@ Partial Public Class Main
                                     Dim mtmpspline As New xSpline(tmpPtList, New xPoint(0, 0), New xPoint(0, 0))
                                     mtmpspline.StartVector = New xPoint(Me.DrawBox.GetPointX(objID, -15), Me.DrawBox.GetPointY(objID, -15))
                                     mtmpspline.EndVector = New xPoint(Me.DrawBox.GetPointX(objID, -16), Me.DrawBox.GetPointY(objID, -16))
-                                    mtmpspline.k = Me.DrawBox.GetLong(objID, -247)
+                                    mtmpspline.k = Me.DrawBox.GetLong(objID, LONG_OPTION.LONG_BSPLINE_DEGREE)
                                     mtmpspline.Fittol = Me.DrawBox.GetReal(objID, -135)
                                     mtmpspline.LengthNum = Me.DrawBox.GetReal(objID, -100)
                                     ' The second point set is read with GetPointXEx at index i and
                                     ' code -19. Its count comes from a different code than the fit
                                     ' points above.
-                                    EdgePsCount = Me.DrawBox.GetLong(objID, -249)
+                                    EdgePsCount = Me.DrawBox.GetLong(objID, LONG_OPTION.LONG_POS_EDGE_SIZE)
                                     If EdgePsCount > 0 Then
                                         tmpPtList = New ArrayList
                                         For i = 0 To EdgePsCount - 1
@@ -212,7 +212,7 @@ Partial Public Class Main
                                     End If
                                     mtmpspline.EdgePs = tmpPtList
                                     tmpShape = mtmpspline
-                                    tmpShape.Layer = Me.DrawBox.GetString(objID, -310)
+                                    tmpShape.Layer = Me.DrawBox.GetString(objID, STRING_OPTION.STRING_LAYER)
                                     tmpShape.ID = objID
                                     ListShapes.Add(tmpShape)
 
@@ -220,7 +220,7 @@ Partial Public Class Main
                                 Case 11
                                 Case 12
                                     Dim acountex As Long
-                                    acount = Me.DrawBox.GetLong(objID, -204)
+                                    acount = Me.DrawBox.GetLong(objID, LONG_OPTION.LONG_PTCOUNT)
                                     If acount > 0 Then
                                         tmpPtList = New ArrayList
                                         tmpAexList = New ArrayList
@@ -235,7 +235,7 @@ Partial Public Class Main
                                         Else
                                             tmpShape = New xPolyline(tmpPtList, tmpAexList)
                                         End If
-                                        tmpShape.Layer = Me.DrawBox.GetString(objID, -310)
+                                        tmpShape.Layer = Me.DrawBox.GetString(objID, STRING_OPTION.STRING_LAYER)
                                         tmpShape.ID = objID
                                         ListShapes.Add(tmpShape)
                                     End If
@@ -248,11 +248,11 @@ Partial Public Class Main
                                     CType(tmpShape, xText).WidthScale = Me.DrawBox.GetReal(objID, -113)
                                     CType(tmpShape, xText).WidthSpace = Me.DrawBox.GetReal(objID, -116)
                                     CType(tmpShape, xText).Oblique = Me.DrawBox.GetReal(objID, -115)
-                                    CType(tmpShape, xText).Aliflag = Me.DrawBox.GetLong(objID, -225)
-                                    CType(tmpShape, xText).Str = Me.DrawBox.GetString(objID, -301)
-                                    CType(tmpShape, xText).FontName = Me.DrawBox.GetString(objID, -303)
-                                    CType(tmpShape, xText).FontBigName = Me.DrawBox.GetString(objID, -307)
-                                    tmpShape.Layer = Me.DrawBox.GetString(objID, -310)
+                                    CType(tmpShape, xText).Aliflag = Me.DrawBox.GetLong(objID, LONG_OPTION.LONG_TEXT_ALI)
+                                    CType(tmpShape, xText).Str = Me.DrawBox.GetString(objID, STRING_OPTION.STRING_TEXT)
+                                    CType(tmpShape, xText).FontName = Me.DrawBox.GetString(objID, STRING_OPTION.STRING_FONT)
+                                    CType(tmpShape, xText).FontBigName = Me.DrawBox.GetString(objID, STRING_OPTION.STRING_BIGFONT)
+                                    tmpShape.Layer = Me.DrawBox.GetString(objID, STRING_OPTION.STRING_LAYER)
                                 Case 14
                                     tmpShape = New xMtext()
                                     CType(tmpShape, xMtext).Bp = New xPoint(Me.DrawBox.GetPointX(objID, -5), Me.DrawBox.GetPointY(objID, -5))
@@ -262,11 +262,11 @@ Partial Public Class Main
                                     CType(tmpShape, xMtext).RowSpace = Me.DrawBox.GetReal(objID, -116)
                                     CType(tmpShape, xMtext).ColumnSpace = Me.DrawBox.GetReal(objID, -126)
                                     CType(tmpShape, xMtext).Oblique = Me.DrawBox.GetReal(objID, -115)
-                                    CType(tmpShape, xMtext).Str = Me.DrawBox.GetString(objID, -301)
-                                    CType(tmpShape, xMtext).Aliflag = Me.DrawBox.GetLong(objID, -225)
-                                    CType(tmpShape, xMtext).FontName = Me.DrawBox.GetString(objID, -303)
-                                    CType(tmpShape, xMtext).FontBigName = Me.DrawBox.GetString(objID, -307)
-                                    tmpShape.Layer = Me.DrawBox.GetString(objID, -310)
+                                    CType(tmpShape, xMtext).Str = Me.DrawBox.GetString(objID, STRING_OPTION.STRING_TEXT)
+                                    CType(tmpShape, xMtext).Aliflag = Me.DrawBox.GetLong(objID, LONG_OPTION.LONG_TEXT_ALI)
+                                    CType(tmpShape, xMtext).FontName = Me.DrawBox.GetString(objID, STRING_OPTION.STRING_FONT)
+                                    CType(tmpShape, xMtext).FontBigName = Me.DrawBox.GetString(objID, STRING_OPTION.STRING_BIGFONT)
+                                    tmpShape.Layer = Me.DrawBox.GetString(objID, STRING_OPTION.STRING_LAYER)
 
                                 Case 15
                                 Case 16

@@ -580,7 +580,7 @@ Public Class xArc
             ' DrawBox is late-bound, so CreateArc and SetString are resolved at run time. Sang and
             ' Eang are passed as stored, without wrapping.
             ID = DrawBox.CreateArc(Cp.X, Cp.Y, R, Sang, Eang)
-            DrawBox.SetString(ID, -310, Layer)
+            DrawBox.SetString(ID, MICRODRAWOCXLib.STRING_OPTION.STRING_LAYER, Layer)
 
             Return ID
         Catch ex As Exception

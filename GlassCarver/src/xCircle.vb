@@ -295,7 +295,7 @@ Public Class xCircle
 
             DrawBox.SetCurrentLayer(Layer)
             ID = DrawBox.CreateCircle(Cp.X, Cp.Y, R) 'Draws a Circle based on the Circle Properties and centerpoint
-            DrawBox.SetString(ID, -310, Layer)
+            DrawBox.SetString(ID, MICRODRAWOCXLib.STRING_OPTION.STRING_LAYER, Layer)
             DrawBox.SetObjectColor(ID, General.LayerNameToColor(Layer, DrawBox))
             Return ID
         Catch ex As Exception

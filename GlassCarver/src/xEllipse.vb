@@ -119,7 +119,7 @@ Public Class xEllipse
     Public Function DrawMe(ByRef DrawBox As Object) As Long
         Try
             ID = DrawBox.CreateEllipse(Cp.X, Cp.Y, Lr, Sr, Ang - (Math.PI / 2))
-            DrawBox.SetString(ID, -310, Layer)
+            DrawBox.SetString(ID, MICRODRAWOCXLib.STRING_OPTION.STRING_LAYER, Layer)
 
             Return ID
         Catch ex As Exception

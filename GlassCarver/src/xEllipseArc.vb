@@ -136,7 +136,7 @@ Public Class xEllipseArc
         Try
             With Me
                 .ID = DrawBox.CreateEllipseArc(Cp.X, Cp.Y, .Lr, .Sr, .Ang - PI / 2, .Sang, .Eang)
-                DrawBox.SetString(.ID, -310, .Layer)
+                DrawBox.SetString(.ID, MICRODRAWOCXLib.STRING_OPTION.STRING_LAYER, .Layer)
                 Return .ID
 
             End With

@@ -59,7 +59,7 @@ Public Class xLine
                 .ID = DrawBox.CreateLine(Sp.X, Sp.Y, Ep.X, Ep.Y)
             End With
 
-            DrawBox.SetString(ID, -310, Layer)
+            DrawBox.SetString(ID, MICRODRAWOCXLib.STRING_OPTION.STRING_LAYER, Layer)
             DrawBox.SetObjectColor(ID, General.LayerNameToColor(Layer, DrawBox))
             Return ID
         Catch ex As Exception

@@ -129,7 +129,7 @@ Public Class xMtext
             With Me
                 .ID = DrawBox.CreateMtext(._Str, "MyStyle", ._H, ._RectWidth, .Bp.X, .Bp.Y, ._Aliflag, 0)
                 ' This uses the id just returned, so it must follow CreateMtext.
-                DrawBox.SetString(.ID, -310, .Layer)
+                DrawBox.SetString(.ID, MICRODRAWOCXLib.STRING_OPTION.STRING_LAYER, .Layer)
                 rVal = .ID
             End With
         Catch ex As Exception

@@ -1249,7 +1249,7 @@ ad:                 Inouts.Add(Tpolyl)
             Gmt.Add(Meks.DrawMe(DrawBox))
             DrawBox.AddObjectToSelectList(Gmt(Gmt.Count - 1), rna)
             CreateToBox = DrawBox.CreateBlockBySelectObjectList(_PartName, 0.0, 0.0, _Note)
-            DrawBox.DeleteObject(-2)
+            DrawBox.DeleteObject(MICRODRAWOCXLib.ENTITY_OPTION.ENTLIST_SELECTED)
             DrawBox.ClearSelectlist(rna)
         End If
 
@@ -1295,7 +1295,7 @@ ad:                 Inouts.Add(Tpolyl)
             Next
             DrawBox.AddObjectToSelectList(Gmt(Shapes.Count - 1), rna)
             CreateToBoxWithOutName = DrawBox.CreateBlockBySelectObjectList(_PartName, 0, 0, _Note)
-            DrawBox.DeleteObject(-2)
+            DrawBox.DeleteObject(MICRODRAWOCXLib.ENTITY_OPTION.ENTLIST_SELECTED)
             DrawBox.ClearSelectlist(rna)
         End If
 

@@ -204,7 +204,7 @@ Public Class xPlate
         DrawBox.AddObjectToSelectList(Ent, 0)
         ' The block's base point is the origin, and the plate note is passed with it.
         Ent = DrawBox.CreateBlockBySelectObjectList(GetFullName, 0.0#, 0.0#, _Note)
-        DrawBox.DeleteObject(-2)
+        DrawBox.DeleteObject(MICRODRAWOCXLib.ENTITY_OPTION.ENTLIST_SELECTED)
         DrawBox.ClearSelectlist(0)
 
     End Sub

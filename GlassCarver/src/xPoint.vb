@@ -72,7 +72,7 @@ Public Class xPoint
     Public Function DrawMe(ByRef DrawBox As Object) As Long
         Try
             ID = DrawBox.CreatePoint(X, Y, 0)
-            DrawBox.SetString(ID, -310, Layer)
+            DrawBox.SetString(ID, MICRODRAWOCXLib.STRING_OPTION.STRING_LAYER, Layer)
             DrawBox.SetObjectColor(ID, General.LayerNameToColor(Layer, DrawBox))
             DrawMe = ID
         Catch exp As Exception

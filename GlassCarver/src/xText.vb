@@ -141,7 +141,7 @@ Public Class xText
         Try
             DrawBox.CreateTextStyle("MyStyle", FontName, FontBigName, _H, _WidthScale, _Ang, 0, 0, 0)
             ID = DrawBox.CreateText(_Str, Bp.X, Bp.Y, "MyStyle", _Ang, _H, _WidthScale, _Aliflag)
-            DrawBox.SetString(ID, CType(-310, MICRODRAWOCXLib.STRING_OPTION), Layer)
+            DrawBox.SetString(ID, MICRODRAWOCXLib.STRING_OPTION.STRING_LAYER, Layer)
             Return ID
         Catch ex As Exception
             MsgBox(ex.Message)
