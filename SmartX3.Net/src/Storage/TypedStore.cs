@@ -29,507 +29,488 @@ namespace Storage
         /// Every Put returns 0. Storing under an existing key replaces its value, whatever type it
         /// held before.
         /// </summary>
-        public long PutString(long p, string q, int r)
+        public long PutString(long key, string value, int length)
         {
-            StringValue re = new StringValue(q, r);
-            // When p is the highest key so far it becomes maxKey, which makes every lower key
+            // When key is the highest key so far it becomes maxKey, which makes every lower key
             // required.
-            Store(p, re);
+            Store(key, new StringValue(value, length));
             return 0L;
         }
 
         /// <summary>
         /// All TryGet methods share these status codes: 0 found, 1 no such key, 2 the key holds
-        /// another type. On 1 or 2, q keeps the value passed in.
+        /// another type. On 1 or 2, value keeps what was passed in.
         /// </summary>
-        public long TryGetString(long p, ref string q)
+        public long TryGetString(long key, ref string value)
         {
-            if(!segments.ContainsKey(p)) {
+            if(!segments.ContainsKey(key)) {
                 return 1L;
             }
-            StringValue ptr = segments[p] as StringValue;
-            if (ptr == null)
+            StringValue stored = segments[key] as StringValue;
+            if (stored == null)
 			{
 				return 2L;
 			}
 
-			q = ptr.Text();
+			value = stored.Text();
             return 0L;
         }
 
-        public long PutByte(long p, byte q)
+        public long PutByte(long key, byte value)
         {
-            ByteValue rb = new ByteValue(q);
-            Store(p, rb);
+            Store(key, new ByteValue(value));
             return 0L;
         }
 
-        public long TryGetByte(long p, ref byte q)
+        public long TryGetByte(long key, ref byte value)
         {
-            if (!segments.ContainsKey(p)) {
+            if (!segments.ContainsKey(key)) {
                 return 1L;
             }
-            ByteValue ptr = segments[p] as ByteValue;
-            if (ptr == null)
+            ByteValue stored = segments[key] as ByteValue;
+            if (stored == null)
 			{
 				return 2L;
 			}
 
 			// Single-value getters read only the first element, even when the segment was stored
 			// from an array.
-			q = ptr.GetValues()[0];
+			value = stored.GetValues()[0];
             return 0L;
         }
 
-        public long PutByteArray(long p, byte[] q, int r)
+        public long PutByteArray(long key, byte[] value, int length)
         {
-            ByteValue rb = new ByteValue(q, r);
-            Store(p, rb);
+            Store(key, new ByteValue(value, length));
             return 0L;
         }
 
-        public long TryGetByteArray(long p, ref byte[] q)
+        public long TryGetByteArray(long key, ref byte[] value)
         {
-            ByteValue r;
+            ByteValue stored;
 			long n;
 
-            if (!segments.ContainsKey(p))
+            if (!segments.ContainsKey(key))
             {
                 return 1L;
             }
-            r = segments[p] as ByteValue;
-            if (r == null)	{
+            stored = segments[key] as ByteValue;
+            if (stored == null)	{
                 return 2L;
 		    }
 
-            // Copies min(stored, destination) elements. A stored 5 into a 3-element q copies 3,
-            // and a stored 2 into a 3-element q leaves q[2] unchanged. q must not be null, or
-            // reading its length throws.
-            n = r.GetValues().Length;
+            // Copies min(stored, destination) elements. A stored 5 into a 3-element value copies
+            // 3, and a stored 2 into a 3-element value leaves value[2] unchanged. value must not be
+            // null, or reading its length throws.
+            n = stored.GetValues().Length;
 
-            if (n > q.LongLength) {
-                n = q.LongLength;
+            if (n > value.LongLength) {
+                n = value.LongLength;
             }
-            Array.Copy(r.GetValues(), 0, q, 0, n);
+            Array.Copy(stored.GetValues(), 0, value, 0, n);
 
             return 0L;
         }
 
-        public long PutShort(long p, short q)
+        public long PutShort(long key, short value)
         {
-            Int16Value re = new Int16Value(q);
-            Store(p, re);
+            Store(key, new Int16Value(value));
             return 0L;
         }
 
-        public long PutUShort(long p, ushort q)
+        public long PutUShort(long key, ushort value)
         {
-            UInt16Value re = new UInt16Value(q);
-            Store(p, re);
+            Store(key, new UInt16Value(value));
             return 0L;
         }
 
-        public long TryGetShort(long p, ref short q)
+        public long TryGetShort(long key, ref short value)
         {
-			if (!segments.ContainsKey(p))
+			if (!segments.ContainsKey(key))
 			{
 				return 1L;
 			}
 
-			Int16Value ptr = segments[p] as Int16Value;
-			if (ptr == null)
+			Int16Value stored = segments[key] as Int16Value;
+			if (stored == null)
 			{
 				return 2L;
 			}
 
-			q = ptr.GetValues()[0];
+			value = stored.GetValues()[0];
 			return 0L;
         }
 
-        public long TryGetUShort(long p, ref ushort q)
+        public long TryGetUShort(long key, ref ushort value)
         {
-            if (!segments.ContainsKey(p))
+            if (!segments.ContainsKey(key))
             {
                 return 1L;
             }
 
-            UInt16Value ptr = segments[p] as UInt16Value;
-            if (ptr == null)
+            UInt16Value stored = segments[key] as UInt16Value;
+            if (stored == null)
             {
                 return 2L;
             }
 
-            q = ptr.GetValues()[0];
+            value = stored.GetValues()[0];
             return 0L;
         }
 
-        public long PutShortArray(long p, short[] q, int r)
+        public long PutShortArray(long key, short[] value, int length)
         {
-            Int16Value re = new Int16Value(q, r);
-            Store(p, re);
+            Store(key, new Int16Value(value, length));
             return 0L;
         }
 
-        public long PutUShortArray(long p, ushort[] q, int r)
+        public long PutUShortArray(long key, ushort[] value, int length)
         {
-            UInt16Value re = new UInt16Value(q, r);
-            Store(p, re);
+            Store(key, new UInt16Value(value, length));
             return 0L;
         }
 
-        public long TryGetShortArray(long p, ref short[] q)
+        public long TryGetShortArray(long key, ref short[] value)
         {
-			Int16Value ptr;
+			Int16Value stored;
             int n;
-            if (!segments.ContainsKey(p))
+            if (!segments.ContainsKey(key))
             {
                 return 1L;
             }
-            ptr = segments[p] as Int16Value;
-            if (ptr == null)
+            stored = segments[key] as Int16Value;
+            if (stored == null)
             {
                 return 2L;
             }
-            n = ptr.GetValues().Length;
-            if (n > q.Length) {
-                n = q.Length;
+            n = stored.GetValues().Length;
+            if (n > value.Length) {
+                n = value.Length;
             }
-            // Uses the same truncating copy as TryGetByteArray, and a null q throws before
+            // Uses the same truncating copy as TryGetByteArray, and a null value throws before
             // anything is copied.
-            Array.Copy(ptr.GetValues(), 0, q, 0, n);
+            Array.Copy(stored.GetValues(), 0, value, 0, n);
             return 0L;
         }
 
-        public long TryGetUShortArray(long p, ref ushort[] q)
+        public long TryGetUShortArray(long key, ref ushort[] value)
         {
-            UInt16Value ptr;
+            UInt16Value stored;
             int n;
-            if (!segments.ContainsKey(p))
+            if (!segments.ContainsKey(key))
             {
                 return 1L;
             }
-            ptr = segments[p] as UInt16Value;
-            if (ptr == null)
+            stored = segments[key] as UInt16Value;
+            if (stored == null)
             {
                 return 2L;
             }
-            n = ptr.GetValues().Length;
-            if (n > q.Length) {
-                n = q.Length;
+            n = stored.GetValues().Length;
+            if (n > value.Length) {
+                n = value.Length;
             }
-            Array.Copy(ptr.GetValues(), 0, q, 0, n);
+            Array.Copy(stored.GetValues(), 0, value, 0, n);
             return 0L;
         }
 
-        public long PutInt(long p, int q)
+        public long PutInt(long key, int value)
         {
-            IntValue re = new IntValue(q);
-            Store(p, re);
+            Store(key, new IntValue(value));
             return 0L;
         }
 
-        public long PutUInt(long p, uint q)
+        public long PutUInt(long key, uint value)
         {
-            UIntValue re = new UIntValue(q);
-            Store(p, re);
+            Store(key, new UIntValue(value));
             return 0L;
         }
 
-        public long TryGetInt(long p, ref int q)
+        public long TryGetInt(long key, ref int value)
         {
-            if (!segments.ContainsKey(p))
-            {
-                return 1L;
-            }
-
-            IntValue ptr = segments[p] as IntValue;
-            if (ptr == null)
-            {
-                return 2L;
-            }
-
-            q = ptr.GetValues()[0];
-            return 0L;
-        }
-
-        public long TryGetUInt(long p, ref uint q)
-        {
-            if (!segments.ContainsKey(p))
+            if (!segments.ContainsKey(key))
             {
                 return 1L;
             }
 
-            UIntValue ptr = segments[p] as UIntValue;
-            if (ptr == null)
+            IntValue stored = segments[key] as IntValue;
+            if (stored == null)
             {
                 return 2L;
             }
 
-            q = ptr.GetValues()[0];
+            value = stored.GetValues()[0];
             return 0L;
         }
 
-        public long PutIntArray(long p, int[] q, int r)
+        public long TryGetUInt(long key, ref uint value)
         {
-            IntValue re = new IntValue(q, r);
-            Store(p, re);
+            if (!segments.ContainsKey(key))
+            {
+                return 1L;
+            }
+
+            UIntValue stored = segments[key] as UIntValue;
+            if (stored == null)
+            {
+                return 2L;
+            }
+
+            value = stored.GetValues()[0];
             return 0L;
         }
 
-        public long PutUIntArray(long p, uint[] q, int r)
+        public long PutIntArray(long key, int[] value, int length)
         {
-            UIntValue re = new UIntValue(q, r);
-            Store(p, re);
+            Store(key, new IntValue(value, length));
             return 0L;
         }
 
-        public long TryGetIntArray(long p, ref int[] q)
+        public long PutUIntArray(long key, uint[] value, int length)
         {
-            IntValue ptr;
+            Store(key, new UIntValue(value, length));
+            return 0L;
+        }
+
+        public long TryGetIntArray(long key, ref int[] value)
+        {
+            IntValue stored;
             int n;
-            if (!segments.ContainsKey(p))
+            if (!segments.ContainsKey(key))
             {
                 return 1L;
             }
-            ptr = segments[p] as IntValue;
-            if (ptr == null)
+            stored = segments[key] as IntValue;
+            if (stored == null)
             {
                 return 2L;
             }
-            n = ptr.GetValues().Length;
-            if (n > q.Length) {
-                n = q.Length;
+            n = stored.GetValues().Length;
+            if (n > value.Length) {
+                n = value.Length;
             }
-            Array.Copy(ptr.GetValues(), 0, q, 0, n);
+            Array.Copy(stored.GetValues(), 0, value, 0, n);
             return 0L;
         }
 
-        public long TryGetUIntArray(long p, ref uint[] q)
+        public long TryGetUIntArray(long key, ref uint[] value)
         {
-            UIntValue ptr;
+            UIntValue stored;
             int n;
-            if (!segments.ContainsKey(p))
+            if (!segments.ContainsKey(key))
             {
                 return 1L;
             }
-            ptr = segments[p] as UIntValue;
-            if (ptr == null)
+            stored = segments[key] as UIntValue;
+            if (stored == null)
             {
                 return 2L;
             }
-            n = ptr.GetValues().Length;
-            if (n > q.Length) {
-                n = q.Length;
+            n = stored.GetValues().Length;
+            if (n > value.Length) {
+                n = value.Length;
             }
-            Array.Copy(ptr.GetValues(), 0, q, 0, n);
+            Array.Copy(stored.GetValues(), 0, value, 0, n);
             return 0L;
         }
 
-        public long PutFloat(long p, float q)
+        public long PutFloat(long key, float value)
         {
-            SingleValue re = new SingleValue(q);
-            Store(p, re);
+            Store(key, new SingleValue(value));
             return 0L;
         }
 
-        public long TryGetFloat(long p, ref float q)
+        public long TryGetFloat(long key, ref float value)
         {
-            if (!segments.ContainsKey(p))
+            if (!segments.ContainsKey(key))
             {
                 return 1L;
             }
 
-            SingleValue ptr = segments[p] as SingleValue;
-            if (ptr == null)
+            SingleValue stored = segments[key] as SingleValue;
+            if (stored == null)
             {
                 return 2L;
             }
 
-            q = ptr.GetValues()[0];
+            value = stored.GetValues()[0];
             return 0L;
         }
 
-        public long PutFloatArray(long p, float[] q, int r)
+        public long PutFloatArray(long key, float[] value, int length)
         {
-            SingleValue re = new SingleValue(q, r);
-            Store(p, re);
+            Store(key, new SingleValue(value, length));
             return 0L;
         }
 
-        public long TryGetFloatArray(long p, ref float[] q)
+        public long TryGetFloatArray(long key, ref float[] value)
         {
-            SingleValue ptr;
+            SingleValue stored;
             int n;
-            if (!segments.ContainsKey(p))
+            if (!segments.ContainsKey(key))
             {
                 return 1L;
             }
-            ptr = segments[p] as SingleValue;
-            if (ptr == null)
+            stored = segments[key] as SingleValue;
+            if (stored == null)
             {
                 return 2L;
             }
-            n = ptr.GetValues().Length;
-            if (n > q.Length) {
-                n = q.Length;
+            n = stored.GetValues().Length;
+            if (n > value.Length) {
+                n = value.Length;
             }
-            Array.Copy(ptr.GetValues(), 0, q, 0, n);
+            Array.Copy(stored.GetValues(), 0, value, 0, n);
             return 0L;
         }
 
-        public long PutDouble(long p, double q)
+        public long PutDouble(long key, double value)
         {
-            DoubleValue re = new DoubleValue(q);
-            Store(p, re);
+            Store(key, new DoubleValue(value));
             return 0L;
         }
 
-        public long TryGetDouble(long p, ref double q)
+        public long TryGetDouble(long key, ref double value)
         {
-            if (!segments.ContainsKey(p))
+            if (!segments.ContainsKey(key))
             {
                 return 1L;
             }
 
-            DoubleValue ptr = segments[p] as DoubleValue;
-            if (ptr == null)
+            DoubleValue stored = segments[key] as DoubleValue;
+            if (stored == null)
             {
                 return 2L;
             }
 
-            q = ptr.GetValues()[0];
+            value = stored.GetValues()[0];
             return 0L;
         }
 
-        public long PutDoubleArray(long p, double[] q, int r)
+        public long PutDoubleArray(long key, double[] value, int length)
         {
-            DoubleValue re = new DoubleValue(q, r);
-            Store(p, re);
+            Store(key, new DoubleValue(value, length));
             return 0L;
         }
 
-        public long TryGetDoubleArray(long p, ref double[] q)
+        public long TryGetDoubleArray(long key, ref double[] value)
         {
-            DoubleValue ptr;
+            DoubleValue stored;
             int n;
-            if (!segments.ContainsKey(p))
+            if (!segments.ContainsKey(key))
             {
                 return 1L;
             }
-            ptr = segments[p] as DoubleValue;
-            if (ptr == null)
+            stored = segments[key] as DoubleValue;
+            if (stored == null)
             {
                 return 2L;
             }
-            n = ptr.GetValues().Length;
-            if (n > q.Length) {
-                n = q.Length;
+            n = stored.GetValues().Length;
+            if (n > value.Length) {
+                n = value.Length;
             }
-            Array.Copy(ptr.GetValues(), 0, q, 0, n);
+            Array.Copy(stored.GetValues(), 0, value, 0, n);
             return 0L;
         }
 
-        public long PutLong(long p, long q)
+        public long PutLong(long key, long value)
         {
-            LongValue re = new LongValue(q);
-            Store(p, re);
+            Store(key, new LongValue(value));
             return 0L;
         }
 
-        public long PutULong(long p, ulong q)
+        public long PutULong(long key, ulong value)
         {
-            ULongValue re = new ULongValue(q);
-            Store(p, re);
+            Store(key, new ULongValue(value));
             return 0L;
         }
 
-        public long TryGetLong(long p, ref long q)
+        public long TryGetLong(long key, ref long value)
         {
-            if (!segments.ContainsKey(p))
-            {
-                return 1L;
-            }
-
-            LongValue ptr = segments[p] as LongValue;
-            if (ptr == null)
-            {
-                return 2L;
-            }
-
-            q = ptr.GetValues()[0];
-            return 0L;
-        }
-
-        public long TryGetULong(long p, ref ulong q)
-        {
-            if (!segments.ContainsKey(p))
+            if (!segments.ContainsKey(key))
             {
                 return 1L;
             }
 
-            ULongValue ptr = segments[p] as ULongValue;
-            if (ptr == null)
+            LongValue stored = segments[key] as LongValue;
+            if (stored == null)
             {
                 return 2L;
             }
 
-            q = ptr.GetValues()[0];
+            value = stored.GetValues()[0];
             return 0L;
         }
 
-        public long PutLongArray(long p, long[] q, int r)
+        public long TryGetULong(long key, ref ulong value)
         {
-            LongValue re = new LongValue(q, r);
-            Store(p, re);
+            if (!segments.ContainsKey(key))
+            {
+                return 1L;
+            }
+
+            ULongValue stored = segments[key] as ULongValue;
+            if (stored == null)
+            {
+                return 2L;
+            }
+
+            value = stored.GetValues()[0];
             return 0L;
         }
 
-        public long PutULongArray(long p, ulong[] q, int r)
+        public long PutLongArray(long key, long[] value, int length)
         {
-            ULongValue re = new ULongValue(q, r);
-            Store(p, re);
+            Store(key, new LongValue(value, length));
             return 0L;
         }
 
-        public long TryGetLongArray(long p, ref long[] q)
+        public long PutULongArray(long key, ulong[] value, int length)
         {
-            LongValue ptr;
+            Store(key, new ULongValue(value, length));
+            return 0L;
+        }
+
+        public long TryGetLongArray(long key, ref long[] value)
+        {
+            LongValue stored;
 			long n;
-            if (!segments.ContainsKey(p))
+            if (!segments.ContainsKey(key))
             {
                 return 1L;
             }
-            ptr = segments[p] as LongValue;
-            if (ptr == null)
+            stored = segments[key] as LongValue;
+            if (stored == null)
             {
                 return 2L;
             }
-            n = ptr.GetValues().Length;
-            if (n > q.Length) {
-                n = q.Length;
+            n = stored.GetValues().Length;
+            if (n > value.Length) {
+                n = value.Length;
             }
-            Array.Copy(ptr.GetValues(), 0, q, 0, n);
+            Array.Copy(stored.GetValues(), 0, value, 0, n);
             return 0L;
         }
 
-        public long TryGetULongArray(long p, ref ulong[] q)
+        public long TryGetULongArray(long key, ref ulong[] value)
         {
-            ULongValue ptr;
+            ULongValue stored;
             int n;
-            if (!segments.ContainsKey(p))
+            if (!segments.ContainsKey(key))
             {
                 return 1L;
             }
-            ptr = segments[p] as ULongValue;
-            if (ptr == null)
+            stored = segments[key] as ULongValue;
+            if (stored == null)
             {
                 return 2L;
             }
-            n = ptr.GetValues().Length;
-            if (n > q.Length) {
-                n = q.Length;
+            n = stored.GetValues().Length;
+            if (n > value.Length) {
+                n = value.Length;
             }
-            Array.Copy(ptr.GetValues(), 0, q, 0, n);
+            Array.Copy(stored.GetValues(), 0, value, 0, n);
             return 0L;
         }
 
@@ -560,30 +541,30 @@ namespace Storage
         }
 
         /// <summary>
-        /// Joins all segments in key order into p.
+        /// Joins all segments in key order into buffer.
         /// </summary>
-        public long ReadAllBlocks(ref byte[] p)
+        public long ReadAllBlocks(ref byte[] buffer)
         {
             int n = 0;
 
-            // On a gap, p is left untouched and the method returns 1.
+            // On a gap, buffer is left untouched and the method returns 1.
             if (CheckAllKeysPresent() != 0L) {
                 return 1L;
             }
-			// The joined bytes are staged in this buffer, which starts at 2048 bytes and grows as
-			// needed, before p is sized to fit them.
+			// The joined bytes are staged in array, which starts at 2048 bytes and grows as
+			// needed, before buffer is sized to fit them.
 			byte[] array = new byte[2048];
 
 			// Order follows the keys, not the order of insertion. Segments of 4 and 8 bytes under
 			// keys 0 and 1 give n = 12, with key 0's bytes first.
-			for (long num = 0L; num <= maxKey; ++num) {
-                if (!segments.ContainsKey(num))
+			for (long key = 0L; key <= maxKey; ++key) {
+                if (!segments.ContainsKey(key))
                 {
                     ErrorReporter.Report(ErrorCode.SegmentMissing);
                     return 2L;
                 }
 
-                StoredValue segment = segments[num];
+                StoredValue segment = segments[key];
 				byte[] bytes = segment.ToBytes();
 				if (n + bytes.Length > array.Length) {
 					Array.Resize(ref array, Math.Max(array.Length * 2, n + bytes.Length));
@@ -593,39 +574,39 @@ namespace Storage
 				n += bytes.Length;
 			}
 
-			// p is resized to exactly the joined length, so its earlier length does not matter. A
-			// null p is created by Array.Resize.
-			Array.Resize(ref p, n);
+			// buffer is resized to exactly the joined length, so its earlier length does not matter. A
+			// null buffer is created by Array.Resize.
+			Array.Resize(ref buffer, n);
 
-			ArrayUtil.CopyRange(p, 0L, array, 0L, n);
+			ArrayUtil.CopyRange(buffer, 0L, array, 0L, n);
 
 			return 0L;
         }
 
         /// <summary>
-        /// Writes all segments in key order into p.
+        /// Gives each segment, in key order, its bytes from buffer.
         /// </summary>
-        public long WriteAllBlocks(byte[] p)
+        public long WriteAllBlocks(byte[] buffer)
         {
-			// Keys are visited in the same order as ReadAllBlocks, so p is expected in that
-			// layout. num is the running offset into p.
-			int num = 0;
-			for (long num2 = 0L; num2 <= maxKey; ++num2) {
+			// Keys are visited in the same order as ReadAllBlocks, so buffer is expected in that
+			// layout, and offset runs through it.
+			int offset = 0;
+			for (long key = 0L; key <= maxKey; ++key) {
                 // A gap returns 1 without a report, unlike CheckAllKeysPresent.
-                if (!segments.ContainsKey(num2))
+                if (!segments.ContainsKey(key))
                 {
                     return 1L;
                 }
 
-                StoredValue segment = segments[num2];
-                // Segments before a failing one have already been given their bytes from p.
+                StoredValue segment = segments[key];
+                // Segments before a failing one have already been given their bytes from buffer.
                 // Nothing is rolled back when a later segment returns nonzero.
-                if (0L != segment.ReadInto(p, num)) {
+                if (0L != segment.ReadInto(buffer, offset)) {
 					return 2L;
 				}
 				// Each segment's Size sets where the next one begins. Sizes 4 and 8 use offsets 0
 				// and 4 and end at 12.
-				num += segment.Size;
+				offset += segment.Size;
 			}
 			return 0L;
 		}
@@ -633,13 +614,13 @@ namespace Storage
         /// <summary>
         /// Stores a segment under its key.
         /// </summary>
-        private void Store(long p, StoredValue q)
+        private void Store(long key, StoredValue segment)
         {
-            segments[p] = q;
+            segments[key] = segment;
             // maxKey only grows, and only Reset lowers it. Negative keys are stored but lie
             // outside the 0..maxKey walks, so they are never checked, joined or written.
-            if (p > maxKey) {
-                maxKey = p;
+            if (key > maxKey) {
+                maxKey = key;
             }
         }
     }
