@@ -61,7 +61,7 @@ namespace MICRODRAWOCXLib
 			// This interface declares no HRESULT return, so a failing HRESULT surfaces as an
 			// exception, for instance when the container has no connection point for this ID.
 			this.m_ConnectionPointContainer.FindConnectionPoint(ref riid, out connectionPoint);
-			this.m_ConnectionPoint = (IConnectionPoint)connectionPoint;
+			this.m_ConnectionPoint = connectionPoint;
 			this.m_aEventSinkHelpers = new ArrayList();
 		}
 

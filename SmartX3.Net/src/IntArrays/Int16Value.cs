@@ -16,8 +16,8 @@ namespace IntArrays
 			this.values = new short[length];
 			this.count = length;
 			int sourceLength = source.Length;
-			long copyLength = (long)((sourceLength > length) ? length : sourceLength);
-			for (int i = 0; i < (int)copyLength; i++)
+			int copyLength = (sourceLength > length) ? length : sourceLength;
+			for (int i = 0; i < copyLength; i++)
 			{
 				this.values[i] = source[i];
 			}

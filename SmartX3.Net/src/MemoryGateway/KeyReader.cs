@@ -1,6 +1,7 @@
 using System;
 using System.Text;
 using System.Security.Cryptography;
+using Fieldbus.Hid.Constants;
 namespace MemoryGateway
 {
 	internal class KeyReader
@@ -14,7 +15,7 @@ namespace MemoryGateway
 		{
 			byte[] bytes = Encoding.ASCII.GetBytes(name);
 			Array.Resize<byte>(ref bytes, 32);
-			if (0L != this.context.CollectValidTargets(1204u, 49961u, bytes, out handles, ref count) && 0L != this.context.CollectValidTargets(1204u, 50692u, bytes, out handles, ref count))
+			if (0L != this.context.CollectValidTargets(DeviceConstants.VendorId, DeviceConstants.ProductIdLow, bytes, out handles, ref count) && 0L != this.context.CollectValidTargets(DeviceConstants.VendorId, DeviceConstants.ProductIdHigh, bytes, out handles, ref count))
 			{
 				return 1L;
 			}

@@ -8,7 +8,7 @@ namespace NativeInterop
         long QueryRange(uint first, uint last, out long[] handles);
         long Release(long handle);
         long Create();
-        long Transform(long handle, byte[] input, byte[] output, int length);
+        long Transform(long handle, byte[] input, byte[] output, int timeout);
         long SetRegion(long handle, int region, int start, int length, int mode);
         /// <summary>
         /// Returns region settings through ref arguments, in SetRegion's parameter order.

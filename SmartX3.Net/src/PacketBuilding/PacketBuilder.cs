@@ -29,9 +29,8 @@ namespace PacketBuilding
 			{
 				rng.GetBytes(packet);
 			}
-			byte[] field = null;
-			field = BitConverter.GetBytes(this.commandId);
-			Fieldbus.ByteUtils.ArrayUtil.CopyRange(packet, offset, field, 0L, (long)field.Length);
+			byte[] field = BitConverter.GetBytes(this.commandId);
+			Fieldbus.ByteUtils.ArrayUtil.CopyRange(packet, offset, field, 0L, field.Length);
 			offset += field.Length;
 			byte[] headerBytes = this.header.ToBytes();
 			// The header and its payload must end before the nonce at 1052.
@@ -39,14 +38,13 @@ namespace PacketBuilding
 			{
                 return null;
 			}
-			Fieldbus.ByteUtils.ArrayUtil.CopyRange(packet, offset, headerBytes, 0L, (long)headerBytes.Length);
+			Fieldbus.ByteUtils.ArrayUtil.CopyRange(packet, offset, headerBytes, 0L, headerBytes.Length);
 			offset += headerBytes.Length;
 			field = BitConverter.GetBytes(this.nonce);
-			Fieldbus.ByteUtils.ArrayUtil.CopyRange(packet, 1052L, field, 0L, (long)field.Length);
-			uint crc = Fieldbus.Checksums.Crc16Calculator.Crc16(Fieldbus.Checksums.Crc16Calculator.CrcKind.Ccitt, packet, packet.Length - 4);
-			this.checksum = crc;
+			Fieldbus.ByteUtils.ArrayUtil.CopyRange(packet, 1052L, field, 0L, field.Length);
+			this.checksum = Fieldbus.Checksums.Crc16Calculator.Crc16(Fieldbus.Checksums.Crc16Calculator.CrcKind.Ccitt, packet, packet.Length - 4);
 			field = BitConverter.GetBytes(this.checksum);
-			Fieldbus.ByteUtils.ArrayUtil.CopyRange(packet, 1056L, field, 0L, (long)field.Length);
+			Fieldbus.ByteUtils.ArrayUtil.CopyRange(packet, 1056L, field, 0L, field.Length);
 			if (0L != this.EncryptPacket(packet, key, iv))
 			{
 				return null;

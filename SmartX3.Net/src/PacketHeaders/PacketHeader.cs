@@ -54,7 +54,7 @@ namespace PacketHeaders
 		internal long Parse(byte[] data, int offset, int count)
 		{
 			int position = offset;
-			long length = (long)data.Length;
+			long length = data.Length;
 			if (length < 24L)
 			{
 				return 1L;
@@ -67,14 +67,14 @@ namespace PacketHeaders
 			position += 8;
 			this.Sequence = BitConverter.ToInt32(data, position);
 			position += 4;
-			if (this.PayloadLength < 0u || (long)((ulong)this.PayloadLength) > length - 24L)
+			if (this.PayloadLength < 0u || this.PayloadLength > length - 24L)
 			{
 				return 2L;
 			}
 			if (this.PayloadLength > 0u)
 			{
-				this.Payload = new byte[(long)((ulong)this.PayloadLength)];
-				Fieldbus.ByteUtils.ArrayUtil.CopyRange(this.Payload, 0L, data, (long)position, (long)((ulong)this.PayloadLength));
+				this.Payload = new byte[this.PayloadLength];
+				Fieldbus.ByteUtils.ArrayUtil.CopyRange(this.Payload, 0L, data, position, this.PayloadLength);
 			}
 			return 0L;
 		}

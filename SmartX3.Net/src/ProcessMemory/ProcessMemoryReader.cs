@@ -1,37 +1,38 @@
 using System;
 using System.Collections.Generic;
 using System.Runtime.InteropServices;
-using App = Fieldbus;
+using Fieldbus.Hid.Device;
+using Fieldbus.Hid.Interop;
 namespace ProcessMemory
 {
 	internal class ProcessMemoryReader : NativeInterop.INativeApi
 	{
-		private List<App.Hid.Device.OverlappedHidDevice> devices;
+		private List<OverlappedHidDevice> devices;
 
 		public ProcessMemoryReader()
 		{
-            this.devices = new List<App.Hid.Device.OverlappedHidDevice>();
+            this.devices = new List<OverlappedHidDevice>();
 		}
 
 		public long QueryRange(uint vendorId, uint productId, out long[] handles)
 		{
 			string filter = string.Format(SecureStorage.IntegrityChecker.DecryptString(658), vendorId, productId);
-			Guid hidGuid = App.Hid.Interop.NativeMethods.HidGuid();
-			IntPtr deviceInfoSet = App.Hid.Interop.NativeMethods.SetupDiGetClassDevs(ref hidGuid, null, IntPtr.Zero, 18u);
+			Guid hidGuid = NativeMethods.HidGuid();
+			IntPtr deviceInfoSet = NativeMethods.SetupDiGetClassDevs(ref hidGuid, null, IntPtr.Zero, NativeMethods.DigcfPresent | NativeMethods.DigcfDeviceInterface);
 			try
 			{
 				this.Create();
 				this.devices.Clear();
-				App.Hid.Interop.NativeMethods.DeviceInterfaceData interfaceData = default(App.Hid.Interop.NativeMethods.DeviceInterfaceData);
+				NativeMethods.DeviceInterfaceData interfaceData = default(NativeMethods.DeviceInterfaceData);
 				interfaceData.Size = Marshal.SizeOf(interfaceData);
 				uint index = 0u;
 				long nextHandle = Environment.TickCount;
-				while (App.Hid.Interop.NativeMethods.SetupDiEnumDeviceInterfaces(deviceInfoSet, 0u, ref hidGuid, index, ref interfaceData))
+				while (NativeMethods.SetupDiEnumDeviceInterfaces(deviceInfoSet, 0u, ref hidGuid, index, ref interfaceData))
 				{
 					string devicePath = this.GetDevicePath(deviceInfoSet, ref interfaceData);
 					if (devicePath != null && devicePath.IndexOf(filter) >= 0)
 					{
-						App.Hid.Device.OverlappedHidDevice device = new App.Hid.Device.OverlappedHidDevice(devicePath, nextHandle);
+						OverlappedHidDevice device = new OverlappedHidDevice(devicePath, nextHandle);
 						nextHandle += 1L;
 						this.devices.Add(device);
 					}
@@ -46,24 +47,24 @@ namespace ProcessMemory
 			}
 			finally
 			{
-				App.Hid.Interop.NativeMethods.SetupDiDestroyDeviceInfoList(deviceInfoSet);
+				NativeMethods.SetupDiDestroyDeviceInfoList(deviceInfoSet);
 			}
 			handles = null;
 			if (this.devices.Count > 0)
 			{
 				handles = new long[this.devices.Count];
 				int position = 0;
-				foreach (App.Hid.Device.OverlappedHidDevice current in this.devices)
+				foreach (OverlappedHidDevice current in this.devices)
 				{
-					handles[position++] = current.GetTimeout();
+					handles[position++] = current.GetHandle();
 				}
 			}
-			return (long)this.devices.Count;
+			return this.devices.Count;
 		}
 
 		public long Release(long handle)
 		{
-			App.Hid.Device.OverlappedHidDevice device = this.FindDevice(handle);
+			OverlappedHidDevice device = this.FindDevice(handle);
 			if (device == null)
 			{
 				return 1L;
@@ -75,7 +76,7 @@ namespace ProcessMemory
 
 		public long Create()
 		{
-			foreach (App.Hid.Device.OverlappedHidDevice current in this.devices)
+			foreach (OverlappedHidDevice current in this.devices)
 			{
 				current.Close();
 			}
@@ -83,20 +84,20 @@ namespace ProcessMemory
 			return 0L;
 		}
 
-		public long Transform(long handle, byte[] request, byte[] response, int length)
+		public long Transform(long handle, byte[] request, byte[] response, int timeout)
 		{
-			App.Hid.Device.OverlappedHidDevice device = this.FindDevice(handle);
+			OverlappedHidDevice device = this.FindDevice(handle);
 			if (device == null)
 			{
                 ErrorReporting.ErrorReporter.PushOrClear(ErrorCodes.ErrorCode.DeviceNotFound);
 				return 1L;
 			}
-			if (0L != device.WriteReport(request, length))
+			if (0L != device.WriteReport(request, timeout))
 			{
                 ErrorReporting.ErrorReporter.PushOrClear(ErrorCodes.ErrorCode.WriteFailed);
 				return 2L;
 			}
-			if (0L != device.ReadReport(response, length))
+			if (0L != device.ReadReport(response, timeout))
 			{
                 ErrorReporting.ErrorReporter.PushOrClear(ErrorCodes.ErrorCode.ReadFailed);
 				return 3L;
@@ -107,7 +108,7 @@ namespace ProcessMemory
 
 		public long SetRegion(long handle, int first, int second, int third, int fourth)
 		{
-			App.Hid.Device.OverlappedHidDevice device = this.FindDevice(handle);
+			OverlappedHidDevice device = this.FindDevice(handle);
 			if (device == null)
 			{
 				return 1L;
@@ -118,7 +119,7 @@ namespace ProcessMemory
 
 		public long GetRegion(long handle, ref int first, ref int second, ref int third, ref int fourth)
 		{
-			App.Hid.Device.OverlappedHidDevice device = this.FindDevice(handle);
+			OverlappedHidDevice device = this.FindDevice(handle);
 			if (device == null)
 			{
 				return 1L;
@@ -129,7 +130,7 @@ namespace ProcessMemory
 
 		public long Write(long handle, byte[] data)
 		{
-			App.Hid.Device.OverlappedHidDevice device = this.FindDevice(handle);
+			OverlappedHidDevice device = this.FindDevice(handle);
 			if (device == null)
 			{
 				return 1L;
@@ -140,7 +141,7 @@ namespace ProcessMemory
 
 		public byte[] Read(long handle)
 		{
-			App.Hid.Device.OverlappedHidDevice device = this.FindDevice(handle);
+			OverlappedHidDevice device = this.FindDevice(handle);
 			if (device == null)
 			{
 				return null;
@@ -150,7 +151,7 @@ namespace ProcessMemory
 
 		public long Protect(long handle, DeviceStates.DeviceState state)
 		{
-			App.Hid.Device.OverlappedHidDevice device = this.FindDevice(handle);
+			OverlappedHidDevice device = this.FindDevice(handle);
 			if (device == null)
 			{
 				return 1L;
@@ -161,13 +162,13 @@ namespace ProcessMemory
 
 		public long Unprotect(long handle, DeviceStates.DeviceState state)
 		{
-			App.Hid.Device.OverlappedHidDevice device = this.FindDevice(handle);
+			OverlappedHidDevice device = this.FindDevice(handle);
 			if (device == null)
 			{
                 ErrorReporting.ErrorReporter.PushOrClear(ErrorCodes.ErrorCode.DeviceNotFound);
 				return 1L;
 			}
-			if (state > (DeviceStates.DeviceState)device.GetState())
+			if (state > device.GetState())
 			{
                 ErrorReporting.ErrorReporter.PushOrClear(ErrorCodes.ErrorCode.AccessDenied);
 				return 2L;
@@ -175,12 +176,12 @@ namespace ProcessMemory
 			return 0L;
 		}
 
-		private string GetDevicePath(IntPtr deviceInfoSet, ref App.Hid.Interop.NativeMethods.DeviceInterfaceData interfaceData)
+		private string GetDevicePath(IntPtr deviceInfoSet, ref NativeMethods.DeviceInterfaceData interfaceData)
 		{
 			uint requiredSize = 0u;
-			if (!App.Hid.Interop.NativeMethods.SetupDiGetDeviceInterfaceDetail(deviceInfoSet, ref interfaceData, IntPtr.Zero, 0u, ref requiredSize, IntPtr.Zero))
+			if (!NativeMethods.SetupDiGetDeviceInterfaceDetail(deviceInfoSet, ref interfaceData, IntPtr.Zero, 0u, ref requiredSize, IntPtr.Zero))
 			{
-				App.Hid.Interop.NativeMethods.DeviceInterfaceDetail detail = default(App.Hid.Interop.NativeMethods.DeviceInterfaceDetail);
+				NativeMethods.DeviceInterfaceDetail detail = default(NativeMethods.DeviceInterfaceDetail);
 				if (IntPtr.Size == 8)
 				{
 					detail.Size = 8;
@@ -189,7 +190,7 @@ namespace ProcessMemory
 				{
 					detail.Size = 5;
 				}
-				if (App.Hid.Interop.NativeMethods.SetupDiGetDeviceInterfaceDetail(deviceInfoSet, ref interfaceData, ref detail, requiredSize, ref requiredSize, IntPtr.Zero))
+				if (NativeMethods.SetupDiGetDeviceInterfaceDetail(deviceInfoSet, ref interfaceData, ref detail, requiredSize, ref requiredSize, IntPtr.Zero))
 				{
 					return detail.DevicePath;
 				}
@@ -197,16 +198,16 @@ namespace ProcessMemory
 			return null;
 		}
 
-		private App.Hid.Device.OverlappedHidDevice FindDevice(long handle)
+		private OverlappedHidDevice FindDevice(long handle)
 		{
 			if (handle == 0L)
 			{
                 ErrorReporting.ErrorReporter.PushOrClear(ErrorCodes.ErrorCode.InvalidHandle);
 				return null;
 			}
-			foreach (App.Hid.Device.OverlappedHidDevice current in this.devices)
+			foreach (OverlappedHidDevice current in this.devices)
 			{
-				if (current.GetTimeout() == handle)
+				if (current.GetHandle() == handle)
 				{
 					return current;
 				}

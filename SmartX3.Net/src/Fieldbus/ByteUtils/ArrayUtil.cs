@@ -29,7 +29,7 @@ namespace Fieldbus.ByteUtils
 		/// </summary>
 		public static short MakeShort(byte low, byte high)
 		{
-			return (short)((int)high * 256 + (int)low);
+			return (short)(high * 256 + low);
 		}
 
 		public static void CopyAll(byte[] destination, byte[] source)
@@ -47,8 +47,8 @@ namespace Fieldbus.ByteUtils
 		/// </summary>
 		public static long CompareBytes(byte[] first, byte[] second)
 		{
-			long num = (long)((first.Length > second.Length) ? second.Length : first.Length);
-			for (int i = 0; i < (int)num; i++)
+			int num = (first.Length > second.Length) ? second.Length : first.Length;
+			for (int i = 0; i < num; i++)
 			{
 				if (first[i] > second[i])
 				{

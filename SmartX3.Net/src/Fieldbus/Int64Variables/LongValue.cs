@@ -18,8 +18,8 @@ namespace Fieldbus.Int64Variables
 			this._values = new long[length];
 			this._length = length;
 			int count = values.Length;
-			long copyCount = (long)((count > length) ? length : count);
-			for (int i = 0; i < (int)copyCount; i++)
+			int copyCount = (count > length) ? length : count;
+			for (int i = 0; i < copyCount; i++)
 			{
 				this._values[i] = values[i];
 			}

@@ -24,7 +24,7 @@ namespace Fieldbus.Messages
 			this._dataLength = num;
 			if (num > 0U)
 			{
-				this._data = new byte[(long)((ulong)num)];
+				this._data = new byte[num];
 				Fieldbus.ByteUtils.ArrayUtil.CopyAll(this._data, data);
 			}
 			this._tag = tag;
@@ -35,7 +35,7 @@ namespace Fieldbus.Messages
 		{
 			// Fixed header: five uint fields (20 bytes) plus 4 reserved bytes.
 			long num = 24L;
-			num += (long)((ulong)this._dataLength);
+			num += this._dataLength;
 			return num;
 		}
 
@@ -50,25 +50,25 @@ namespace Fieldbus.Messages
 			uint dataLength = this._dataLength;
 			byte[] buffer = new byte[totalLength];
 			byte[] field = BitConverter.GetBytes(this._code);
-			Fieldbus.ByteUtils.ArrayUtil.CopyRange(buffer, offset, field, 0L, (long)field.Length);
-			offset += (long)field.Length;
+			Fieldbus.ByteUtils.ArrayUtil.CopyRange(buffer, offset, field, 0L, field.Length);
+			offset += field.Length;
 			field = BitConverter.GetBytes(this._dataLength);
-			Fieldbus.ByteUtils.ArrayUtil.CopyRange(buffer, offset, field, 0L, (long)field.Length);
-			offset += (long)field.Length;
+			Fieldbus.ByteUtils.ArrayUtil.CopyRange(buffer, offset, field, 0L, field.Length);
+			offset += field.Length;
 			field = BitConverter.GetBytes(this._tag);
-			Fieldbus.ByteUtils.ArrayUtil.CopyRange(buffer, offset, field, 0L, (long)field.Length);
-			offset += (long)field.Length;
+			Fieldbus.ByteUtils.ArrayUtil.CopyRange(buffer, offset, field, 0L, field.Length);
+			offset += field.Length;
 			field = BitConverter.GetBytes(this._arg1);
-			Fieldbus.ByteUtils.ArrayUtil.CopyRange(buffer, offset, field, 0L, (long)field.Length);
-			offset += (long)field.Length;
+			Fieldbus.ByteUtils.ArrayUtil.CopyRange(buffer, offset, field, 0L, field.Length);
+			offset += field.Length;
 			field = BitConverter.GetBytes(this._arg2);
-			Fieldbus.ByteUtils.ArrayUtil.CopyRange(buffer, offset, field, 0L, (long)field.Length);
-			offset += (long)field.Length;
+			Fieldbus.ByteUtils.ArrayUtil.CopyRange(buffer, offset, field, 0L, field.Length);
+			offset += field.Length;
 			// Skips the 4 reserved bytes, which stay zero.
 			offset += 4L;
 			if (this._data != null)
 			{
-				Fieldbus.ByteUtils.ArrayUtil.CopyRange(buffer, offset, this._data, 0L, (long)((ulong)dataLength));
+				Fieldbus.ByteUtils.ArrayUtil.CopyRange(buffer, offset, this._data, 0L, dataLength);
 			}
 			return buffer;
 		}

@@ -12,7 +12,7 @@ namespace Fieldbus.Time
 
 		internal static DateTime FromMinutes(long minutes)
 		{
-			TimeSpan timeSpan = TimeSpan.FromMinutes((double)minutes);
+			TimeSpan timeSpan = TimeSpan.FromMinutes(minutes);
 			DateTime dateTime = new DateTime(2011, 1, 1);
 			return dateTime + timeSpan;
 		}

@@ -18,8 +18,8 @@ namespace Fieldbus.UInt64Variables
 			this._values = new ulong[length];
 			this._length = length;
 			int count = values.Length;
-			long copyCount = (long)((count > length) ? length : count);
-			for (int i = 0; i < (int)copyCount; i++)
+			int copyCount = (count > length) ? length : count;
+			for (int i = 0; i < copyCount; i++)
 			{
 				this._values[i] = values[i];
 			}

@@ -24,7 +24,7 @@ namespace Fieldbus.Hid.Device
 		private uint featureReportLength;
 		private IntPtr deviceHandle;
 		private String devicePath;
-		private long timeout;
+		private long handle;
 		private DeviceState state;
 		private Byte[] reportBuffer;
 		private ValueBuffer channels;
@@ -51,7 +51,7 @@ namespace Fieldbus.Hid.Device
 		}
 
 		// Constructor
-		public OverlappedHidDevice (String path, long timeout)
+		public OverlappedHidDevice (String path, long handle)
 		{
 			// Starting with an invalid handle makes the first ReadReport or WriteReport call Open
 			// through EnsureConnected.
@@ -65,7 +65,7 @@ namespace Fieldbus.Hid.Device
 				false,                      // initial state
 				"");						  // no name
 			devicePath = path;
-			this.timeout = timeout;
+			this.handle = handle;
 			overlapped.OffsetLow = 0;
 			overlapped.OffsetHigh = 0;
 			// The read signals this event. Because it is auto-reset, a successful wait resets it
@@ -150,8 +150,7 @@ namespace Fieldbus.Hid.Device
 
 		/// <summary>
 		/// Returns 0 on success, 1 when the device cannot be opened or the wait times out, 2 for
-		/// any other wait result. The wait uses the timeout argument, not the one given to the
-		/// constructor.
+		/// any other wait result. The wait lasts timeout milliseconds.
 		/// </summary>
 		public Int64 ReadReport ( Byte[] buffer, int timeout )
 		{
@@ -239,8 +238,8 @@ namespace Fieldbus.Hid.Device
 			// Sized to the output report length, which includes the report ID. Byte 0 stays 0 as
 			// the ID, and the buffer's first length-1 bytes follow; with length 9, 8 bytes are
 			// sent.
-			Byte[] outputReport = new Byte[GetWriteReportLength()+0];
-			Array.Copy( buffer, 0, outputReport, 1, GetWriteReportLength()-1);	
+			Byte[] outputReport = new Byte[GetOutputReportLength()];
+			Array.Copy( buffer, 0, outputReport, 1, GetOutputReportLength()-1);	
 			
 			Int32 lngBytesWritten = 0;
 			// No OVERLAPPED is passed, so this write completes before returning.
@@ -292,14 +291,14 @@ namespace Fieldbus.Hid.Device
 			if(!IsConnected() && 0L != Open())
 				return 1;
 
-			return (long)0;
+			return 0;
 		}
 
 		/// <summary>
 		/// Output report length from HidP_GetCaps, including the report ID byte. It is zero until
 		/// Open has succeeded.
 		/// </summary>
-		public uint GetWriteReportLength ()
+		public uint GetOutputReportLength ()
 		{
 			return this.outputReportLength;
 		}
@@ -324,9 +323,9 @@ namespace Fieldbus.Hid.Device
 			this.devicePath = path;
 		}
 
-		public Int64 GetTimeout ()
+		public Int64 GetHandle ()
 		{
-			return this.timeout;
+			return this.handle;
 		}
 
 		public Byte[] GetReportBuffer ()
