@@ -39,7 +39,7 @@ Public Class DeepBox
     Private Sub DeepBox_SelectedIndexChanged(sender As Object, e As EventArgs) Handles Me.SelectedIndexChanged
         Try
             ' The clamp keeps _MySel in 0..3; no selection (-1) stores 0.
-            _MySel = CType(Math.Max(Math.Min(SelectedIndex, 3), 0), DeepType)
+            _MySel = CType(Math.Max(Math.Min(SelectedIndex, DeepType.TwoDeep), DeepType.SingleDeep), DeepType)
         Catch ex As Exception
 
         End Try

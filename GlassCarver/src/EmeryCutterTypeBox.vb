@@ -31,8 +31,8 @@ Public Class EmeryCutterTypeBox
         ' The items are rebuilt on every Enter, so clearing first keeps exactly four entries.
         MyBase.Items.Clear()
         ' Only enum values 0 to 3 are listed, in that order.
-        For i As EmeryCutterType = 0 To 3
-            MyBase.Items.Add(CType(i, EmeryCutterType).ToString)
+        For i As EmeryCutterType = EmeryCutterType.V To EmeryCutterType.O
+            MyBase.Items.Add(i.ToString)
         Next
         MyBase.SelectedIndex = _MyEmeryCutterType
     End Sub

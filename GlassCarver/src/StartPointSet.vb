@@ -34,7 +34,7 @@ Public Class StartPointSet
 
     Private Sub StartPointSet_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         StartPointCombo.Items.Clear()
-        For i As StartPointType = StartPointType.左下角点 To CType(3, StartPointType)
+        For i As StartPointType = StartPointType.左下角点 To StartPointType.RightTop
             StartPointCombo.Items.Add(i.ToString)
         Next
         StartPointCombo.SelectedIndex = _MySp
