@@ -5,7 +5,7 @@ namespace NativeInterop
     /// </summary>
     internal interface INativeApi
     {
-        long QueryRange(uint first, uint last, out long[] handles);
+        long QueryRange(uint vendorId, uint productId, out long[] handles);
         long Release(long handle);
         long Create();
         long Transform(long handle, byte[] input, byte[] output, int timeout);

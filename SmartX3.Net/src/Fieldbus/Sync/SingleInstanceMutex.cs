@@ -76,7 +76,7 @@ namespace Fieldbus.Sync
 				SingleInstanceMutex._isOwned = false;
 				// Waits with no timeout, leaving the synchronization context first; any exception,
 				// including an abandoned mutex, gives 2.
-				if (!SingleInstanceMutex._mutex.WaitOne(-1, true))
+				if (!SingleInstanceMutex._mutex.WaitOne(Timeout.Infinite, true))
 				{
 					return 1L;
 				}

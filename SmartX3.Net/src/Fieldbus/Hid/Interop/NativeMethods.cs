@@ -97,7 +97,7 @@ namespace Fieldbus.Hid.Interop
 		public const int DeviceRemoveComplete = 0x8004; // Change event type
 		public const int DigcfPresent = 2;          // DIGCF_PRESENT
 		public const int DigcfDeviceInterface = 0x10;          // DIGCF_DEVICEINTERFACE
-		public const int OpenExisting = 5;          // Device interface type
+		public const int DeviceTypeDeviceInterface = 5;          // Device interface type
 		public const int DeviceNotifyWindowHandle = 0;          // Notification recipient is a window handle
 
 		// API constants
