@@ -114,7 +114,7 @@ Partial Public Class xPart
     ReadOnly Property Shapes1() As ArrayList
         Get
             Dim _NewShapes As New ArrayList
-            Dim Nkj, i As Long
+            Dim shapeIndex, i As Long
             Dim SpartPolyline As xPolyline
             Dim DpartPolyline As xPolyline
             Dim Ptemp As xPoint
@@ -122,18 +122,18 @@ Partial Public Class xPart
             Dim _Bulges As New ArrayList
             Dim xtemp As xShape, ntemp As xPoint, xt As xText
             If _Shapes.Count > 0 Then
-                For Nkj = 0 To _Shapes.Count - 1
-                    xtemp = _Shapes(Nkj)
+                For shapeIndex = 0 To _Shapes.Count - 1
+                    xtemp = _Shapes(shapeIndex)
                     If UCase(xtemp.ShapeType) = UCase("Text") Then
-                        xt = _Shapes(Nkj)
+                        xt = _Shapes(shapeIndex)
                         xt = New xText(xt)
                         _NewShapes.Add(xt)
                     ElseIf UCase(xtemp.ShapeType) = UCase("Point") Then
-                        ntemp = _Shapes(Nkj)
+                        ntemp = _Shapes(shapeIndex)
                         ntemp = New xPoint(ntemp)
                         _NewShapes.Add(ntemp)
                     Else
-                        SpartPolyline = _Shapes(Nkj)
+                        SpartPolyline = _Shapes(shapeIndex)
                         DpartPolyline = New xPolyline
                         _Points = New ArrayList
                         _Bulges = New ArrayList
@@ -216,27 +216,27 @@ Partial Public Class xPart
     ''' unchanged.
     ''' </summary>
     Public Sub ToPolyline()
-        Dim Nkj As Long
+        Dim shapeIndex As Long
         Dim tmpShapes As New ArrayList
         Dim tmpList As ArrayList
         Try
             tmpList = Me.Shapes
-            For Nkj = 0 To Me.Shapes.Count - 1
-                Select Case UCase(CType(tmpList(Nkj), xShape).ShapeType)
+            For shapeIndex = 0 To Me.Shapes.Count - 1
+                Select Case UCase(CType(tmpList(shapeIndex), xShape).ShapeType)
                     Case UCase("Spline")
-                        tmpShapes.Add(CType(tmpList(Nkj), xSpline).ToPolyline(0.1))
+                        tmpShapes.Add(CType(tmpList(shapeIndex), xSpline).ToPolyline(0.1))
                     Case UCase("Ellipse")
-                        tmpShapes.Add(CType(tmpList(Nkj), xEllipse).ToPolyline(0.25))
+                        tmpShapes.Add(CType(tmpList(shapeIndex), xEllipse).ToPolyline(0.25))
                     Case UCase("EllipseArc")
-                        tmpShapes.Add(CType(tmpList(Nkj), xEllipseArc).ToPolyline(0.25))
+                        tmpShapes.Add(CType(tmpList(shapeIndex), xEllipseArc).ToPolyline(0.25))
                     Case UCase("Arc")
-                        tmpShapes.Add(CType(tmpList(Nkj), xArc).ToPolyline)
+                        tmpShapes.Add(CType(tmpList(shapeIndex), xArc).ToPolyline)
                     Case UCase("Line")
-                        tmpShapes.Add(CType(tmpList(Nkj), xLine).ToPolyline)
+                        tmpShapes.Add(CType(tmpList(shapeIndex), xLine).ToPolyline)
                     Case UCase("Circle")
-                        tmpShapes.Add(CType(tmpList(Nkj), xCircle).ToPolyline)
+                        tmpShapes.Add(CType(tmpList(shapeIndex), xCircle).ToPolyline)
                     Case Else
-                        tmpShapes.Add(CType(tmpList(Nkj), xShape))
+                        tmpShapes.Add(CType(tmpList(shapeIndex), xShape))
                 End Select
             Next
             Me.Shapes = tmpShapes
@@ -253,7 +253,7 @@ Partial Public Class xPart
     ''' </summary>
     Public Sub LinkPolylines()
         Dim GotoNext As Boolean
-        Dim NkjJ, i As Long
+        Dim listIndex, i As Long
         Dim Circles As New ArrayList 'ArrayList of circles
         Dim Markers As New ArrayList 'Position Markers
         Dim Outside As New ArrayList 'outside Profile
@@ -261,7 +261,7 @@ Partial Public Class xPart
         Dim Kerfs As New ArrayList 'Kerf Polyline
         Dim NewShapes As New ArrayList 'Text shapes
         Dim Duan As xPolyline, Chang As xPolyline
-        Dim tmpCkj, tmpDshape As xShape
+        Dim currentShape, tmpDshape As xShape
         Dim NoutSides As New ArrayList
         Dim tempShapes As New ArrayList
         Dim PcircL As New ArrayList 'Circle and larrow Head
@@ -269,8 +269,8 @@ Partial Public Class xPart
         Try
             If tempShapes.Count > 0 Then ' If part to link not nothing
                 ' The first task is to sort the shapes as their layers
-                For NkjJ = 0 To tempShapes.Count - 1
-                    tmpDshape = tempShapes(NkjJ)
+                For listIndex = 0 To tempShapes.Count - 1
+                    tmpDshape = tempShapes(listIndex)
                     If UCase(tmpDshape.ShapeType) = UCase("Text") Or UCase(tmpDshape.ShapeType) = UCase("Mtext") Then
                         NewShapes.Add(tmpDshape)
                     ElseIf UCase(tmpDshape.ShapeType) = UCase("Point") Then
@@ -291,21 +291,21 @@ Partial Public Class xPart
                 Next
                 ' To Link markers
                 If Markers.Count > 1 Then
-                    NkjJ = 0
-                    ' After a successful join NkjJ is not advanced, so the grown polyline is tried
+                    listIndex = 0
+                    ' After a successful join listIndex is not advanced, so the grown polyline is tried
                     ' again against all later ones until nothing more attaches. Joined partners
                     ' are flagged with Note = "Del" instead of being removed, which keeps the
                     ' indices of the inner For loop valid. They are filtered out after all groups
                     ' are linked.
-                    Do While NkjJ <= Markers.Count - 2
+                    Do While listIndex <= Markers.Count - 2
                         GotoNext = False
-                        tmpCkj = Markers(NkjJ)
-                        If Not UCase(tmpCkj.ShapeType) = UCase("Circle") And Not tmpCkj.Note = "Del" Then 'If Just one or less polyline Nothing to link
-                            Duan = tmpCkj
+                        currentShape = Markers(listIndex)
+                        If Not UCase(currentShape.ShapeType) = UCase("Circle") And Not currentShape.Note = "Del" Then 'If Just one or less polyline Nothing to link
+                            Duan = currentShape
                             ' A polyline for which ReConfirmClosed is True is already a finished
                             ' contour and is never used as the base of a join.
                             If Not Duan.ReConfirmClosed Then                     ' to link polylines if not polylines
-                                For i = NkjJ + 1 To Markers.Count - 1
+                                For i = listIndex + 1 To Markers.Count - 1
                                     tmpDshape = Markers(i)
                                     If Not UCase(tmpDshape.ShapeType) = UCase("Circle") And Not tmpDshape.Note = "Del" Then   'just Check and link polyline the same layer
                                         Chang = tmpDshape
@@ -314,7 +314,7 @@ Partial Public Class xPart
                                             ' Stores the same objects back at the same positions,
                                             ' so the list length never changes while it is being
                                             ' walked.
-                                            Markers.RemoveAt(NkjJ) : Markers.Insert(NkjJ, Duan)
+                                            Markers.RemoveAt(listIndex) : Markers.Insert(listIndex, Duan)
                                             Markers.RemoveAt(i) : Markers.Insert(i, Chang)
                                             GotoNext = True
                                         End If
@@ -323,26 +323,26 @@ Partial Public Class xPart
                                 Next
                             End If
                         End If
-                        If Not GotoNext Then NkjJ = NkjJ + 1
+                        If Not GotoNext Then listIndex = listIndex + 1
                     Loop
                 End If
                 'to link outside and inside
                 If Inside.Count > 1 Then
-                    NkjJ = 0
-                    Do While NkjJ <= Inside.Count - 2
+                    listIndex = 0
+                    Do While listIndex <= Inside.Count - 2
                         GotoNext = False
-                        tmpCkj = Inside(NkjJ)
-                        If Not UCase(tmpCkj.ShapeType) = UCase("Circle") And Not tmpCkj.Note = "Del" Then 'If Just one or less polyline Nothing to link            
-                            Duan = tmpCkj
+                        currentShape = Inside(listIndex)
+                        If Not UCase(currentShape.ShapeType) = UCase("Circle") And Not currentShape.Note = "Del" Then 'If Just one or less polyline Nothing to link            
+                            Duan = currentShape
                             If Not Duan.ReConfirmClosed Then                     ' to link polylines if not polylines
-                                For i = NkjJ + 1 To Inside.Count - 1
+                                For i = listIndex + 1 To Inside.Count - 1
                                     tmpDshape = Inside(i)
                                     If Not UCase(tmpDshape.ShapeType) = UCase("Circle") And Not tmpDshape.Note = "Del" Then 'just Check and link polyline the same type
                                         Chang = tmpDshape
                                         If Not Chang.ReConfirmClosed And (Duan.Layer = Chang.Layer) Then
                                             If Duan.AddaPolylinetoMe(Chang) Then
                                                 Chang.Note = "Del"
-                                                Inside.RemoveAt(NkjJ) : Inside.Insert(NkjJ, Duan)
+                                                Inside.RemoveAt(listIndex) : Inside.Insert(listIndex, Duan)
                                                 Inside.RemoveAt(i) : Inside.Insert(i, Chang)
                                                 GotoNext = True
                                             End If
@@ -351,19 +351,19 @@ Partial Public Class xPart
                                 Next
                             End If
                         End If
-                        If Not GotoNext Then NkjJ = NkjJ + 1
+                        If Not GotoNext Then listIndex = listIndex + 1
                     Loop
                 End If
                 ' Kerf pieces are joined whether or not they are closed, and GotoNext stays False
                 ' in this block, so each kerf is scanned once as the base.
                 If Kerfs.Count > 1 Then
-                    NkjJ = 0
-                    Do While NkjJ <= Kerfs.Count - 2
+                    listIndex = 0
+                    Do While listIndex <= Kerfs.Count - 2
                         GotoNext = False
-                        tmpCkj = Kerfs(NkjJ)
-                        If Not UCase(tmpCkj.ShapeType) = UCase("Circle") And Not tmpCkj.Note = "Del" Then 'If Just one or Zero polyline Nothing to link
-                            Duan = tmpCkj
-                            For i = NkjJ + 1 To Kerfs.Count - 1
+                        currentShape = Kerfs(listIndex)
+                        If Not UCase(currentShape.ShapeType) = UCase("Circle") And Not currentShape.Note = "Del" Then 'If Just one or Zero polyline Nothing to link
+                            Duan = currentShape
+                            For i = listIndex + 1 To Kerfs.Count - 1
                                 tmpDshape = Kerfs(i)
                                 If Not UCase(tmpDshape.ShapeType) = UCase("Circle") And Not tmpDshape.Note = "Del" Then 'just Check and link polyline the same type
                                     Chang = tmpDshape
@@ -372,46 +372,46 @@ Partial Public Class xPart
                                     If Duan.Layer = Chang.Layer And Duan.Layer = "KERFOFF" Then
                                         If Duan.AddaPolylinetoMe(Chang) Then
                                             Chang.Note = "Del"
-                                            Kerfs.RemoveAt(NkjJ) : Kerfs.Insert(NkjJ, Duan)
+                                            Kerfs.RemoveAt(listIndex) : Kerfs.Insert(listIndex, Duan)
                                             Kerfs.RemoveAt(i) : Kerfs.Insert(i, Chang)
                                         End If
                                     ElseIf (Duan.Layer = "KERFLEFT" And Chang.Layer = "KERFRIGHT") Or (Duan.Layer = "KERFRIGHT" And Chang.Layer = "KERFLEFT") Then
                                         If (Duan.StartPoint.Distance(Duan.StartPoint) <= MySet.MaxJoinClearance) Or (Duan.EndPoint.Distance(Duan.EndPoint) <= MySet.MaxJoinClearance) Then
                                             Duan.AddaPolylinetoMe(Chang)
                                             Chang.Note = "Del"
-                                            Kerfs.RemoveAt(NkjJ) : Kerfs.Insert(NkjJ, Duan)
+                                            Kerfs.RemoveAt(listIndex) : Kerfs.Insert(listIndex, Duan)
                                             Kerfs.RemoveAt(i) : Kerfs.Insert(i, Chang)
                                         End If
                                     Else
                                         If (Duan.StartPoint.Distance(Duan.EndPoint) <= MySet.MaxJoinClearance) Or (Duan.EndPoint.Distance(Duan.StartPoint) <= MySet.MaxJoinClearance) Then
                                             Duan.AddaPolylinetoMe(Chang)
                                             Chang.Note = "Del"
-                                            Kerfs.RemoveAt(NkjJ) : Kerfs.Insert(NkjJ, Duan)
+                                            Kerfs.RemoveAt(listIndex) : Kerfs.Insert(listIndex, Duan)
                                             Kerfs.RemoveAt(i) : Kerfs.Insert(i, Chang)
                                         End If
                                     End If
                                 End If
                             Next
                         End If
-                        If Not GotoNext Then NkjJ = NkjJ + 1
+                        If Not GotoNext Then listIndex = listIndex + 1
                     Loop
                 End If
                 ' to link NoutSides
                 If NoutSides.Count > 1 Then
-                    NkjJ = 0
-                    Do While NkjJ <= NoutSides.Count - 2
+                    listIndex = 0
+                    Do While listIndex <= NoutSides.Count - 2
                         GotoNext = False
-                        tmpCkj = NoutSides(NkjJ)
-                        If Not UCase(tmpCkj.ShapeType) = UCase("Circle") And Not tmpCkj.Note = "Del" Then 'If Just one or Zero polyline Nothing to link
-                            Duan = tmpCkj
+                        currentShape = NoutSides(listIndex)
+                        If Not UCase(currentShape.ShapeType) = UCase("Circle") And Not currentShape.Note = "Del" Then 'If Just one or Zero polyline Nothing to link
+                            Duan = currentShape
                             If Not Duan.ReConfirmClosed Then
-                                For i = NkjJ + 1 To NoutSides.Count - 1
+                                For i = listIndex + 1 To NoutSides.Count - 1
                                     tmpDshape = NoutSides(i)
                                     If Not UCase(tmpDshape.ShapeType) = UCase("Circle") And Not tmpDshape.Note = "Del" Then 'just Check and link polyline the same type
                                         Chang = tmpDshape
                                         If Not Chang.ReConfirmClosed And Duan.AddaPolylinetoMe(Chang) Then
                                             Chang.Note = "Del"
-                                            NoutSides.RemoveAt(NkjJ) : NoutSides.Insert(NkjJ, Duan)
+                                            NoutSides.RemoveAt(listIndex) : NoutSides.Insert(listIndex, Duan)
                                             NoutSides.RemoveAt(i) : NoutSides.Insert(i, Chang)
                                             GotoNext = True
                                         End If
@@ -419,52 +419,52 @@ Partial Public Class xPart
                                 Next
                             End If
                         End If
-                        If Not GotoNext Then NkjJ = NkjJ + 1
+                        If Not GotoNext Then listIndex = listIndex + 1
                     Loop
                 End If
             End If
             ' Drops the pieces flagged "Del" while linking, keeping each list's remaining order.
             tempShapes = New ArrayList
             ' First delete the deleted markers
-            For NkjJ = 0 To Markers.Count - 1
-                tmpCkj = Markers(NkjJ)
-                If Not tmpCkj.Note = "Del" Then
-                    tempShapes.Add(tmpCkj)
+            For listIndex = 0 To Markers.Count - 1
+                currentShape = Markers(listIndex)
+                If Not currentShape.Note = "Del" Then
+                    tempShapes.Add(currentShape)
                 End If
             Next
             Markers = tempShapes
             tempShapes = New ArrayList
             ' Then to get the outsides
-            For NkjJ = 0 To Inside.Count - 1
-                tmpCkj = Inside(NkjJ)
-                If Not tmpCkj.Note = "Del" Then
-                    If Not UCase(tmpCkj.ShapeType) = UCase("Circle") Then
-                        Duan = tmpCkj
+            For listIndex = 0 To Inside.Count - 1
+                currentShape = Inside(listIndex)
+                If Not currentShape.Note = "Del" Then
+                    If Not UCase(currentShape.ShapeType) = UCase("Circle") Then
+                        Duan = currentShape
                         ' Everything left on OUTSIDE or INSIDE is marked closed, even when joining
                         ' did not bring its ends together.
                         Duan.Closed = True
                         tempShapes.Add(Duan)
                     Else
-                        tempShapes.Add(tmpCkj)
+                        tempShapes.Add(currentShape)
                     End If
                 End If
             Next
             Inside = tempShapes
             tempShapes = New ArrayList
             ' Then to get the KERF
-            For NkjJ = 0 To Kerfs.Count - 1
-                tmpCkj = Kerfs(NkjJ)
-                If Not tmpCkj.Note = "Del" Then
-                    tempShapes.Add(tmpCkj)
+            For listIndex = 0 To Kerfs.Count - 1
+                currentShape = Kerfs(listIndex)
+                If Not currentShape.Note = "Del" Then
+                    tempShapes.Add(currentShape)
                 End If
             Next
             Kerfs = tempShapes
             tempShapes = New ArrayList
-            For NkjJ = 0 To NoutSides.Count - 1
-                tmpCkj = NoutSides(NkjJ)
-                If Not tmpCkj.Note = "Del" Then
-                    If Not UCase(tmpCkj.ShapeType) = UCase("Circle") Then
-                        Duan = tmpCkj
+            For listIndex = 0 To NoutSides.Count - 1
+                currentShape = NoutSides(listIndex)
+                If Not currentShape.Note = "Del" Then
+                    If Not UCase(currentShape.ShapeType) = UCase("Circle") Then
+                        Duan = currentShape
                         ' An open polyline left after linking goes to SetLoopOrKerf. Shapes is
                         ' first replaced by its arrowheads, the markers, the inside contours and
                         ' the polyline itself, and GetImage is passed after that. Markers and
@@ -491,7 +491,7 @@ Partial Public Class xPart
                             tempShapes.Add(Duan)
                         End If
                     Else
-                        tempShapes.Add(tmpCkj)
+                        tempShapes.Add(currentShape)
                     End If
                 End If
             Next
@@ -518,7 +518,7 @@ Partial Public Class xPart
     ''' the INSIDE hole, so it becomes OUTSIDE again.
     ''' </summary>
     Public Sub ShapesToInorouts(ByRef Inouts As ArrayList, ByVal Others As ArrayList)
-        Dim NkJ, i As Long
+        Dim otherIndex, i As Long
         Dim Nolyl As xShape
         Dim Tpolyl As xShape
         Try
@@ -534,8 +534,8 @@ Partial Public Class xPart
                 SortAsperArea(Inouts)
                 ' Walks Others from the end of an ascending sort, so the largest shapes come first
                 ' and a shape's enclosing contour is already in Inouts when the shape is reached.
-                For NkJ = Others.Count - 1 To 0 Step -1
-                    Tpolyl = Others(NkJ)
+                For otherIndex = Others.Count - 1 To 0 Step -1
+                    Tpolyl = Others(otherIndex)
                     For i = 0 To Inouts.Count - 1
                         Nolyl = Inouts(i)
                         ' The cheap area test rules out shapes too small to contain Tpolyl before
@@ -554,8 +554,8 @@ ad:                 Inouts.Add(Tpolyl)
                     ' Sorts again after every insert so the smallest-first search above stays
                     ' correct.
                     SortAsperArea(Inouts)
-                    Others.RemoveAt(NkJ)
-                Next NkJ
+                    Others.RemoveAt(otherIndex)
+                Next otherIndex
             End If
         Catch ex As Exception
 
@@ -567,7 +567,7 @@ ad:                 Inouts.Add(Tpolyl)
     ''' result is then False.
     ''' </summary>
     Public Function ShapeInShape(ByVal InShape As xShape, ByVal OutShape As xShape) As Boolean
-        Dim Nkj As Boolean
+        Dim allPointsInside As Boolean
         Dim Inss, Outss As New ArrayList
         Try
             If InShape.GetArea = OutShape.GetArea Then Return False
@@ -589,11 +589,11 @@ ad:                 Inouts.Add(Tpolyl)
                 Dim Outcirc As xCircle = OutShape
                 Dim Inss1 As xPolyline = InShape
                 Inss = Inss1.GetMZX(0.5)
-                Nkj = True
+                allPointsInside = True
                 For i As Long = 0 To Inss.Count - 1
-                    Nkj = Nkj And Outcirc.Cp.Distance(Inss(i)) < Outcirc.R
+                    allPointsInside = allPointsInside And Outcirc.Cp.Distance(Inss(i)) < Outcirc.R
                 Next
-                Return Nkj
+                Return allPointsInside
             Else
                 If UCase(InShape.ShapeType) = UCase("Circle") Then
                     Dim Incirc As xCircle = InShape
@@ -645,27 +645,27 @@ ad:                 Inouts.Add(Tpolyl)
     ''' 1 items are left as they are.
     ''' </summary>
     Public Sub SortAsperArea(ByRef InList As ArrayList)
-        Dim Nkj As Long
+        Dim outerIndex As Long
         Dim i As Long
         Dim AreaList As New ArrayList
         Dim Sk As xShape
         Dim temp As Double
         Try
             If InList.Count > 1 Then
-                For Nkj = 0 To InList.Count - 1
-                    AreaList.Add(CType(InList(Nkj), xShape).GetArea)
+                For outerIndex = 0 To InList.Count - 1
+                    AreaList.Add(CType(InList(outerIndex), xShape).GetArea)
                 Next
-                For Nkj = 0 To AreaList.Count - 2
-                    For i = Nkj + 1 To AreaList.Count - 1
-                        If CType(AreaList(Nkj), Double) > CType(AreaList(i), Double) Then
+                For outerIndex = 0 To AreaList.Count - 2
+                    For i = outerIndex + 1 To AreaList.Count - 1
+                        If CType(AreaList(outerIndex), Double) > CType(AreaList(i), Double) Then
                             temp = CType(AreaList(i), Double)
                             ' Each swap is a RemoveAt and Insert at the same index, so the lengths
                             ' of both lists never change.
-                            AreaList.RemoveAt(i) : AreaList.Insert(i, AreaList(Nkj))
-                            AreaList.RemoveAt(Nkj) : AreaList.Insert(Nkj, temp)
+                            AreaList.RemoveAt(i) : AreaList.Insert(i, AreaList(outerIndex))
+                            AreaList.RemoveAt(outerIndex) : AreaList.Insert(outerIndex, temp)
                             Sk = InList(i)
-                            InList.RemoveAt(i) : InList.Insert(i, InList(Nkj))
-                            InList.RemoveAt(Nkj) : InList.Insert(Nkj, Sk)
+                            InList.RemoveAt(i) : InList.Insert(i, InList(outerIndex))
+                            InList.RemoveAt(outerIndex) : InList.Insert(outerIndex, Sk)
                         End If
                     Next
                 Next
@@ -679,7 +679,7 @@ ad:                 Inouts.Add(Tpolyl)
     ''' needs that END to store the last shape.
     ''' </summary>
     Public Sub SavePart(Optional ByVal FileName As String = "")
-        Dim Nejd, i As Long
+        Dim itemIndex, i As Long
         Dim AST, Askz As New ArrayList
         Dim ShapeC As xPolyline
         Dim xDT As xPoint
@@ -687,9 +687,9 @@ ad:                 Inouts.Add(Tpolyl)
         Dim xTD As xText
         Dim Stringe() As String
         AST.Add(_PartName & "," & _PartThickness.ToString & "," & _Material & "," & _Quantity.ToString & "," & _MirrorQty.ToString & "," & _Note)
-        Nejd = (_Shapes.Count - 1)
-        If Nejd >= 0 Then
-            For i = 0 To Nejd
+        itemIndex = (_Shapes.Count - 1)
+        If itemIndex >= 0 Then
+            For i = 0 To itemIndex
                 xD = _Shapes(i)
                 ' Expects only polylines, points and texts in _Shapes; ToPolyline converts curves
                 ' beforehand.
@@ -710,8 +710,8 @@ ad:                 Inouts.Add(Tpolyl)
         AST.Add("END")
 
         ReDim Stringe(AST.Count - 1)
-        For Nejd = 0 To AST.Count - 1
-            Stringe(Nejd) = AST(Nejd)
+        For itemIndex = 0 To AST.Count - 1
+            Stringe(itemIndex) = AST(itemIndex)
         Next
         WriteFile(Stringe, FileName)
     End Sub
@@ -721,19 +721,19 @@ ad:                 Inouts.Add(Tpolyl)
     ''' keyword, with the keyword first, go to the matching shape's Part setter.
     ''' </summary>
     Public Sub ReadPart(Optional ByVal FileName As String = "")
-        Dim Nekj As Long
+        Dim lineIndex As Long
         Dim TX As xText
         Dim AEA As xPoint
         Dim ANM As xPolyline
-        Dim Anj, ManZ As New ArrayList
+        Dim fileLines, ManZ As New ArrayList
         Dim Nk() As String
         Dim Astrings As String
 
-        Anj = ReadFile(FileName)
+        fileLines = ReadFile(FileName)
         ' An empty file, or one with only the header line, adds nothing. Header fields are taken
         ' only when the header splits into at least 6 fields.
-        If Anj.Count > 1 Then
-            Astrings = Anj(0)
+        If fileLines.Count > 1 Then
+            Astrings = fileLines(0)
             Nk = Split(Astrings, ",")
             If Nk.Count >= 6 Then
                 _PartName = Nk(0)
@@ -745,8 +745,8 @@ ad:                 Inouts.Add(Tpolyl)
                 _MirrorQty = Int(Val(Nk(4)))
                 _Note = Nk(5)
             End If
-            For Nekj = 1 To Anj.Count - 1
-                Astrings = Anj(Nekj)
+            For lineIndex = 1 To fileLines.Count - 1
+                Astrings = fileLines(lineIndex)
                 ' Maps these spellings to the same layers as KERFLEFT, KERFRIGHT and KERFOFF, so
                 ' files using either spelling load alike.
                 If Astrings = "LEFTKERF" Then
@@ -793,19 +793,19 @@ ad:                 Inouts.Add(Tpolyl)
     ''' these layers, both become (0,0).
     ''' </summary>
     Public Sub GetMaxpAndMinp(ByRef Maxp As xPoint, ByRef Minp As xPoint)
-        Dim Nnf As Long
+        Dim shapeIndex As Long
         Dim xsn As String
         Dim Outside, inside, Kerf, Markers As New ArrayList
-        Dim Nncd As New ArrayList
+        Dim textShapes As New ArrayList
         Dim Maxp2 As New xPoint(0, 0), Minp2 As New xPoint(0, 0)
         Dim polyll As xPolyline, Text1 As xText
         If _Shapes.Count > 0 Then
-            For Nnf = 0 To _Shapes.Count - 1
-                If UCase(CType(_Shapes(Nnf), xShape).ShapeType) = "TEXT" Then
-                    Text1 = _Shapes(Nnf)
-                    Nncd.Add(Text1)
-                ElseIf UCase(CType(_Shapes(Nnf), xShape).ShapeType) = "POLYLINE" Then
-                    polyll = _Shapes(Nnf)
+            For shapeIndex = 0 To _Shapes.Count - 1
+                If UCase(CType(_Shapes(shapeIndex), xShape).ShapeType) = "TEXT" Then
+                    Text1 = _Shapes(shapeIndex)
+                    textShapes.Add(Text1)
+                ElseIf UCase(CType(_Shapes(shapeIndex), xShape).ShapeType) = "POLYLINE" Then
+                    polyll = _Shapes(shapeIndex)
                     xsn = UCase(polyll.Layer)
                     If xsn = "OUTSIDE" Then
                         Outside.Add(polyll)
@@ -826,8 +826,8 @@ ad:                 Inouts.Add(Tpolyl)
             Maxp = New xPoint(-9.0E+200, -9.0E+200)
             Minp = New xPoint(9.0E+200, 9.0E+200)
             If Outside.Count > 0 Then
-                For Nnf = 0 To Outside.Count - 1
-                    polyll = Outside(Nnf)
+                For shapeIndex = 0 To Outside.Count - 1
+                    polyll = Outside(shapeIndex)
                     polyll.GetMaxpAndMinp(Maxp2, Minp2)
                     ' An outside box whose maximum lies below its minimum is left out.
                     If Maxp2.X >= Minp2.X And Maxp2.Y >= Minp2.Y Then
@@ -839,8 +839,8 @@ ad:                 Inouts.Add(Tpolyl)
                 Next
             End If
             If Kerf.Count > 0 Then
-                For Nnf = 0 To Kerf.Count - 1
-                    polyll = Kerf(Nnf)
+                For shapeIndex = 0 To Kerf.Count - 1
+                    polyll = Kerf(shapeIndex)
                     polyll.GetMaxpAndMinp(Maxp2, Minp2)
                     If Maxp2.X >= Minp2.X Or Maxp2.Y >= Minp2.Y Then
                         Maxp.X = Math.Max(Maxp.X, Maxp2.X)
@@ -851,8 +851,8 @@ ad:                 Inouts.Add(Tpolyl)
                 Next
             End If
             If inside.Count > 0 Then
-                For Nnf = 0 To inside.Count - 1
-                    polyll = inside(Nnf)
+                For shapeIndex = 0 To inside.Count - 1
+                    polyll = inside(shapeIndex)
                     polyll.GetMaxpAndMinp(Maxp2, Minp2)
                     If Maxp2.X >= Minp2.X Or Maxp2.Y >= Minp2.Y Then
                         Maxp.X = Math.Max(Maxp.X, Maxp2.X)
@@ -876,20 +876,20 @@ ad:                 Inouts.Add(Tpolyl)
     ''' from the last run.
     ''' </summary>
     Public Sub GetWidthAndHeight()
-        Dim Nnf As Long
+        Dim shapeIndex As Long
         Dim xsn As String
         Dim Outside, inside, Kerf, Markers As New ArrayList
-        Dim Nncd As New ArrayList
+        Dim textShapes As New ArrayList
         Dim Maxp, Minp As xPoint
         Dim Maxp2 As New xPoint(0, 0), Minp2 As New xPoint(0, 0)
         Dim polyll As xPolyline, Text1 As xText
         If _Shapes.Count > 0 Then
-            For Nnf = 0 To _Shapes.Count - 1
-                If UCase(CType(_Shapes(Nnf), xShape).ShapeType) = "TEXT" Then
-                    Text1 = _Shapes(Nnf)
-                    Nncd.Add(Text1)
-                ElseIf UCase(CType(_Shapes(Nnf), xShape).ShapeType) = "POLYLINE" Then
-                    polyll = _Shapes(Nnf)
+            For shapeIndex = 0 To _Shapes.Count - 1
+                If UCase(CType(_Shapes(shapeIndex), xShape).ShapeType) = "TEXT" Then
+                    Text1 = _Shapes(shapeIndex)
+                    textShapes.Add(Text1)
+                ElseIf UCase(CType(_Shapes(shapeIndex), xShape).ShapeType) = "POLYLINE" Then
+                    polyll = _Shapes(shapeIndex)
                     xsn = UCase(polyll.Layer)
                     If xsn = "OUTSIDE" Then
                         Outside.Add(polyll)
@@ -909,8 +909,8 @@ ad:                 Inouts.Add(Tpolyl)
             Maxp = New xPoint(-9.0E+200, -9.0E+200)
             Minp = New xPoint(9.0E+200, 9.0E+200)
             If Outside.Count > 0 Then
-                For Nnf = 0 To Outside.Count - 1
-                    polyll = Outside(Nnf)
+                For shapeIndex = 0 To Outside.Count - 1
+                    polyll = Outside(shapeIndex)
                     polyll.GetMaxpAndMinp(Maxp2, Minp2)
                     Maxp.X = Math.Max(Maxp.X, Maxp2.X)
                     Maxp.Y = Math.Max(Maxp.Y, Maxp2.Y)
@@ -918,8 +918,8 @@ ad:                 Inouts.Add(Tpolyl)
                     Minp.Y = Math.Min(Minp.Y, Minp2.Y)
                 Next
             ElseIf Kerf.Count > 0 Then
-                For Nnf = 0 To Kerf.Count - 1
-                    polyll = Kerf(Nnf)
+                For shapeIndex = 0 To Kerf.Count - 1
+                    polyll = Kerf(shapeIndex)
                     polyll.GetMaxpAndMinp(Maxp2, Minp2)
                     Maxp.X = Math.Max(Maxp.X, Maxp2.X)
                     Maxp.Y = Math.Max(Maxp.Y, Maxp2.Y)
@@ -927,8 +927,8 @@ ad:                 Inouts.Add(Tpolyl)
                     Minp.Y = Math.Min(Minp.Y, Minp2.Y)
                 Next
             ElseIf inside.Count > 0 Then
-                For Nnf = 0 To inside.Count - 1
-                    polyll = inside(Nnf)
+                For shapeIndex = 0 To inside.Count - 1
+                    polyll = inside(shapeIndex)
                     polyll.GetMaxpAndMinp(Maxp2, Minp2)
                     Maxp.X = Math.Max(Maxp.X, Maxp2.X)
                     Maxp.Y = Math.Max(Maxp.Y, Maxp2.Y)
@@ -936,8 +936,8 @@ ad:                 Inouts.Add(Tpolyl)
                     Minp.Y = Math.Min(Minp.Y, Minp2.Y)
                 Next
             ElseIf Markers.Count > 0 Then
-                For Nnf = 0 To Markers.Count - 1
-                    polyll = Markers(Nnf)
+                For shapeIndex = 0 To Markers.Count - 1
+                    polyll = Markers(shapeIndex)
                     polyll.GetMaxpAndMinp(Maxp2, Minp2)
                     Maxp.X = Math.Max(Maxp.X, Maxp2.X)
                     Maxp.Y = Math.Max(Maxp.Y, Maxp2.Y)
@@ -960,10 +960,10 @@ ad:                 Inouts.Add(Tpolyl)
     ''' list.
     ''' </summary>
     Public Sub SetBpToCenter()
-        Dim Nnf As Long
+        Dim shapeIndex As Long
         Dim Outside, inside, Kerf As New ArrayList
         Dim Markers As New ArrayList
-        Dim Nncd As New ArrayList
+        Dim textShapes As New ArrayList
         Dim Points As New ArrayList
         Dim Maxp, Minp As xPoint
         Dim Maxp2 As New xPoint(0, 0), Minp2 As New xPoint(0, 0)
@@ -972,15 +972,15 @@ ad:                 Inouts.Add(Tpolyl)
         Dim Polyg As xPolyline, Text1 As xText
         Dim xsn As String
         If _Shapes.Count > 0 Then
-            For Nnf = 0 To _Shapes.Count - 1
-                If UCase(CType(_Shapes(Nnf), xShape).ShapeType) = "TEXT" Then
-                    Text1 = _Shapes(Nnf)
-                    Nncd.Add(Text1)
-                ElseIf UCase(CType(_Shapes(Nnf), xShape).ShapeType) = UCase("Point") Then
-                    Cp = _Shapes(Nnf)
+            For shapeIndex = 0 To _Shapes.Count - 1
+                If UCase(CType(_Shapes(shapeIndex), xShape).ShapeType) = "TEXT" Then
+                    Text1 = _Shapes(shapeIndex)
+                    textShapes.Add(Text1)
+                ElseIf UCase(CType(_Shapes(shapeIndex), xShape).ShapeType) = UCase("Point") Then
+                    Cp = _Shapes(shapeIndex)
                     Points.Add(Cp)
-                ElseIf UCase(CType(_Shapes(Nnf), xShape).ShapeType) = "POLYLINE" Then
-                    Polyg = _Shapes(Nnf)
+                ElseIf UCase(CType(_Shapes(shapeIndex), xShape).ShapeType) = "POLYLINE" Then
+                    Polyg = _Shapes(shapeIndex)
                     xsn = UCase(Polyg.Layer)
                     If xsn = "OUTSIDE" Then
                         Outside.Add(Polyg)
@@ -1000,8 +1000,8 @@ ad:                 Inouts.Add(Tpolyl)
             Maxp = New xPoint(-9.0E+200, -9.0E+200)
             Minp = New xPoint(9.0E+200, 9.0E+200)
             If Outside.Count > 0 Then
-                For Nnf = 0 To Outside.Count - 1
-                    Polyg = Outside(Nnf)
+                For shapeIndex = 0 To Outside.Count - 1
+                    Polyg = Outside(shapeIndex)
                     Polyg.GetMaxpAndMinp(Maxp2, Minp2)
                     Maxp.X = Math.Max(Maxp.X, Maxp2.X)
                     Maxp.Y = Math.Max(Maxp.Y, Maxp2.Y)
@@ -1009,8 +1009,8 @@ ad:                 Inouts.Add(Tpolyl)
                     Minp.Y = Math.Min(Minp.Y, Minp2.Y)
                 Next
             ElseIf Kerf.Count > 0 Then
-                For Nnf = 0 To Kerf.Count - 1
-                    Polyg = Kerf(Nnf)
+                For shapeIndex = 0 To Kerf.Count - 1
+                    Polyg = Kerf(shapeIndex)
                     Polyg.GetMaxpAndMinp(Maxp2, Minp2)
                     Maxp.X = Math.Max(Maxp.X, Maxp2.X)
                     Maxp.Y = Math.Max(Maxp.Y, Maxp2.Y)
@@ -1018,8 +1018,8 @@ ad:                 Inouts.Add(Tpolyl)
                     Minp.Y = Math.Min(Minp.Y, Minp2.Y)
                 Next
             ElseIf inside.Count > 0 Then
-                For Nnf = 0 To inside.Count - 1
-                    Polyg = inside(Nnf)
+                For shapeIndex = 0 To inside.Count - 1
+                    Polyg = inside(shapeIndex)
                     Polyg.GetMaxpAndMinp(Maxp2, Minp2)
                     Maxp.X = Math.Max(Maxp.X, Maxp2.X)
                     Maxp.Y = Math.Max(Maxp.Y, Maxp2.Y)
@@ -1027,8 +1027,8 @@ ad:                 Inouts.Add(Tpolyl)
                     Minp.Y = Math.Min(Minp.Y, Minp2.Y)
                 Next
             ElseIf Markers.Count > 0 Then
-                For Nnf = 0 To Markers.Count - 1
-                    Polyg = Markers(Nnf)
+                For shapeIndex = 0 To Markers.Count - 1
+                    Polyg = Markers(shapeIndex)
                     Polyg.GetMaxpAndMinp(Maxp2, Minp2)
                     Maxp.X = Math.Max(Maxp.X, Maxp2.X)
                     Maxp.Y = Math.Max(Maxp.Y, Maxp2.Y)
@@ -1050,36 +1050,36 @@ ad:                 Inouts.Add(Tpolyl)
                 Next
             End If
             If Outside.Count > 0 Then
-                For Nnf = 0 To Outside.Count - 1
-                    Polyg = Outside(Nnf)
+                For shapeIndex = 0 To Outside.Count - 1
+                    Polyg = Outside(shapeIndex)
                     Polyg.Move(xcn, Tp)
                     _Shapes.Add(Polyg)
                 Next
             End If
             If inside.Count > 0 Then
-                For Nnf = 0 To inside.Count - 1
-                    Polyg = inside(Nnf)
+                For shapeIndex = 0 To inside.Count - 1
+                    Polyg = inside(shapeIndex)
                     Polyg.Move(xcn, Tp)
                     _Shapes.Add(Polyg)
                 Next
             End If
             If Kerf.Count > 0 Then
-                For Nnf = 0 To Kerf.Count - 1
-                    Polyg = Kerf(Nnf)
+                For shapeIndex = 0 To Kerf.Count - 1
+                    Polyg = Kerf(shapeIndex)
                     Polyg.Move(xcn, Tp)
                     _Shapes.Add(Polyg)
                 Next
             End If
             If Markers.Count > 0 Then
-                For Nnf = 0 To Markers.Count - 1
-                    Polyg = Markers(Nnf)
+                For shapeIndex = 0 To Markers.Count - 1
+                    Polyg = Markers(shapeIndex)
                     Polyg.Move(xcn, Tp)
                     _Shapes.Add(Polyg)
                 Next
             End If
-            If Nncd.Count > 0 Then
-                For Nnf = 0 To Nncd.Count - 1
-                    Text1 = Nncd(Nnf)
+            If textShapes.Count > 0 Then
+                For shapeIndex = 0 To textShapes.Count - 1
+                    Text1 = textShapes(shapeIndex)
                     Text1.Move(xcn, Tp)
                     _Shapes.Add(Text1)
                 Next
@@ -1091,11 +1091,11 @@ ad:                 Inouts.Add(Tpolyl)
     ''' Markers, points and texts alone give False, as does an empty part.
     ''' </summary>
     Public Function HaveCutting() As Boolean
-        Dim Nnf As Long, polyll As xPolyline, Outsl As xShape
+        Dim shapeIndex As Long, polyll As xPolyline, Outsl As xShape
         Dim Retn As Boolean = False
         If _Shapes.Count > 0 Then
-            For Nnf = 0 To _Shapes.Count - 1
-                Outsl = _Shapes(Nnf)
+            For shapeIndex = 0 To _Shapes.Count - 1
+                Outsl = _Shapes(shapeIndex)
                 If UCase(Outsl.ShapeType) = UCase("Polyline") Then
                     polyll = Outsl
                     If UCase(polyll.Layer) = "OUTSIDE" Or UCase(polyll.Layer) = "INSIDE" Or UCase(polyll.Layer) = "KERFOFF" Or UCase(polyll.Layer) = "KERFLEFT" Or UCase(polyll.Layer) = "KERFRIGHT" Then Retn = True
@@ -1109,14 +1109,14 @@ ad:                 Inouts.Add(Tpolyl)
     ''' kerf spanning 0..200 by 0..30 counts as 6000. Returns 0 when there are no such polylines.
     ''' </summary>
     Public Function GetMaxOutArea() As Double
-        Dim Nkj As Long
+        Dim shapeIndex As Long
         Dim ServLD As New xPoint(0, 0), Servp As New xPoint(0, 0)
         Dim Dpolyline As xPolyline
         Dim temp As xShape
         Dim Nm As Double = 0.0
         If _Shapes.Count > 0 Then
-            For Nkj = 0 To _Shapes.Count - 1
-                temp = _Shapes(Nkj)
+            For shapeIndex = 0 To _Shapes.Count - 1
+                temp = _Shapes(shapeIndex)
                 If UCase(temp.ShapeType) = UCase("Polyline") Then
                     Dpolyline = temp
                     If UCase(Dpolyline.Layer) = "OUTSIDE" Or UCase(Dpolyline.Layer) = "INSIDE" Then
@@ -1135,27 +1135,27 @@ ad:                 Inouts.Add(Tpolyl)
     ''' or point is read as an xText, so other types are converted first.
     ''' </summary>
     Public Sub Rotation(ByRef Bp As xPoint, ByVal Ang As Double)
-        Dim NerN As Long
-        Dim Nerz As New ArrayList
+        Dim shapeIndex As Long
+        Dim rotatedShapes As New ArrayList
         Dim tmpshape As xShape
         Dim Dpolyline As xPolyline
         Dim Dpoint As xPoint
         Dim Dtext As xText
         If _Shapes.Count > 0 Then
-            For NerN = 0 To _Shapes.Count - 1
-                tmpshape = _Shapes(NerN)
+            For shapeIndex = 0 To _Shapes.Count - 1
+                tmpshape = _Shapes(shapeIndex)
                 If UCase(tmpshape.ShapeType) = "POLYLINE" Then
                     Dpolyline = tmpshape
-                    Nerz.Add(Dpolyline.Rotation(Bp, Ang))
+                    rotatedShapes.Add(Dpolyline.Rotation(Bp, Ang))
                 ElseIf UCase(tmpshape.ShapeType) = "POINT" Then
                     Dpoint = tmpshape
-                    Nerz.Add(Dpoint.Rotation(Bp, Ang))
+                    rotatedShapes.Add(Dpoint.Rotation(Bp, Ang))
                 Else
                     Dtext = tmpshape
-                    Nerz.Add(Dtext.Rotation(Bp, Ang))
+                    rotatedShapes.Add(Dtext.Rotation(Bp, Ang))
                 End If
             Next
-            _Shapes = Nerz
+            _Shapes = rotatedShapes
         End If
     End Sub
     ''' <summary>
@@ -1163,28 +1163,28 @@ ad:                 Inouts.Add(Tpolyl)
     ''' place and the same object is kept.
     ''' </summary>
     Public Sub SetMir(ByRef Bp As xPoint)
-        Dim NerN As Long
-        Dim Nerz As New ArrayList
+        Dim shapeIndex As Long
+        Dim mirroredShapes As New ArrayList
         Dim tmpshape As xShape
         Dim Dpolyline As xPolyline
         Dim Dpoint As xPoint
         Dim Dtext As xText
         If _Shapes.Count > 0 Then
-            For NerN = 0 To _Shapes.Count - 1
-                tmpshape = _Shapes(NerN)
+            For shapeIndex = 0 To _Shapes.Count - 1
+                tmpshape = _Shapes(shapeIndex)
                 If UCase(tmpshape.ShapeType) = "POLYLINE" Then
                     Dpolyline = tmpshape
-                    Nerz.Add(Dpolyline.SetMir(Bp))
+                    mirroredShapes.Add(Dpolyline.SetMir(Bp))
                 ElseIf UCase(tmpshape.ShapeType) = "POINT" Then
                     Dpoint = tmpshape
                     Dpoint.SetMir(Bp)
-                    Nerz.Add(Dpoint)
+                    mirroredShapes.Add(Dpoint)
                 Else
                     Dtext = tmpshape
-                    Nerz.Add(Dtext.SetMir(Bp))
+                    mirroredShapes.Add(Dtext.SetMir(Bp))
                 End If
             Next
-            _Shapes = Nerz
+            _Shapes = mirroredShapes
         End If
     End Sub
     ''' <summary>
@@ -1193,110 +1193,110 @@ ad:                 Inouts.Add(Tpolyl)
     ''' circle of 2.5, and SCREW points a second one of 2.0. Returns 0 when the part has no shapes.
     ''' </summary>
     Public Function CreateToBox(ByRef DrawBox As AxMICRODRAWOCXLib.AxMicroDrawOcx) As Long
-        Dim NEjm As Long
-        Dim Gmt As New ArrayList
-        Dim Meks As xText
+        Dim shapeIndex As Long
+        Dim drawnIds As New ArrayList
+        Dim textShape As xText
         Dim PI As xPoint
         Dim Polyline, Dpolyline As xPolyline
         Dim Line1 As xLine
-        Dim rna As Integer, RnaN As Long
+        Dim selectResult As Integer, idIndex As Long
         Dim UCasess As String
         Dim xc As xShape
-        Dim Nnp As xCircle
-        Meks = New xText("", New xPoint(0.0, 0.0), "", 0.0, 0.0, 1.0, Alignment.BOTTOM_LEFT)
+        Dim pointCircle As xCircle
+        textShape = New xText("", New xPoint(0.0, 0.0), "", 0.0, 0.0, 1.0, Alignment.BOTTOM_LEFT)
         Polyline = New xPolyline
         xc = New xShape(1000000, "0", "Shape", "")
         DrawBox.SetActive()
         If Me.Shapes.Count > 0 Then
-            DrawBox.ClearSelectlist(rna)
-            For NEjm = 0 To Shapes.Count - 1
-                xc = Shapes(NEjm)
+            DrawBox.ClearSelectlist(selectResult)
+            For shapeIndex = 0 To Shapes.Count - 1
+                xc = Shapes(shapeIndex)
                 UCasess = UCase(xc.ShapeType)
                 If UCasess = "POLYLINE" Then
                     Dpolyline = xc
-                    Gmt.Add(Dpolyline.DrawMe(DrawBox))
+                    drawnIds.Add(Dpolyline.DrawMe(DrawBox))
                 ElseIf UCasess = "POINT" Then
                     PI = xc
-                    Gmt.Add(PI.DrawMe(DrawBox))
+                    drawnIds.Add(PI.DrawMe(DrawBox))
                     If UCase(PI.Layer) = "SCREW" Then
-                        Nnp = New xCircle(PI.X, PI.Y, 2.5)
-                        Nnp.Layer = PI.Layer
-                        Gmt.Add(Nnp.DrawMe(DrawBox))
-                        Nnp = New xCircle(PI.X, PI.Y, 2.0)
-                        Nnp.Layer = PI.Layer
-                        Gmt.Add(Nnp.DrawMe(DrawBox))
+                        pointCircle = New xCircle(PI.X, PI.Y, 2.5)
+                        pointCircle.Layer = PI.Layer
+                        drawnIds.Add(pointCircle.DrawMe(DrawBox))
+                        pointCircle = New xCircle(PI.X, PI.Y, 2.0)
+                        pointCircle.Layer = PI.Layer
+                        drawnIds.Add(pointCircle.DrawMe(DrawBox))
                     Else
-                        Nnp = New xCircle(PI.X, PI.Y, 2.5)
-                        Nnp.Layer = PI.Layer
-                        Gmt.Add(Nnp.DrawMe(DrawBox))
+                        pointCircle = New xCircle(PI.X, PI.Y, 2.5)
+                        pointCircle.Layer = PI.Layer
+                        drawnIds.Add(pointCircle.DrawMe(DrawBox))
                     End If
 
                 ElseIf UCasess = "LINE" Then
                     Line1 = xc
-                    Gmt.Add(Line1.DrawMe(DrawBox))
+                    drawnIds.Add(Line1.DrawMe(DrawBox))
                 ElseIf UCasess = "TEXT" Then
-                    Meks = xc
-                    Gmt.Add(Meks.DrawMe(DrawBox))
+                    textShape = xc
+                    drawnIds.Add(textShape.DrawMe(DrawBox))
                 End If
             Next
 
-            ' Only handles gathered in Gmt are selected, so only they end up in the block.
-            For RnaN = 0 To Gmt.Count - 1
-                DrawBox.AddObjectToSelectList(Gmt(RnaN), rna)
+            ' Only handles gathered in drawnIds are selected, so only they end up in the block.
+            For idIndex = 0 To drawnIds.Count - 1
+                DrawBox.AddObjectToSelectList(drawnIds(idIndex), selectResult)
             Next
-            Meks = New xText(_PartName, New xPoint(0.0, 0.0), "romans", 0.0, MySet.PartNameHeight, 1.0, Alignment.BOTTOM_LEFT)
-            Meks.Layer = "ZSQ"
-            Gmt.Add(Meks.DrawMe(DrawBox))
-            DrawBox.AddObjectToSelectList(Gmt(Gmt.Count - 1), rna)
+            textShape = New xText(_PartName, New xPoint(0.0, 0.0), "romans", 0.0, MySet.PartNameHeight, 1.0, Alignment.BOTTOM_LEFT)
+            textShape.Layer = "ZSQ"
+            drawnIds.Add(textShape.DrawMe(DrawBox))
+            DrawBox.AddObjectToSelectList(drawnIds(drawnIds.Count - 1), selectResult)
             CreateToBox = DrawBox.CreateBlockBySelectObjectList(_PartName, 0.0, 0.0, _Note)
             DrawBox.DeleteObject(MICRODRAWOCXLib.ENTITY_OPTION.ENTLIST_SELECTED)
-            DrawBox.ClearSelectlist(rna)
+            DrawBox.ClearSelectlist(selectResult)
         End If
 
     End Function
     ''' <summary>
-    ''' Like CreateToBox, but with no name label and no circles around points. Gmt has one slot per
+    ''' Like CreateToBox, but with no name label and no circles around points. drawnIds has one slot per
     ''' shape, and a shape of any other type leaves its slot at 0.
     ''' </summary>
     Public Function CreateToBoxWithOutName(ByRef DrawBox As AxMICRODRAWOCXLib.AxMicroDrawOcx) As Long
-        Dim NEjm As Long
-        Dim Gmt() As Long
-        Dim Meks As xText
+        Dim shapeIndex As Long
+        Dim drawnIds() As Long
+        Dim textShape As xText
         Dim PI As xPoint
         Dim Polyline, Dpolyline As xPolyline
         Dim Line1 As xLine
-        Dim rna As Integer
+        Dim selectResult As Integer
         Dim UCasess As String
         Dim xc As xShape
-        Meks = New xText("", New xPoint(0.0, 0.0), "", 0.0, 0.0, 1.0, Alignment.BOTTOM_LEFT)
+        textShape = New xText("", New xPoint(0.0, 0.0), "", 0.0, 0.0, 1.0, Alignment.BOTTOM_LEFT)
         Polyline = New xPolyline
         xc = New xShape(1000000, "0", "Shape", "")
         DrawBox.SetActive()
         If Me.Shapes.Count > 0 Then
-            ReDim Gmt(Me.Shapes.Count - 1)
-            DrawBox.ClearSelectlist(rna)
-            For NEjm = 0 To Shapes.Count - 1
-                xc = Shapes(NEjm)
+            ReDim drawnIds(Me.Shapes.Count - 1)
+            DrawBox.ClearSelectlist(selectResult)
+            For shapeIndex = 0 To Shapes.Count - 1
+                xc = Shapes(shapeIndex)
                 UCasess = UCase(xc.ShapeType)
                 If UCasess = "POLYLINE" Then
                     Dpolyline = xc
-                    Gmt(NEjm) = Dpolyline.DrawMe(DrawBox)
+                    drawnIds(shapeIndex) = Dpolyline.DrawMe(DrawBox)
                 ElseIf UCasess = "LINE" Then
                     Line1 = xc
-                    Gmt(NEjm) = Line1.DrawMe(DrawBox)
+                    drawnIds(shapeIndex) = Line1.DrawMe(DrawBox)
                 ElseIf UCasess = "POINT" Then
                     PI = xc
-                    Gmt(NEjm) = PI.DrawMe(DrawBox)
+                    drawnIds(shapeIndex) = PI.DrawMe(DrawBox)
                 ElseIf UCasess = "TEXT" Then
-                    Meks = xc
-                    Gmt(NEjm) = Meks.DrawMe(DrawBox)
+                    textShape = xc
+                    drawnIds(shapeIndex) = textShape.DrawMe(DrawBox)
                 End If
-                DrawBox.AddObjectToSelectList(Gmt(NEjm), rna)
+                DrawBox.AddObjectToSelectList(drawnIds(shapeIndex), selectResult)
             Next
-            DrawBox.AddObjectToSelectList(Gmt(Shapes.Count - 1), rna)
+            DrawBox.AddObjectToSelectList(drawnIds(Shapes.Count - 1), selectResult)
             CreateToBoxWithOutName = DrawBox.CreateBlockBySelectObjectList(_PartName, 0, 0, _Note)
             DrawBox.DeleteObject(MICRODRAWOCXLib.ENTITY_OPTION.ENTLIST_SELECTED)
-            DrawBox.ClearSelectlist(rna)
+            DrawBox.ClearSelectlist(selectResult)
         End If
 
     End Function
@@ -1305,37 +1305,37 @@ ad:                 Inouts.Add(Tpolyl)
     ''' without making a block.
     ''' </summary>
     Public Sub UpdateToBox(ByRef DrawBox As AxMICRODRAWOCXLib.AxMicroDrawOcx)
-        Dim NEjm As Long
-        Dim Gmt() As Long
-        Dim Meks As xText
+        Dim shapeIndex As Long
+        Dim drawnIds() As Long
+        Dim textShape As xText
         Dim PI As xPoint
         Dim Polyline, Dpolyline As xPolyline
         Dim Line1 As xLine
         Dim UCasess As String
         Dim xc As xShape
-        Meks = New xText("", New xPoint(0.0, 0.0), "", 0.0, 0.0, 1.0, Alignment.BOTTOM_LEFT)
+        textShape = New xText("", New xPoint(0.0, 0.0), "", 0.0, 0.0, 1.0, Alignment.BOTTOM_LEFT)
         Polyline = New xPolyline
         xc = New xShape(1000000, "0", "Shape", "")
         DrawBox.SetActive()
         If Me.Shapes.Count > 0 Then
-            ReDim Gmt(Me.Shapes.Count - 1)
+            ReDim drawnIds(Me.Shapes.Count - 1)
             DrawBox.NewFile("")
             CreateLayers(DrawBox)
-            For NEjm = 0 To Shapes.Count - 1
-                xc = Shapes(NEjm)
+            For shapeIndex = 0 To Shapes.Count - 1
+                xc = Shapes(shapeIndex)
                 UCasess = UCase(xc.ShapeType)
                 If UCasess = "POLYLINE" Then
                     Dpolyline = xc
-                    Gmt(NEjm) = Dpolyline.DrawMe(DrawBox)
+                    drawnIds(shapeIndex) = Dpolyline.DrawMe(DrawBox)
                 ElseIf UCasess = "LINE" Then
                     Line1 = xc
-                    Gmt(NEjm) = Line1.DrawMe(DrawBox)
+                    drawnIds(shapeIndex) = Line1.DrawMe(DrawBox)
                 ElseIf UCasess = "POINT" Then
                     PI = xc
-                    Gmt(NEjm) = PI.DrawMe(DrawBox)
+                    drawnIds(shapeIndex) = PI.DrawMe(DrawBox)
                 ElseIf UCasess = "TEXT" Then
-                    Meks = xc
-                    Gmt(NEjm) = Meks.DrawMe(DrawBox)
+                    textShape = xc
+                    drawnIds(shapeIndex) = textShape.DrawMe(DrawBox)
                 End If
             Next
 
