@@ -152,7 +152,7 @@ Public Class IntegerBox
             Next
         Else
             ' A step of zero leaves the existing items untouched.
-            If _StepValue > 0 Then
+            If _StepValue <> 0 Then
                 Me.Items.Clear()
                 ' An empty range is widened to ten units above the start.
                 If _StartValue = _EndValue Then _EndValue = _StartValue + 10
@@ -161,7 +161,7 @@ Public Class IntegerBox
                 If Math.Abs(_StepValue) > Math.Abs(_EndValue - _StartValue) Then _StepValue = Math.Max(CInt(Math.Abs(_EndValue - _StartValue) / 10), 1)
                 ' When the end is below the start, the step is made negative so the loop counts
                 ' down. For example, 10 to 0 gives 10, 9, ..., 0.
-                If _EndValue < _StartValue Then _StepValue = Math.Abs(_StepValue) * -1
+                _StepValue = If(_EndValue < _StartValue, -1, 1) * Math.Abs(_StepValue)
                 Dim cc As Double
                 For cc = _StartValue To _EndValue Step _StepValue
                     Me.Items.Add(cc)
@@ -258,7 +258,7 @@ Public Class IntegerBox
     Private Sub IntegerBox_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.LostFocus
         ' Val reads only the leading number, so "12 mm" gives 12 and text with no leading digits
         ' gives 0.
-        _MyValue = Val(Me.Text)
+        _MyValue = CInt(Math.Max(Math.Min(Val(Me.Text), Integer.MaxValue), Integer.MinValue))
         If _Unit = "" Then
             Me.Text = _MyValue
         Else
