@@ -24,6 +24,7 @@ Public Class EmeryCutterFiles
     End Property
 
     Private Sub EmeryCutterFiles_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Enter
+        Dim prevName As String = _NowEcName
         Dim fulldir As String = GetPath() & "\Data\EmeryCutters"
         Dim allfiles As New ArrayList
         allfiles = GetAllFiles(fulldir, "*.txt")
@@ -37,9 +38,15 @@ Public Class EmeryCutterFiles
                 Me.Items.Add(Replace(cfile.Name, cfile.Extension, ""))
             Next
         End If
-        ' Entering the control always reselects the first file, which reloads its cutters through
-        ' SelectedIndexChanged.
-        If Me.Items.Count > 0 Then Me.SelectedIndex = 0
+        ' Entering the control reselects the previously chosen file if it still exists, otherwise the
+        ' first file; either reloads its cutters through SelectedIndexChanged.
+        Dim prevIndex As Integer = -1
+        If prevName IsNot Nothing Then prevIndex = Me.Items.IndexOf(prevName)
+        If prevIndex >= 0 Then
+            Me.SelectedIndex = prevIndex
+        ElseIf Me.Items.Count > 0 Then
+            Me.SelectedIndex = 0
+        End If
     End Sub
 
     Private Sub EmeryCutterFiles_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.SelectedIndexChanged
