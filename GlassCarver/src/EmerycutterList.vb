@@ -24,6 +24,8 @@ Public Class EmerycutterList
         Set(ByVal value As ArrayList)
             _MyEmerycutters = value
             Call SetItems()
+            _NowEmeryCutter = Nothing
+            NowSel = 0
         End Set
     End Property
 #Region "Modify Code"
@@ -48,7 +50,7 @@ Public Class EmerycutterList
     End Function
     Public Function Modify_EmeryCutter(ByRef In_Ec As xEmery_cutter) As Boolean
         Modify_EmeryCutter = True
-        ' With an empty list nothing is replaced and True is still returned.
+        ' With an empty list nothing is replaced and False is returned.
         If _MyEmerycutters.Count > 0 Then
             Dim Ec As xEmery_cutter
             Dim l As Integer
@@ -73,6 +75,8 @@ Public Class EmerycutterList
             Else
                 Modify_EmeryCutter = False
             End If
+        Else
+            Modify_EmeryCutter = False
         End If
     End Function
     Public Function Delete_EmeryCutter() As Boolean
@@ -81,6 +85,7 @@ Public Class EmerycutterList
             If _NowSel >= 0 And _NowSel < _MyEmerycutters.Count Then
                 _MyEmerycutters.RemoveAt(_NowSel)
                 Call SetItems()
+                If _MyEmerycutters.Count = 0 Then _NowEmeryCutter = Nothing
                 ' After a delete the same index selects the next row. The setter moves it to the
                 ' new last row when the old last row was removed.
                 NowSel = _NowSel
@@ -108,7 +113,7 @@ Public Class EmerycutterList
         End Set
     End Property
     ''' <summary>
-    ''' This is set only by the selection handler, so it is the row last selected in the ListView.
+    ''' This is set by the selection handler, so it is the row last selected in the ListView. It is cleared when the list is replaced or emptied.
     ''' </summary>
     Public ReadOnly Property NowEmeryCutter() As xEmery_cutter
         Get
