@@ -65,7 +65,7 @@ Module Graphic
         xp2 = xp1.Polar(Sp.GetAngle(Arcp) + 0.5 * PI, 10)
         ' The centre lies on the line through Arcp and the chord midpoint. It is found where that
         ' line meets the perpendicular bisector of Sp–Arcp.
-        Arcp = Inters(Arcp, MintMp, xp1, xp2)
+        Arcp = Inters(Arcp, MintMp, xp1, xp2, False)
         Return Arcp
     End Function
     Function PPAndTdToMidP(ByVal Sp As xPoint, ByVal Ep As xPoint, ByVal Td As Double) As xPoint
@@ -265,14 +265,14 @@ Module Graphic
         Dim OutCp As New xPoint(0, 0)
         Try
             OutCp = PpptoCenter(Sp, Mp, Ep)
-        Catch ex As Exception
-            Return False
-        Finally
+            If OutCp Is Nothing Then Return False
             Get3ptoSangandEang = True
             ' Adding a quarter turn converts each radius direction into the tangent direction at
             ' that end.
             OutSang = OutCp.GetAngle(Sp) + 0.5 * PI
             OutEang = OutCp.GetAngle(Ep) + 0.5 * PI
+        Catch ex As Exception
+            Return False
         End Try
     End Function
     Function PsAdd(ByVal Ps1 As ArrayList, ByVal Ps2 As ArrayList) As ArrayList
@@ -559,7 +559,7 @@ Module Graphic
                 ' they would divide by zero below.
                 If Np1.Y = Np2.Y Then Continue For
                 If Ap.Y < Math.Min(Np1.Y, Np2.Y) Then Continue For
-                If Ap.Y > Math.Max(Np1.Y, Np2.Y) Then Continue For
+                If Ap.Y >= Math.Max(Np1.Y, Np2.Y) Then Continue For
                 Lx = (Ap.Y - Np1.Y) * (Np2.X - Np1.X) / (Np2.Y - Np1.Y) + Np1.X  '求交点
 
                 If Lx > Ap.X Then Intx = Intx + 1 ' 射线仅与X轴正方向相交
