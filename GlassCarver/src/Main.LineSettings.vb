@@ -338,7 +338,7 @@ Partial Public Class Main
             If str = BlockName Then
                 FindBlockByName = True
             Else
-                For i = 0 To Length - 1
+                For i = 1 To Length - 1
                     MyButtonID = DrawBox.GetNextObject(MyButtonID)
                     str = DrawBox.GetString(MyButtonID, MICRODRAWOCXLib.STRING_OPTION.STRING_BLOCK_NAME)
                     If str = BlockName Then
@@ -366,7 +366,7 @@ Partial Public Class Main
             If str = BlockName Then
                 GetBlockIDByName = PolylineID
             Else
-                For j = 0 To Length - 1
+                For j = 1 To Length - 1
                     PolylineID = DrawBox.GetNextObject(PolylineID)
                     str = DrawBox.GetString(PolylineID, MICRODRAWOCXLib.STRING_OPTION.STRING_BLOCK_NAME)
                     If str = BlockName Then
