@@ -746,6 +746,8 @@ Partial Public Class Main
 
                 Next
 
+                poly = CType(t10polylist(t10polylist.Count - 1), xPolyline)
+                toolpos = poly.EndPoint
             End If
             ProgressBar.Value = 30
             If (t11polylist.Count > 0) Then
@@ -768,6 +770,8 @@ Partial Public Class Main
                     listfp.AddRange(tmppoly.GetGcode(toolpos2d))
 
                 Next
+                poly = CType(t11polylist(t11polylist.Count - 1), xPolyline)
+                toolpos = poly.EndPoint
             End If
             ProgressBar.Value = 31
             If (t12polylist.Count > 0) Then
@@ -790,6 +794,8 @@ Partial Public Class Main
                     listfp.AddRange(tmppoly.GetGcode(toolpos2d))
 
                 Next
+                poly = CType(t12polylist(t12polylist.Count - 1), xPolyline)
+                toolpos = poly.EndPoint
             End If
             ProgressBar.Value = 32
             If (t13polylist.Count > 0) Then
@@ -812,6 +818,8 @@ Partial Public Class Main
                     listfp.AddRange(tmppoly.GetGcode(toolpos2d))
 
                 Next
+                poly = CType(t13polylist(t13polylist.Count - 1), xPolyline)
+                toolpos = poly.EndPoint
             End If
             ProgressBar.Value = 33
             If (t14polylist.Count > 0) Then
@@ -834,6 +842,8 @@ Partial Public Class Main
                     listfp.AddRange(tmppoly.GetGcode(toolpos2d))
 
                 Next
+                poly = CType(t14polylist(t14polylist.Count - 1), xPolyline)
+                toolpos = poly.EndPoint
             End If
             ProgressBar.Value = 34
             If (t15polylist.Count > 0) Then
@@ -856,6 +866,8 @@ Partial Public Class Main
                     listfp.AddRange(tmppoly.GetGcode(toolpos2d))
 
                 Next
+                poly = CType(t15polylist(t15polylist.Count - 1), xPolyline)
+                toolpos = poly.EndPoint
             End If
             ProgressBar.Value = 35
             If (t16polylist.Count > 0) Then
@@ -878,6 +890,8 @@ Partial Public Class Main
                     listfp.AddRange(tmppoly.GetGcode(toolpos2d))
 
                 Next
+                poly = CType(t16polylist(t16polylist.Count - 1), xPolyline)
+                toolpos = poly.EndPoint
             End If
             ProgressBar.Value = 36
             If (t17polylist.Count > 0) Then
@@ -901,6 +915,8 @@ Partial Public Class Main
                     listfp.AddRange(tmppoly.GetGcode(toolpos2d))
 
                 Next
+                poly = CType(t17polylist(t17polylist.Count - 1), xPolyline)
+                toolpos = poly.EndPoint
             End If
             ProgressBar.Value = 37
             If (t18polylist.Count > 0) Then
@@ -925,6 +941,8 @@ Partial Public Class Main
 
                 Next
 
+                poly = CType(t18polylist(t18polylist.Count - 1), xPolyline)
+                toolpos = poly.EndPoint
             End If
             ProgressBar.Value = 38
             If (t19polylist.Count > 0) Then
@@ -947,6 +965,8 @@ Partial Public Class Main
                     listfp.AddRange(tmppoly.GetGcode(toolpos2d))
 
                 Next
+                poly = CType(t19polylist(t19polylist.Count - 1), xPolyline)
+                toolpos = poly.EndPoint
             End If
             ProgressBar.Value = 39
             If (t20polylist.Count > 0) Then
