@@ -170,6 +170,7 @@ Partial Public Class MillingSetting
             ' than straight into _MyMillingSet.
             ToolsBox1.SelectedIndex = MyToolSel.ToolSel
         End If
+        MyToolSel.Dispose()
     End Sub
 
     Private Sub Pic1090_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Pic1090.Click, Str1090.Click
