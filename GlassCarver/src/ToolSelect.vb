@@ -65,5 +65,6 @@ Public Class ToolSelect
         If MillSetDig.ShowDialog() = Windows.Forms.DialogResult.OK Then
             MyMillingSet = MillSetDig.MyMillingSet
         End If
+        MillSetDig.Dispose()
     End Sub
 End Class
