@@ -14,14 +14,16 @@ Partial Public Class Tools_Edit
             ' The slot's current material is read before the slot is replaced, so the new tool
             ' keeps it. The material handlers rely on this by storing the new material first.
             TempTool.Material = General.Tools(13).Material
-            ' The whole tool object is replaced, and this code carries over only Material. Any
-            ' other field, Offset_Dis included, takes whatever the xTool constructor gives it.
+            TempTool.Offset_Dis = General.Tools(13).Offset_Dis
+            ' The whole tool object is replaced, and this code carries over Material and
+            ' Offset_Dis. Any other field takes whatever the xTool constructor gives it.
             General.Tools(13) = TempTool
             ' The boxes are refreshed from the slot so they show the catalogue wheel's size. A
             ' later focus loss writes the same values back.
             T14Diameter.MyValue = General.Tools(13).Diameter
             T14Width.MyValue = General.Tools(13).Width
         End If
+        T14SelDig.Dispose()
     End Sub
 
     ''' <summary>
@@ -33,10 +35,12 @@ Partial Public Class Tools_Edit
         If T15SelDig.ShowDialog() = DialogResult.OK Then
             Dim TempTool As New xTool(T15SelDig.NowEmeryCutter)
             TempTool.Material = General.Tools(14).Material
+            TempTool.Offset_Dis = General.Tools(14).Offset_Dis
             General.Tools(14) = TempTool
             T15Diameter.MyValue = General.Tools(14).Diameter
             T15Width.MyValue = General.Tools(14).Width
         End If
+        T15SelDig.Dispose()
     End Sub
 
     ''' <summary>
@@ -48,10 +52,12 @@ Partial Public Class Tools_Edit
         If T16SelDig.ShowDialog() = DialogResult.OK Then
             Dim TempTool As New xTool(T16SelDig.NowEmeryCutter)
             TempTool.Material = General.Tools(15).Material
+            TempTool.Offset_Dis = General.Tools(15).Offset_Dis
             General.Tools(15) = TempTool
             T16Diameter.MyValue = General.Tools(15).Diameter
             T16Width.MyValue = General.Tools(15).Width
         End If
+        T16SelDig.Dispose()
     End Sub
 
     ''' <summary>
@@ -63,10 +69,12 @@ Partial Public Class Tools_Edit
         If T17SelDig.ShowDialog() = DialogResult.OK Then
             Dim TempTool As New xTool(T17SelDig.NowEmeryCutter)
             TempTool.Material = General.Tools(16).Material
+            TempTool.Offset_Dis = General.Tools(16).Offset_Dis
             General.Tools(16) = TempTool
             T17Diameter.MyValue = General.Tools(16).Diameter
             T17Width.MyValue = General.Tools(16).Width
         End If
+        T17SelDig.Dispose()
     End Sub
 
     ''' <summary>
@@ -78,10 +86,12 @@ Partial Public Class Tools_Edit
         If T18SelDig.ShowDialog() = DialogResult.OK Then
             Dim TempTool As New xTool(T18SelDig.NowEmeryCutter)
             TempTool.Material = General.Tools(17).Material
+            TempTool.Offset_Dis = General.Tools(17).Offset_Dis
             General.Tools(17) = TempTool
             T18Diameter.MyValue = General.Tools(17).Diameter
             T18Width.MyValue = General.Tools(17).Width
         End If
+        T18SelDig.Dispose()
     End Sub
 
     ''' <summary>
@@ -93,10 +103,12 @@ Partial Public Class Tools_Edit
         If T19SelDig.ShowDialog() = DialogResult.OK Then
             Dim TempTool As New xTool(T19SelDig.NowEmeryCutter)
             TempTool.Material = General.Tools(18).Material
+            TempTool.Offset_Dis = General.Tools(18).Offset_Dis
             General.Tools(18) = TempTool
             T19Diameter.MyValue = General.Tools(18).Diameter
             T19Width.MyValue = General.Tools(18).Width
         End If
+        T19SelDig.Dispose()
     End Sub
 
     ''' <summary>
@@ -108,10 +120,12 @@ Partial Public Class Tools_Edit
         If T20SelDig.ShowDialog() = DialogResult.OK Then
             Dim TempTool As New xTool(T20SelDig.NowEmeryCutter)
             TempTool.Material = General.Tools(19).Material
+            TempTool.Offset_Dis = General.Tools(19).Offset_Dis
             General.Tools(19) = TempTool
             T20Diameter.MyValue = General.Tools(19).Diameter
             T20Width.MyValue = General.Tools(19).Width
         End If
+        T20SelDig.Dispose()
     End Sub
 #End Region
 
@@ -543,8 +557,8 @@ Partial Public Class Tools_Edit
     End Sub
 
     ''' <summary>
-    ''' Choosing a catalogue wheel for this row replaces the tool object, and T14Sel_Click does not
-    ''' copy the offset across. This box keeps showing the old number, which is written back the
+    ''' Choosing a catalogue wheel for this row replaces the tool object, and T14Sel_Click copies
+    ''' the offset across. This box keeps showing the same number, which is written back the
     ''' next time it loses focus.
     ''' </summary>
     Private Sub T14Offset_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles T14Offset.LostFocus
