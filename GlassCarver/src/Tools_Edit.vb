@@ -405,18 +405,20 @@ Partial Public Class Tools_Edit
         Emery_Cutter_Edit_Form.CanModify = False
         ' Any result other than OK leaves Tools(0) and both boxes unchanged.
         If Emery_Cutter_Edit_Form.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            ' The whole entry is replaced by a new xTool built from the chosen cutter. Only
-            ' Material is carried over from the old entry, so every other field, offset included,
-            ' comes from the new xTool.
+            ' The whole entry is replaced by a new xTool built from the chosen cutter. Material
+            ' and offset are carried over from the old entry, and every other field comes from the
+            ' new xTool.
             Dim _Tool As New xTool(Emery_Cutter_Edit_Form.NowEmeryCutter)
             _Tool.Material = Tools(0).Material
+            _Tool.Offset_Dis = Tools(0).Offset_Dis
             Tools(0) = _Tool
 
             ' The size boxes are refreshed from Tools(0) so that display and data agree. The
-            ' offset box is not refreshed here.
+            ' offset box already shows the offset carried over.
             T1Diameter.MyValue = Tools(0).Diameter
             T1Width.MyValue = Tools(0).Width
         End If
+        Emery_Cutter_Edit_Form.Dispose()
     End Sub
 
     '第二组金刚片选择
@@ -428,11 +430,13 @@ Partial Public Class Tools_Edit
             ' This keeps the slot's own material, as in the first group. The rest of the entry
             ' comes from the picked cutter.
             _Tool.Material = Tools(1).Material
+            _Tool.Offset_Dis = Tools(1).Offset_Dis
             Tools(1) = _Tool
 
             T2Diameter.MyValue = Tools(1).Diameter
             T2Width.MyValue = Tools(1).Width
         End If
+        Emery_Cutter_Edit_Form.Dispose()
     End Sub
 
     '第三组金刚片选择
@@ -441,13 +445,15 @@ Partial Public Class Tools_Edit
         Emery_Cutter_Edit_Form.CanModify = False
         If Emery_Cutter_Edit_Form.ShowDialog() = Windows.Forms.DialogResult.OK Then
             Dim _Tool As New xTool(Emery_Cutter_Edit_Form.NowEmeryCutter)
-            ' This keeps the slot's own material. Offset and size come from the new xTool.
+            ' This keeps the slot's own material and offset. Size comes from the new xTool.
             _Tool.Material = Tools(2).Material
+            _Tool.Offset_Dis = Tools(2).Offset_Dis
             Tools(2) = _Tool
 
             T3Diameter.MyValue = Tools(2).Diameter
             T3Width.MyValue = Tools(2).Width
         End If
+        Emery_Cutter_Edit_Form.Dispose()
     End Sub
 
     '第四组金刚片选择
@@ -456,13 +462,15 @@ Partial Public Class Tools_Edit
         Emery_Cutter_Edit_Form.CanModify = False
         If Emery_Cutter_Edit_Form.ShowDialog() = Windows.Forms.DialogResult.OK Then
             Dim _Tool As New xTool(Emery_Cutter_Edit_Form.NowEmeryCutter)
-            ' This keeps the slot's own material. Offset and size come from the new xTool.
+            ' This keeps the slot's own material and offset. Size comes from the new xTool.
             _Tool.Material = Tools(3).Material
+            _Tool.Offset_Dis = Tools(3).Offset_Dis
             Tools(3) = _Tool
 
             T4Diameter.MyValue = Tools(3).Diameter
             T4Width.MyValue = Tools(3).Width
         End If
+        Emery_Cutter_Edit_Form.Dispose()
     End Sub
 
     '第五组金刚片选择
@@ -471,13 +479,15 @@ Partial Public Class Tools_Edit
         Emery_Cutter_Edit_Form.CanModify = False
         If Emery_Cutter_Edit_Form.ShowDialog() = Windows.Forms.DialogResult.OK Then
             Dim _Tool As New xTool(Emery_Cutter_Edit_Form.NowEmeryCutter)
-            ' This keeps the slot's own material. Offset and size come from the new xTool.
+            ' This keeps the slot's own material and offset. Size comes from the new xTool.
             _Tool.Material = Tools(4).Material
+            _Tool.Offset_Dis = Tools(4).Offset_Dis
             Tools(4) = _Tool
 
             T5Diameter.MyValue = Tools(4).Diameter
             T5Width.MyValue = Tools(4).Width
         End If
+        Emery_Cutter_Edit_Form.Dispose()
     End Sub
 
     '第六组金刚片选择
@@ -486,13 +496,15 @@ Partial Public Class Tools_Edit
         Emery_Cutter_Edit_Form.CanModify = False
         If Emery_Cutter_Edit_Form.ShowDialog() = Windows.Forms.DialogResult.OK Then
             Dim _Tool As New xTool(Emery_Cutter_Edit_Form.NowEmeryCutter)
-            ' This keeps the slot's own material. Offset and size come from the new xTool.
+            ' This keeps the slot's own material and offset. Size comes from the new xTool.
             _Tool.Material = Tools(5).Material
+            _Tool.Offset_Dis = Tools(5).Offset_Dis
             Tools(5) = _Tool
 
             T6Diameter.MyValue = Tools(5).Diameter
             T6Width.MyValue = Tools(5).Width
         End If
+        Emery_Cutter_Edit_Form.Dispose()
     End Sub
 
     '第七组金刚片选择
@@ -501,13 +513,15 @@ Partial Public Class Tools_Edit
         Emery_Cutter_Edit_Form.CanModify = False
         If Emery_Cutter_Edit_Form.ShowDialog() = Windows.Forms.DialogResult.OK Then
             Dim _Tool As New xTool(Emery_Cutter_Edit_Form.NowEmeryCutter)
-            ' This keeps the slot's own material. Offset and size come from the new xTool.
+            ' This keeps the slot's own material and offset. Size comes from the new xTool.
             _Tool.Material = Tools(6).Material
+            _Tool.Offset_Dis = Tools(6).Offset_Dis
             Tools(6) = _Tool
 
             T7Diameter.MyValue = Tools(6).Diameter
             T7Width.MyValue = Tools(6).Width
         End If
+        Emery_Cutter_Edit_Form.Dispose()
     End Sub
 
     '第八组金刚片选择
@@ -516,13 +530,15 @@ Partial Public Class Tools_Edit
         Emery_Cutter_Edit_Form.CanModify = False
         If Emery_Cutter_Edit_Form.ShowDialog() = Windows.Forms.DialogResult.OK Then
             Dim _Tool As New xTool(Emery_Cutter_Edit_Form.NowEmeryCutter)
-            ' This keeps the slot's own material. Offset and size come from the new xTool.
+            ' This keeps the slot's own material and offset. Size comes from the new xTool.
             _Tool.Material = Tools(7).Material
+            _Tool.Offset_Dis = Tools(7).Offset_Dis
             Tools(7) = _Tool
 
             T8Diameter.MyValue = Tools(7).Diameter
             T8Width.MyValue = Tools(7).Width
         End If
+        Emery_Cutter_Edit_Form.Dispose()
     End Sub
 
     '第九组金刚片选择
@@ -531,13 +547,15 @@ Partial Public Class Tools_Edit
         Emery_Cutter_Edit_Form.CanModify = False
         If Emery_Cutter_Edit_Form.ShowDialog() = Windows.Forms.DialogResult.OK Then
             Dim _Tool As New xTool(Emery_Cutter_Edit_Form.NowEmeryCutter)
-            ' This keeps the slot's own material. Offset and size come from the new xTool.
+            ' This keeps the slot's own material and offset. Size comes from the new xTool.
             _Tool.Material = Tools(8).Material
+            _Tool.Offset_Dis = Tools(8).Offset_Dis
             Tools(8) = _Tool
 
             T9Diameter.MyValue = Tools(8).Diameter
             T9Width.MyValue = Tools(8).Width
         End If
+        Emery_Cutter_Edit_Form.Dispose()
     End Sub
 
     '第十组金刚片选择
@@ -546,13 +564,15 @@ Partial Public Class Tools_Edit
         Emery_Cutter_Edit_Form.CanModify = False
         If Emery_Cutter_Edit_Form.ShowDialog() = Windows.Forms.DialogResult.OK Then
             Dim _Tool As New xTool(Emery_Cutter_Edit_Form.NowEmeryCutter)
-            ' This keeps the slot's own material. Offset and size come from the new xTool.
+            ' This keeps the slot's own material and offset. Size comes from the new xTool.
             _Tool.Material = Tools(9).Material
+            _Tool.Offset_Dis = Tools(9).Offset_Dis
             Tools(9) = _Tool
 
             T10Diameter.MyValue = Tools(9).Diameter
             T10Width.MyValue = Tools(9).Width
         End If
+        Emery_Cutter_Edit_Form.Dispose()
     End Sub
 
     '第一组金刚片直径修改
@@ -752,15 +772,17 @@ Partial Public Class Tools_Edit
         Dim Emery_Cutter_Edit_Form As New Emery_Cutter_Edit
         Emery_Cutter_Edit_Form.CanModify = False
         If Emery_Cutter_Edit_Form.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            ' Only Material is carried over from Tools(10). Every other field, offset included,
-            ' comes from the new xTool.
+            ' Material and offset are carried over from Tools(10). Every other field comes
+            ' from the new xTool.
             Dim _Tool As New xTool(Emery_Cutter_Edit_Form.NowEmeryCutter)
             _Tool.Material = Tools(10).Material
+            _Tool.Offset_Dis = Tools(10).Offset_Dis
             Tools(10) = _Tool
 
             T11Diameter.MyValue = Tools(10).Diameter
             T11Width.MyValue = Tools(10).Width
         End If
+        Emery_Cutter_Edit_Form.Dispose()
     End Sub
 
     '第十二组金刚片选择
@@ -768,15 +790,17 @@ Partial Public Class Tools_Edit
         Dim Emery_Cutter_Edit_Form As New Emery_Cutter_Edit
         Emery_Cutter_Edit_Form.CanModify = False
         If Emery_Cutter_Edit_Form.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            ' Only Material is carried over from Tools(11). Every other field comes from the new
-            ' xTool.
+            ' Material and offset are carried over from Tools(11). Every other field comes
+            ' from the new xTool.
             Dim _Tool As New xTool(Emery_Cutter_Edit_Form.NowEmeryCutter)
             _Tool.Material = Tools(11).Material
+            _Tool.Offset_Dis = Tools(11).Offset_Dis
             Tools(11) = _Tool
 
             T12Diameter.MyValue = Tools(11).Diameter
             T12Width.MyValue = Tools(11).Width
         End If
+        Emery_Cutter_Edit_Form.Dispose()
     End Sub
 
     '第十三组金刚片选择
@@ -784,15 +808,17 @@ Partial Public Class Tools_Edit
         Dim Emery_Cutter_Edit_Form As New Emery_Cutter_Edit
         Emery_Cutter_Edit_Form.CanModify = False
         If Emery_Cutter_Edit_Form.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            ' Only Material is carried over from Tools(12). Every other field comes from the new
-            ' xTool.
+            ' Material and offset are carried over from Tools(12). Every other field comes
+            ' from the new xTool.
             Dim _Tool As New xTool(Emery_Cutter_Edit_Form.NowEmeryCutter)
             _Tool.Material = Tools(12).Material
+            _Tool.Offset_Dis = Tools(12).Offset_Dis
             Tools(12) = _Tool
 
             T13Diameter.MyValue = Tools(12).Diameter
             T13Width.MyValue = Tools(12).Width
         End If
+        Emery_Cutter_Edit_Form.Dispose()
     End Sub
 
 #End Region
