@@ -442,9 +442,11 @@ Public Class xArc
         Dim Amp As xPoint
         Rb = Me._Sp.Distance(_Ep)
         Amp = Me._Sp.Polar(Me._Sp.GetAngle(_Ep), Rb / 2)
-        ' Sector area minus the triangle Cp, Sp, Ep. Amp is the chord midpoint, so
+        ' Sector area minus the triangle Cp, Sp, Ep, or plus it when the sweep exceeds a
+        ' semicircle. Amp is the chord midpoint, so
         ' Cp.Distance(Amp) is the triangle's height. A quarter arc with R = 10 gives 78.54 −
         ' 14.142 × 7.071 / 2 = 28.54.
+        If Me.GetAllAngle > Math.PI Then Return Math.Pow(Me.R, 2) * Me.GetAllAngle / 2 + Rb * Me.Cp.Distance(Amp) / 2
         Return Math.Pow(Me.R, 2) * Me.GetAllAngle / 2 - Rb * Me.Cp.Distance(Amp) / 2
     End Function
     Public Function ToPolyline() As xPolyline
