@@ -203,7 +203,7 @@ Public Class xCircle
 
         ' With a step of Cn, no chord strays from the arc by more than Finess. For example, R = 10
         ' and Finess = 0.5 give Cn ≈ 0.318 rad and Num = 19, so the step becomes 2π/19.
-        Dim Cn As Double = Math.Acos((R - Finess) / R)
+        Dim Cn As Double = Math.Acos(Math.Max(-1.0, (R - Finess) / R))
         Dim Num As Long = Int(2 * Math.PI / Cn)
         ' At least three points are kept, so a coarse Finess on a small circle still gives a
         ' triangle.
