@@ -629,6 +629,7 @@ Public Class xInsert
             Dim i As Long
             Dim t As Double
             For i = 0 To _Shapes.Count - 1
+                If UCase(CType(_Shapes.Item(i), xShape).ShapeType) <> "POLYLINE" Then Continue For
                 tpoly = _Shapes.Item(i)
                 t = tpoly.GetPtoMeDis(Ap)
 
@@ -654,6 +655,7 @@ Public Class xInsert
             Dim i As Long
             Dim t As Double
             For i = 0 To _Shapes.Count - 1
+                If UCase(CType(_Shapes.Item(i), xShape).ShapeType) <> "POLYLINE" Then Continue For
                 tpoly = _Shapes.Item(i)
                 t = tpoly.GetPtoMeDis(Ap)
 
@@ -766,6 +768,7 @@ Public Class xInsert
         Dim FirstPoint As xPoint = New xPoint(Up_Point_X, Up_Point_Y)
         If _Shapes.Count > 0 Then
             For i = 0 To _Shapes.Count - 1
+                If UCase(CType(_Shapes.Item(i), xShape).ShapeType) <> "POLYLINE" Then Continue For
                 tpolyline = _Shapes.Item(i)
 
                 If UCase(tpolyline.Layer) = "MARKER" Then
@@ -786,6 +789,7 @@ Public Class xInsert
         Dim FirstPoint As xPoint = New xPoint(Up_Point_X, Up_Point_Y)
         If _Shapes.Count > 0 Then
             For i = 0 To _Shapes.Count - 1
+                If UCase(CType(_Shapes.Item(i), xShape).ShapeType) <> "POLYLINE" Then Continue For
                 tpolyline = _Shapes.Item(i)
 
                 ' The five cutting layers, matched regardless of case. Each result is a new
