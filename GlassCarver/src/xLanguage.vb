@@ -37,8 +37,8 @@ Public Class xLanguage
         ' the caller.
         al = ReadLanguageFile(fn)
 
-        ' Hashtable.Add throws on a repeated key, and the catch then ends the read, so lines after
-        ' a duplicate are not loaded.
+        ' Hashtable.Add throws on a repeated key. That line is skipped, so the first text for a
+        ' code is kept and the lines after it are still loaded.
         Try
             If al.Count > 0 Then
 
@@ -58,6 +58,7 @@ Public Class xLanguage
                                 ' the group 6 table.
                                 k = als(1).ToString & "." & als(2).ToString
                                 ' Group numbers outside 1 to 13 are ignored.
+                                Try
                                 Select Case als(0)
                                     Case 1
                                         _Menus.Add(k, V(1))
@@ -88,6 +89,8 @@ Public Class xLanguage
                                     Case Else
 
                                 End Select
+                                Catch ex As ArgumentException
+                                End Try
 
                             End If
                         End If
