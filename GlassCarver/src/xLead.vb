@@ -58,7 +58,8 @@ Public Class xLead
     End Property
 #Region "-- Functions"
     ''' <summary>
-    ''' IsArcStart checks ArcStartLeadInLen instead of LeadInLen. Only an exact zero counts.
+    ''' IsArcStart checks ArcStartLeadInLen instead of LeadInLen, or in Sacle mode ArcStartLeadIn
+    ''' instead of LeadInSac. Only an exact zero counts.
     ''' </summary>
     Public Function IsZeroDown(Optional ByVal IsArcStart As Boolean = False) As Boolean
         IsZeroDown = False
@@ -70,14 +71,15 @@ Public Class xLead
             End If
         Else
             If IsArcStart Then
-                IsZeroDown = _ArcStartLeadInLen = 0
+                IsZeroDown = _ArcStartLeadIn = 0
             Else
-                IsZeroDown = _LeadInLen = 0
+                IsZeroDown = _LeadInSac = 0
             End If
         End If
     End Function
     ''' <summary>
-    ''' IsArcEnd checks ArcEndLeadOutLen instead of LeadOutLen. Only an exact zero counts.
+    ''' IsArcEnd checks ArcEndLeadOutLen instead of LeadOutLen, or in Sacle mode ArcEndLeadOut
+    ''' instead of LeadOutSac. Only an exact zero counts.
     ''' </summary>
     Public Function IsZeroUp(Optional ByVal IsArcEnd As Boolean = False) As Boolean
         IsZeroUp = False
@@ -89,9 +91,9 @@ Public Class xLead
             End If
         Else
             If IsArcEnd Then
-                IsZeroUp = _ArcEndLeadOutLen = 0
+                IsZeroUp = _ArcEndLeadOut = 0
             Else
-                IsZeroUp = _LeadOutLen = 0
+                IsZeroUp = _LeadOutSac = 0
             End If
         End If
     End Function
