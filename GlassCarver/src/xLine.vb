@@ -251,8 +251,8 @@ Public Class xLine
         Dim Bnum As Double
         ' Both slopes must agree within 0.001, and each segment must have an end within 0.25 of
         ' the other.
-        Anum = (Ep.Y - Sp.Y) / (Ep.X - Sp.X)
-        Bnum = (InL.Ep.Y - InL.Sp.Y) / (InL.Ep.X - InL.Sp.X)
+        Anum = If(Math.Abs(Ep.X - Sp.X) < 0.000001, 10 ^ 200, (Ep.Y - Sp.Y) / (Ep.X - Sp.X))
+        Bnum = If(Math.Abs(InL.Ep.X - InL.Sp.X) < 0.000001, 10 ^ 200, (InL.Ep.Y - InL.Sp.Y) / (InL.Ep.X - InL.Sp.X))
         If Math.Abs(Anum - Bnum) < 0.001 Then
             If Math.Min(Me.GetPtoMeDis(InL.Sp), Me.GetPtoMeDis(InL.Ep)) < 0.25 And Math.Min(InL.GetPtoMeDis(Me.Sp), InL.GetPtoMeDis(Me.Ep)) < 0.25 Then
                 Return True
