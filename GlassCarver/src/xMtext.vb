@@ -125,7 +125,7 @@ Public Class xMtext
 
         Try
             ' CreateMtext refers to the style by name, so the style must be created first.
-            DrawBox.CreateTextStyle("MyStyle", "txt.shx", "hztxt.shx", _H, 1, 0, 0, 0, 0)
+            DrawBox.CreateTextStyle("MyStyle", _FontName, _FontBigName, _H, 1, 0, 0, 0, 0)
             With Me
                 .ID = DrawBox.CreateMtext(._Str, "MyStyle", ._H, ._RectWidth, .Bp.X, .Bp.Y, ._Aliflag, 0)
                 ' This uses the id just returned, so it must follow CreateMtext.
