@@ -197,9 +197,10 @@ Public Class xPoint
             ' Turns the axis Sp–Ep onto the horizontal through Sp, reflects Y about Sp.Y, then
             ' turns back by the same angle.
             Ang = Sp.GetAngle(Ep)
-            SetMir2P = Rotation(Sp, -Ang)
+            SetMir2P = SetMir2P.Rotation(Sp, -Ang)
             SetMir2P.Y = Sp.Y * 2 - SetMir2P.Y
             SetMir2P = SetMir2P.Rotation(Sp, Ang)
+            SetMir2P.Layer = Layer
         Catch exp As Exception
         End Try
     End Function
