@@ -143,7 +143,7 @@ Partial Public Class xPolyline
                         ' pieces of 2.5.
                         Count = S1 / S0
                         Count = (Count + 1) / 2
-                        Count = Count * 2
+                        Count = Max(2, Count * 2)
                         Da = S1 / Count
                         For Cii = 1 To Count
                             P3 = New xPoint(P1.X + (P2.X - P1.X) * Cii / Count, P1.Y + (P2.Y - P1.Y) * Cii / Count)
@@ -248,8 +248,10 @@ Partial Public Class xPolyline
                 If S1 + S0 > 0 Then
                     NewPl._Points(pi - 1) = P1.Polar(Da, _MillingSet.EndLen)
                 Else
-                    NewPl._Points.RemoveAt(pi - 1)
-                    NewPl._Bulges.RemoveAt(pi - 2)
+                    If pi > 2 Then
+                        NewPl._Points.RemoveAt(pi - 1)
+                        NewPl._Bulges.RemoveAt(pi - 2)
+                    End If
                 End If
             Else
                 A = SpandEptoArc(P0, P1, B)
@@ -265,8 +267,10 @@ Partial Public Class xPolyline
                         NewPl._Bulges(pi - 2) = A.GetBulge * -1
                     End If
                 Else
-                    NewPl._Points.RemoveAt(pi - 1)
-                    NewPl._Bulges.RemoveAt(pi - 2)
+                    If pi > 2 Then
+                        NewPl._Points.RemoveAt(pi - 1)
+                        NewPl._Bulges.RemoveAt(pi - 2)
+                    End If
                 End If
 
             End If
@@ -439,6 +443,7 @@ Partial Public Class xPolyline
                     I = I + 1
                 Else
                     _Points.RemoveAt(I)
+                    If I - 1 < _Bulges.Count Then _Bulges.RemoveAt(I - 1)
                 End If
             Loop
         End If
