@@ -14,11 +14,21 @@ Partial Public Class xPolyline
     ''' </summary>
     Public Function AddaPolylinetoMe(ByRef InPolyline As xPolyline) As Boolean
         Dim nPoints As New ArrayList
+        Dim nBulges As New ArrayList
         Dim Joined As Boolean = False
         Try
             If Not Me.Closed And Not InPolyline.ReConfirmClosed Then
                 If _Points.Count > 0 Then
                     Dim i As Long
+                    ' Every point and bulge to be appended is read first, so a short bulge list
+                    ' ends the call before either polyline changes.
+                    For i = 0 To InPolyline.Points.Count - 2
+                        nPoints.Add(CType(InPolyline.Points(i + 1), xPoint))
+                        nBulges.Add(CDbl(InPolyline.Bulges(i)))
+                    Next
+                    ' The first piece is copied before any change, for _SubPL on the first join.
+                    Dim Orig As xPolyline = Nothing
+                    If _SubPL.Count < 1 Then Orig = New xPolyline(Me)
                     If EndPoint.Distance(InPolyline.StartPoint) <= General.MySet.MaxJoinClearance Then
                         ' Trim to one bulge per segment so the appended bulges line up with the
                         ' new segments.
@@ -36,7 +46,7 @@ Partial Public Class xPolyline
                         Next
                         ' On the first join, a polyline built from this one goes in first, so
                         ' _SubPL lists every piece in join order.
-                        If _SubPL.Count < 1 Then _SubPL.Add(New xPolyline(Me))
+                        If _SubPL.Count < 1 Then _SubPL.Add(Orig)
                         _SubPL.Add(InPolyline)
                         Joined = True
                     ElseIf EndPoint.Distance(InPolyline.EndPoint) <= General.MySet.MaxJoinClearance Then
@@ -52,7 +62,7 @@ Partial Public Class xPolyline
                             _Points.Add(CType(InPolyline.Points(i + 1), xPoint))
                             _Bulges.Add(CDbl(InPolyline.Bulges(i)))
                         Next
-                        If _SubPL.Count < 1 Then _SubPL.Add(New xPolyline(Me))
+                        If _SubPL.Count < 1 Then _SubPL.Add(Orig)
                         _SubPL.Add(InPolyline)
                         Joined = True
                     ElseIf StartPoint.Distance(InPolyline.StartPoint) <= General.MySet.MaxJoinClearance Then
@@ -64,7 +74,7 @@ Partial Public Class xPolyline
                             _Bulges.Add(CDbl(InPolyline.Bulges(i)))
                         Next
                         SetFX()
-                        If _SubPL.Count < 1 Then _SubPL.Add(New xPolyline(Me))
+                        If _SubPL.Count < 1 Then _SubPL.Add(Orig)
                         _SubPL.Add(InPolyline)
                         Joined = True
                     ElseIf StartPoint.Distance(InPolyline.EndPoint) <= General.MySet.MaxJoinClearance Then
@@ -78,7 +88,7 @@ Partial Public Class xPolyline
                         Next
 
                         SetFX()
-                        If _SubPL.Count < 1 Then _SubPL.Add(New xPolyline(Me))
+                        If _SubPL.Count < 1 Then _SubPL.Add(Orig)
                         _SubPL.Add(InPolyline)
                         Joined = True
                     End If
@@ -155,6 +165,15 @@ Partial Public Class xPolyline
 
                 If _Points.Count > 0 Then
                     Dim i As Long
+                    ' Every point and bulge to be appended is read first, so a short bulge list
+                    ' ends the call before either polyline changes.
+                    For i = 0 To InPolyline.Points.Count - 2
+                        nPoints.Add(CType(InPolyline.Points(i + 1), xPoint))
+                        nBulges.Add(CDbl(InPolyline.Bulges(i)))
+                    Next
+                    ' The first piece is copied before any change, for _SubPL on the first join.
+                    Dim Orig As xPolyline = Nothing
+                    If _SubPL.Count < 1 Then Orig = New xPolyline(Me)
                     If EndPoint.Distance(InPolyline.StartPoint) <= General.MySet.MaxJoinClearance And Math.Abs(D3) < General.MySet(AngleType.Radian) Then
                         If _Bulges.Count >= _Points.Count Then
                             For i = _Bulges.Count - 1 To _Points.Count - 1 Step -1
@@ -165,7 +184,7 @@ Partial Public Class xPolyline
                             _Points.Add(CType(InPolyline.Points(i + 1), xPoint))
                             _Bulges.Add(CDbl(InPolyline.Bulges(i)))
                         Next
-                        If _SubPL.Count < 1 Then _SubPL.Add(New xPolyline(Me))
+                        If _SubPL.Count < 1 Then _SubPL.Add(Orig)
                         _SubPL.Add(InPolyline)
                         Joined = True
                     ElseIf EndPoint.Distance(InPolyline.EndPoint) <= General.MySet.MaxJoinClearance And Math.Abs(D4) < General.MySet(AngleType.Radian) Then
@@ -179,7 +198,7 @@ Partial Public Class xPolyline
                             _Points.Add(CType(InPolyline.Points(i + 1), xPoint))
                             _Bulges.Add(CDbl(InPolyline.Bulges(i)))
                         Next
-                        If _SubPL.Count < 1 Then _SubPL.Add(New xPolyline(Me))
+                        If _SubPL.Count < 1 Then _SubPL.Add(Orig)
                         _SubPL.Add(InPolyline)
                         Joined = True
                     ElseIf StartPoint.Distance(InPolyline.StartPoint) <= General.MySet.MaxJoinClearance And Math.Abs(D1) < General.MySet(AngleType.Radian) Then
@@ -190,7 +209,7 @@ Partial Public Class xPolyline
                         Next
 
                         SetFX()
-                        If _SubPL.Count < 1 Then _SubPL.Add(New xPolyline(Me))
+                        If _SubPL.Count < 1 Then _SubPL.Add(Orig)
                         _SubPL.Add(InPolyline)
                         Joined = True
                     ElseIf StartPoint.Distance(InPolyline.EndPoint) <= General.MySet.MaxJoinClearance And Math.Abs(D2) < General.MySet(AngleType.Radian) Then
@@ -202,7 +221,7 @@ Partial Public Class xPolyline
                         Next
 
                         SetFX()
-                        If _SubPL.Count < 1 Then _SubPL.Add(New xPolyline(Me))
+                        If _SubPL.Count < 1 Then _SubPL.Add(Orig)
                         _SubPL.Add(InPolyline)
                         Joined = True
                     End If
