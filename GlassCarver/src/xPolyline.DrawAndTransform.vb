@@ -7,13 +7,16 @@ Partial Public Class xPolyline
     Public Function DrawMe(ByRef DrawBox As AxMicroDrawOcx) As Long
         Dim L As Long
         Dim vMaxIndex As Long
+        Dim PtNo As Long
+        Dim HavePtList As Boolean = False
 
         Try
             DrawBox.SetActive()
 
             DrawBox.SetCurrentLayer(Layer)
 
-            Dim PtNo As Long = DrawBox.CreatePtListEx
+            PtNo = DrawBox.CreatePtListEx
+            HavePtList = True
 
             vMaxIndex = _Points.Count
 
@@ -41,15 +44,16 @@ Partial Public Class xPolyline
 
             DrawBox.SetObjectColor(ID, General.LayerNameToColor(Layer, DrawBox))
 
-            DrawBox.DeletePtList(PtNo)
+        Catch ex As Exception
+
+        Finally
+            If HavePtList Then DrawBox.DeletePtList(PtNo)
 
             ' The current layer is switched back to "ZSQ" after drawing.
             DrawBox.SetCurrentLayer("ZSQ")
-
-        Catch ex As Exception
-
         End Try
-        ' Errors above are swallowed, and ID then keeps whatever value it held before.
+        ' Errors above are swallowed, and ID then keeps whatever value it held before. The point
+        ' list is deleted and the layer switched back either way.
         Return ID
 
     End Function
@@ -105,6 +109,7 @@ Partial Public Class xPolyline
         End If
 
 
+        plset.Dispose()
     End Sub
     Public Function GetMidPsAndVectors() As ArrayList
         Dim L As Long
@@ -370,8 +375,8 @@ Partial Public Class xPolyline
         _SplitList = New ArrayList
 
 
-        ' A polyline with only two points yields an empty split list.
-        If _Points.Count > 2 Then
+        ' A polyline with fewer than two points yields an empty split list.
+        If _Points.Count > 1 Then
 
 
             If _Bulges.Count < _Points.Count - 1 Then
