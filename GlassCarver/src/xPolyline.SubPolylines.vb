@@ -261,7 +261,7 @@ Partial Public Class xPolyline
         Dim tmpPolyline As New xPolyline(Me)
         tmpPolyline.SetFX()
         GetPolylineFromApToEp = tmpPolyline.GetPolylineFromSpToAp(InP)
-        GetPolylineFromApToEp.SetFX()
+        If GetPolylineFromApToEp IsNot Nothing Then GetPolylineFromApToEp.SetFX()
     End Function
     Public Function GetPolylineFromApToBp(ByRef Ap As xPoint, ByRef Bp As xPoint) As ArrayList
         Dim OutPolylines As New ArrayList
@@ -269,6 +269,7 @@ Partial Public Class xPolyline
         Dim dis, dis1 As Double
         apl = Me.GetPolylineFromSpToAp(Ap)
         bpl = Me.GetPolylineFromSpToAp(Bp)
+        If apl Is Nothing OrElse bpl Is Nothing Then Return OutPolylines
         dis = apl.Length
         dis1 = bpl.Length
         ' When the piece from the start to Ap is no longer than the straight Ap-Bp distance, one
