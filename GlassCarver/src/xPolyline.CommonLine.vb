@@ -441,7 +441,7 @@ Partial Public Class xPolyline
                                                     ElseIf Np1.Distance(NCommonLine.Ep) < 0.25 Then
                                                         CPs.Add(NCommonLine.Sp) : CBs.Add(0)
                                                     End If
-                                                    CPs.Add(Np1) : CBs.Add(0)
+                                                    CPs.Add(Np1)
                                                     If i + 1 < Me._Points.Count - 1 Then
                                                         For ii As Long = i + 2 To Me._Points.Count - 1
                                                             CPs.Add(Me._Points(ii)) : CBs.Add(Me._Bulges(ii - 1))
