@@ -187,8 +187,9 @@ Partial Public Class xPolyline : Inherits xShape
         For Each b As Double In InPolyline._Steps
             _Steps.Add(b)
         Next
+        _ZeroDownSpeed = InPolyline._ZeroDownSpeed
         If InPolyline._MillingSet IsNot Nothing Then
-            _MillingSet = New xMillingSet(InPolyline._MillingSet)
+            MillingSet = New xMillingSet(InPolyline._MillingSet)
         End If
     End Sub
     Public Property ZeroDownSpeed() As Double
@@ -318,7 +319,7 @@ Partial Public Class xPolyline : Inherits xShape
                             _Points.Add(New xPoint(S))
                             ' Pads with zero bulges, so the new closing segment is straight.
                             If _Bulges.Count < _Points.Count - 1 Then
-                                For I = _Bulges.Count To _Points.Count - 1
+                                For I = _Bulges.Count To _Points.Count - 2
                                     _Bulges.Add(0.0)
                                 Next
                             End If
@@ -502,22 +503,22 @@ Partial Public Class xPolyline : Inherits xShape
                 _Bulges.Add(0)
                 _SubPL.Add(Inline)
             ElseIf Inline.Sp.Distance(Points.Item(0)) < 0.0001 Then
-                Addapointtostart(Inline.Ep)
                 ' Before the first join, a copy of the current outline is stored, so SubPl holds
                 ' the original followed by every joined piece.
                 If _SubPL.Count < 1 Then _SubPL.Add(New xPolyline(Me))
+                Addapointtostart(Inline.Ep)
                 _SubPL.Add(Inline)
             ElseIf Inline.Sp.Distance(CType(Points.Item(I), xPoint)) < 0.0001 Then
-                Addpointtoend(Inline.Ep)
                 If _SubPL.Count < 1 Then _SubPL.Add(New xPolyline(Me))
+                Addpointtoend(Inline.Ep)
                 _SubPL.Add(Inline)
             ElseIf Inline.Ep.Distance(CType(Points.Item(0), xPoint)) < 0.0001 Then
-                Addapointtostart(Inline.Sp)
                 If _SubPL.Count < 1 Then _SubPL.Add(New xPolyline(Me))
+                Addapointtostart(Inline.Sp)
                 _SubPL.Add(Inline)
             ElseIf Inline.Ep.Distance(CType(Points.Item(I), xPoint)) < 0.0001 Then
-                Addpointtoend(Inline.Sp)
                 If _SubPL.Count < 1 Then _SubPL.Add(New xPolyline(Me))
+                Addpointtoend(Inline.Sp)
                 _SubPL.Add(Inline)
             End If
         End Try
@@ -543,22 +544,22 @@ Partial Public Class xPolyline : Inherits xShape
             ElseIf Ps.Distance(CType(Points.Item(0), xPoint)) < 0.001 Then
                 ' Taking the arc from its end back to its start reverses its direction, so the
                 ' bulge sign flips. For example, a bulge of 0.5 is stored as -0.5.
-                Addapointtostart(Pe, AB * -1) '起始点距离最近的，避免在连线合适添加最近末端点哦闭合的判断
                 If _SubPL.Count < 1 Then _SubPL.Add(New xPolyline(Me))
+                Addapointtostart(Pe, AB * -1) '起始点距离最近的，避免在连线合适添加最近末端点哦闭合的判断
                 _SubPL.Add(Inarc)
             ElseIf Ps.Distance(CType(Points.Item(I), xPoint)) < 0.001 Then
-                Addpointtoend(Pe, AB)
                 If _SubPL.Count < 1 Then _SubPL.Add(New xPolyline(Me))
+                Addpointtoend(Pe, AB)
                 _SubPL.Add(Inarc)
             ElseIf Pe.Distance(CType(Points.Item(0), xPoint)) < 0.001 Then
-                Addapointtostart(Ps, AB)
                 If _SubPL.Count < 1 Then _SubPL.Add(New xPolyline(Me))
+                Addapointtostart(Ps, AB)
                 _SubPL.Add(Inarc)
             ElseIf Pe.Distance(CType(Points.Item(I), xPoint)) < 0.001 Then
                 ' The arc's end meets the current end, so it is walked backwards from Pe to Ps and
                 ' its bulge is negated.
-                Addpointtoend(Ps, AB * -1)
                 If _SubPL.Count < 1 Then _SubPL.Add(New xPolyline(Me))
+                Addpointtoend(Ps, AB * -1)
                 _SubPL.Add(Inarc)
             End If
         End Try
