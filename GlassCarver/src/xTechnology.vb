@@ -53,9 +53,11 @@ Public Class xMillingSet
         _SpaceSpeed = InMset._SpaceSpeed
         _SpaceHight = InMset._SpaceHight
         _MillingDeep = InMset._MillingDeep
-        _DeepList = InMset._DeepList
-        _NumDeep = InMset._NumDeep
-        _LenDeep = InMset._LenDeep
+        If InMset._DeepList IsNot Nothing Then
+            _DeepList = New SortedList(Of Double, Double)(InMset._DeepList)
+        End If
+        _NumDeep = New xWaveDeepNum(InMset._NumDeep)
+        _LenDeep = New xWaveDeepLen(InMset._LenDeep)
         _BallRadius = InMset._BallRadius
         _CanReviser = InMset._CanReviser
         _ZeroDownSpeed = InMset._ZeroDownSpeed
@@ -293,17 +295,17 @@ Public Class xMillingSet
             Dim Resalt As New ArrayList
             Resalt.Add("START_MILLING_SET")
             Resalt.Add("TOOLS=" & _MyTool.MyToolName)
-            Resalt.Add("SPEED=" & _Speed)
-            Resalt.Add("SPACESPEED=" & _SpaceSpeed)
-            Resalt.Add("LOWTOOLSPEED=" & _LowToolSpeed)
-            Resalt.Add("UPTOOLSPEED=" & _UpToolSpeed)
-            Resalt.Add("SPACEHEIGHT=" & _SpaceHight)
-            Resalt.Add("BALLRADIUS=" & _BallRadius)
+            Resalt.Add("SPEED=" & _Speed.ToString(System.Globalization.CultureInfo.InvariantCulture))
+            Resalt.Add("SPACESPEED=" & _SpaceSpeed.ToString(System.Globalization.CultureInfo.InvariantCulture))
+            Resalt.Add("LOWTOOLSPEED=" & _LowToolSpeed.ToString(System.Globalization.CultureInfo.InvariantCulture))
+            Resalt.Add("UPTOOLSPEED=" & _UpToolSpeed.ToString(System.Globalization.CultureInfo.InvariantCulture))
+            Resalt.Add("SPACEHEIGHT=" & _SpaceHight.ToString(System.Globalization.CultureInfo.InvariantCulture))
+            Resalt.Add("BALLRADIUS=" & _BallRadius.ToString(System.Globalization.CultureInfo.InvariantCulture))
             ' Writes the enum as its integer value, and the setter reads it back the same way.
             Resalt.Add("DEEPTYPE=" & _MyDeepType)
-            Resalt.Add("MILLINGDEEP=" & _MillingDeep)
-            Resalt.Add("STARTLEN=" & _StartLen)
-            Resalt.Add("ENDLEN=" & _EndLen)
+            Resalt.Add("MILLINGDEEP=" & _MillingDeep.ToString(System.Globalization.CultureInfo.InvariantCulture))
+            Resalt.Add("STARTLEN=" & _StartLen.ToString(System.Globalization.CultureInfo.InvariantCulture))
+            Resalt.Add("ENDLEN=" & _EndLen.ToString(System.Globalization.CultureInfo.InvariantCulture))
             Resalt.AddRange(_Lead.Strings)
             Resalt.AddRange(_LineStep.Strings)
             Resalt.AddRange(_ArcStep.Strings)
