@@ -402,7 +402,7 @@ Public Class GcodeList
             If OnamePre = BlockName Then
                 FindBlockByName = True
             Else
-                For No = 0 To L - 1
+                For No = 1 To L - 1
                     Obj_id = DrawBox.GetNextObject(Obj_id)
                     OnamePre = DrawBox.GetString(Obj_id, MICRODRAWOCXLib.STRING_OPTION.STRING_BLOCK_NAME)
                     If OnamePre = BlockName Then
