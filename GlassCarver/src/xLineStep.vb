@@ -83,10 +83,10 @@ Public Class xLineStep
         Get
             Dim rList As New ArrayList
             rList.Add("START_LINE_STEP")
-            rList.Add("LESS30=" & _Less30)
-            rList.Add("LESS50=" & _Less50)
-            rList.Add("LESS70=" & _Less70)
-            rList.Add("OTHER=" & _Other)
+            rList.Add("LESS30=" & _Less30.ToString(System.Globalization.CultureInfo.InvariantCulture))
+            rList.Add("LESS50=" & _Less50.ToString(System.Globalization.CultureInfo.InvariantCulture))
+            rList.Add("LESS70=" & _Less70.ToString(System.Globalization.CultureInfo.InvariantCulture))
+            rList.Add("OTHER=" & _Other.ToString(System.Globalization.CultureInfo.InvariantCulture))
             rList.Add("END_LINE_STEP")
             Return rList
         End Get

@@ -294,8 +294,8 @@ Public Class xPoint
             Strings = New ArrayList
             Strings.Add("START_BALL")
             Strings.Add("LAYER=" & Layer)
-            Strings.Add("X=" & _X)
-            Strings.Add("Y=" & _Y)
+            Strings.Add("X=" & _X.ToString(System.Globalization.CultureInfo.InvariantCulture))
+            Strings.Add("Y=" & _Y.ToString(System.Globalization.CultureInfo.InvariantCulture))
             If _MillingSet IsNot Nothing Then Strings.AddRange(_MillingSet.Strings)
             Strings.Add("END_BALL")
         End Get

@@ -302,13 +302,13 @@ Partial Public Class xPolyline
             '坐标集 START_POINTS X,Y END_POINTS
             A.Add("START_POINTS")
             For Each P In _Points
-                A.Add(P.X & "," & P.Y)
+                A.Add(P.X.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & P.Y.ToString(System.Globalization.CultureInfo.InvariantCulture))
             Next
             A.Add("END_POINTS")
             '角度 START_BULGES nn END_BULGES
             A.Add("START_BULGES")
             For Each N In _Bulges
-                A.Add(N)
+                A.Add(N.ToString(System.Globalization.CultureInfo.InvariantCulture))
             Next
             A.Add("END_BULGES")
             '刀具设置
@@ -318,13 +318,13 @@ Partial Public Class xPolyline
             '速度 START_SPEEDS END_SPEEDS
             A.Add("START_SPEEDS")
             For Each N In _Speeds
-                A.Add(N)
+                A.Add(N.ToString(System.Globalization.CultureInfo.InvariantCulture))
             Next
             A.Add("END_SPEEDS")
             '步距 START_STEPS END_STEPS
             A.Add("START_STEPS")
             For Each N In _Steps
-                A.Add(N)
+                A.Add(N.ToString(System.Globalization.CultureInfo.InvariantCulture))
             Next
             A.Add("END_STEPS")
             '=============

@@ -322,12 +322,12 @@ Public Class xSetting
         Else
             Info.Add("0")
         End If
-        Info.Add(_PartNameHeight)
-        Info.Add(_RotationStep)
+        Info.Add(_PartNameHeight.ToString(System.Globalization.CultureInfo.InvariantCulture))
+        Info.Add(_RotationStep.ToString(System.Globalization.CultureInfo.InvariantCulture))
         ' Index 12 is a blank slot that ReadMe skips. It keeps MaxAng at index 13 and the later
         ' settings at their indices.
         Info.Add(" ")
-        Info.Add(_MaxAng)
+        Info.Add(_MaxAng.ToString(System.Globalization.CultureInfo.InvariantCulture))
         ' The enum is stored as its number, so renumbering StartPointType changes what saved files
         ' mean.
         Info.Add(Int(_StartPoint))

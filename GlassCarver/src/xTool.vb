@@ -61,7 +61,7 @@ Public Class xTool
             tmp.Add("TOOLNAME=" & _MyToolName)
             ' Material is written as its number and read back with Val.
             tmp.Add("MATERIAL=" & Int(_Material))
-            tmp.Add("OFFSET=" & _Offset_Dis)
+            tmp.Add("OFFSET=" & _Offset_Dis.ToString(System.Globalization.CultureInfo.InvariantCulture))
             tmp.AddRange(tmp1)
             tmp.Add("END_TOOL")
             Return tmp
