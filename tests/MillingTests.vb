@@ -244,6 +244,9 @@ Public Class MillingTests
         lead.LeadOutSac = 80
         Assert.Equal({20.0, 80}, {lead.LeadInSac, lead.LeadOutSac})
         Assert.Equal({40.0, 160, 60}, {lead.GetRealLeadInLen(200), lead.GetRealLeadOutLen(200), lead.GetRealLeadInLen(200, True)})
+        ' A share of 0 is no lead: the tool goes straight down, whatever length the other mode holds.
+        lead.LeadInSac = 0
+        Assert.Equal({True, False}, {lead.IsZeroDown(), lead.IsZeroUp()})
     End Sub
 
     <Fact>
@@ -257,9 +260,35 @@ Public Class MillingTests
         saved.LineStep.Less50 = 9
         saved.ArcStep.Other = 25
         saved.CloseShapeRelen.Less20 = 0.7
-        Dim read As New xMillingSet With {.Strings = saved.Strings}
-        Assert.Same(General.Tools(4), read.MyTool)
-        Assert.Equal(saved.Strings.Cast(Of String), read.Strings.Cast(Of String))
-        Assert.NotEqual(New xMillingSet().Strings.Cast(Of String), read.Strings.Cast(Of String))
+        ' Where the decimal mark is a comma, the lines still read back as written.
+        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            Dim read As New xMillingSet With {.Strings = saved.Strings}
+            Assert.Same(General.Tools(4), read.MyTool)
+            Assert.Equal(saved.Strings.Cast(Of String), read.Strings.Cast(Of String))
+            Assert.NotEqual(New xMillingSet().Strings.Cast(Of String), read.Strings.Cast(Of String))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub APathKeepsEachCornerAndEachSegmentsBulgeWhenSplitShortenedClosedOrOpened()
+        Program.Main()
+        Dim make = Function(ps As Double()(), bulges As Double()) New xPolyline(New ArrayList(ps.Select(Function(p) New xPoint(p(0), p(1))).ToArray()), New ArrayList(bulges)) With {.MillingSet = New xMillingSet}
+        ' Split into steps, a segment far shorter than its step still ends at its own corner.
+        Dim split = CType(make({({0.0, 0}), ({1.0, 0}), ({1.0, 20})}, {0.0, 0}).GetPointsByMillingSet()(0), ArrayList).Cast(Of xPoint)
+        Assert.Contains(split, Function(p) p.X = 1 AndAlso p.Y = 0)
+        ' A segment of 2 or less is dropped with its bulge, so the arc after it keeps its own.
+        Dim shortened = make({({0.0, 0}), ({10.0, 0}), ({11.0, 0}), ({21.0, 0})}, {0.0, 0, 0.5})
+        shortened.DeleteShortLine()
+        Assert.Equal({0.0, 0.5}, shortened.Bulges.Cast(Of Double))
+        ' Closing adds one straight segment and opening takes it away again.
+        Dim path = make({({0.0, 0}), ({10.0, 0}), ({10.0, 10})}, {0.0, 0})
+        path.Closed = True
+        Assert.Equal({4, 3}, {path.Points.Count, path.Bulges.Count})
+        path.Closed = False
+        Assert.Equal({3, 2}, {path.Points.Count, path.Bulges.Count})
     End Sub
 End Class
