@@ -14,22 +14,18 @@ Partial Public Class xPolyline
     ''' </summary>
     Public Function AddaPolylinetoMe(ByRef InPolyline As xPolyline) As Boolean
         Dim nPoints As New ArrayList
-        Dim nBulges As New ArrayList
         Dim Joined As Boolean = False
         Try
             If Not Me.Closed And Not InPolyline.ReConfirmClosed Then
                 If _Points.Count > 0 Then
                     Dim i As Long
-                    ' Every point and bulge to be appended is read first, so a short bulge list
-                    ' ends the call before either polyline changes.
-                    For i = 0 To InPolyline.Points.Count - 2
-                        nPoints.Add(CType(InPolyline.Points(i + 1), xPoint))
-                        nBulges.Add(CDbl(InPolyline.Bulges(i)))
-                    Next
-                    ' The first piece is copied before any change, for _SubPL on the first join.
-                    Dim Orig As xPolyline = Nothing
-                    If _SubPL.Count < 1 Then Orig = New xPolyline(Me)
+                    ' An input with fewer bulges than segments is refused before either polyline
+                    ' changes.
+                    If InPolyline.Bulges.Count < InPolyline.Points.Count - 1 Then Return False
                     If EndPoint.Distance(InPolyline.StartPoint) <= General.MySet.MaxJoinClearance Then
+                        ' On the first join, a polyline built from this one, before any change, goes in
+                        ' first, so _SubPL lists every piece in join order.
+                        If _SubPL.Count < 1 Then _SubPL.Add(New xPolyline(Me))
                         ' Trim to one bulge per segment so the appended bulges line up with the
                         ' new segments.
                         If _Bulges.Count >= _Points.Count Then
@@ -44,12 +40,10 @@ Partial Public Class xPolyline
                             _Points.Add(CType(InPolyline.Points(i + 1), xPoint))
                             _Bulges.Add(CDbl(InPolyline.Bulges(i)))
                         Next
-                        ' On the first join, a polyline built from this one goes in first, so
-                        ' _SubPL lists every piece in join order.
-                        If _SubPL.Count < 1 Then _SubPL.Add(Orig)
                         _SubPL.Add(InPolyline)
                         Joined = True
                     ElseIf EndPoint.Distance(InPolyline.EndPoint) <= General.MySet.MaxJoinClearance Then
+                        If _SubPL.Count < 1 Then _SubPL.Add(New xPolyline(Me))
                         ' Reversing the input makes its matching end its start. The caller's
                         ' object stays reversed.
                         InPolyline.SetFX()
@@ -62,10 +56,10 @@ Partial Public Class xPolyline
                             _Points.Add(CType(InPolyline.Points(i + 1), xPoint))
                             _Bulges.Add(CDbl(InPolyline.Bulges(i)))
                         Next
-                        If _SubPL.Count < 1 Then _SubPL.Add(Orig)
                         _SubPL.Add(InPolyline)
                         Joined = True
                     ElseIf StartPoint.Distance(InPolyline.StartPoint) <= General.MySet.MaxJoinClearance Then
+                        If _SubPL.Count < 1 Then _SubPL.Add(New xPolyline(Me))
                         ' Start-to-start: reverse this, append, then reverse back. Example: this
                         ' A→B and input A→C give C→A→B.
                         SetFX()
@@ -74,10 +68,10 @@ Partial Public Class xPolyline
                             _Bulges.Add(CDbl(InPolyline.Bulges(i)))
                         Next
                         SetFX()
-                        If _SubPL.Count < 1 Then _SubPL.Add(Orig)
                         _SubPL.Add(InPolyline)
                         Joined = True
                     ElseIf StartPoint.Distance(InPolyline.EndPoint) <= General.MySet.MaxJoinClearance Then
+                        If _SubPL.Count < 1 Then _SubPL.Add(New xPolyline(Me))
                         ' Start-to-end: reverse both, append, then reverse this back. Example:
                         ' this A→B and input C→A give C→A→B.
                         SetFX()
@@ -88,7 +82,6 @@ Partial Public Class xPolyline
                         Next
 
                         SetFX()
-                        If _SubPL.Count < 1 Then _SubPL.Add(Orig)
                         _SubPL.Add(InPolyline)
                         Joined = True
                     End If
@@ -165,16 +158,11 @@ Partial Public Class xPolyline
 
                 If _Points.Count > 0 Then
                     Dim i As Long
-                    ' Every point and bulge to be appended is read first, so a short bulge list
-                    ' ends the call before either polyline changes.
-                    For i = 0 To InPolyline.Points.Count - 2
-                        nPoints.Add(CType(InPolyline.Points(i + 1), xPoint))
-                        nBulges.Add(CDbl(InPolyline.Bulges(i)))
-                    Next
-                    ' The first piece is copied before any change, for _SubPL on the first join.
-                    Dim Orig As xPolyline = Nothing
-                    If _SubPL.Count < 1 Then Orig = New xPolyline(Me)
+                    ' An input with fewer bulges than segments is refused before either polyline
+                    ' changes.
+                    If InPolyline.Bulges.Count < InPolyline.Points.Count - 1 Then Return False
                     If EndPoint.Distance(InPolyline.StartPoint) <= General.MySet.MaxJoinClearance And Math.Abs(D3) < General.MySet(AngleType.Radian) Then
+                        If _SubPL.Count < 1 Then _SubPL.Add(New xPolyline(Me))
                         If _Bulges.Count >= _Points.Count Then
                             For i = _Bulges.Count - 1 To _Points.Count - 1 Step -1
                                 _Bulges.RemoveAt(i)
@@ -184,10 +172,10 @@ Partial Public Class xPolyline
                             _Points.Add(CType(InPolyline.Points(i + 1), xPoint))
                             _Bulges.Add(CDbl(InPolyline.Bulges(i)))
                         Next
-                        If _SubPL.Count < 1 Then _SubPL.Add(Orig)
                         _SubPL.Add(InPolyline)
                         Joined = True
                     ElseIf EndPoint.Distance(InPolyline.EndPoint) <= General.MySet.MaxJoinClearance And Math.Abs(D4) < General.MySet(AngleType.Radian) Then
+                        If _SubPL.Count < 1 Then _SubPL.Add(New xPolyline(Me))
                         InPolyline.SetFX()
                         If _Bulges.Count >= _Points.Count Then
                             For i = _Bulges.Count - 1 To _Points.Count - 1 Step -1
@@ -198,10 +186,10 @@ Partial Public Class xPolyline
                             _Points.Add(CType(InPolyline.Points(i + 1), xPoint))
                             _Bulges.Add(CDbl(InPolyline.Bulges(i)))
                         Next
-                        If _SubPL.Count < 1 Then _SubPL.Add(Orig)
                         _SubPL.Add(InPolyline)
                         Joined = True
                     ElseIf StartPoint.Distance(InPolyline.StartPoint) <= General.MySet.MaxJoinClearance And Math.Abs(D1) < General.MySet(AngleType.Radian) Then
+                        If _SubPL.Count < 1 Then _SubPL.Add(New xPolyline(Me))
                         SetFX()
                         For i = 0 To InPolyline.Points.Count - 2
                             _Points.Add(CType(InPolyline.Points(i + 1), xPoint))
@@ -209,10 +197,10 @@ Partial Public Class xPolyline
                         Next
 
                         SetFX()
-                        If _SubPL.Count < 1 Then _SubPL.Add(Orig)
                         _SubPL.Add(InPolyline)
                         Joined = True
                     ElseIf StartPoint.Distance(InPolyline.EndPoint) <= General.MySet.MaxJoinClearance And Math.Abs(D2) < General.MySet(AngleType.Radian) Then
+                        If _SubPL.Count < 1 Then _SubPL.Add(New xPolyline(Me))
                         SetFX()
                         InPolyline.SetFX()
                         For i = 0 To InPolyline.Points.Count - 2
@@ -221,7 +209,6 @@ Partial Public Class xPolyline
                         Next
 
                         SetFX()
-                        If _SubPL.Count < 1 Then _SubPL.Add(Orig)
                         _SubPL.Add(InPolyline)
                         Joined = True
                     End If
