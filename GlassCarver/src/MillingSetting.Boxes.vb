@@ -66,11 +66,14 @@ Partial Public Class MillingSetting
     ''' </summary>
     Private Sub MillingSetToBoxs()
         Dim LoadedTool As xTool = _MyMillingSet.MyTool
+        Dim LoadedDeep As Double = _MyMillingSet.MillingDeep
         ToolsBox1.SelectedIndex = 0
         ToolsBox1.NowTool = LoadedTool
         ' The handler is called directly with Nothing for sender and e, so it must not rely on
-        ' either argument. It runs after NowTool is assigned, so it sees the loaded tool.
+        ' either argument. It runs after NowTool is assigned, so it sees the loaded tool. It sets
+        ' the tool's normal depth, so the stored depth is put back after it.
         ToolsBox1_SelectedIndexChanged(Nothing, Nothing)
+        _MyMillingSet.MillingDeep = LoadedDeep
         MillingDeep.MyValue = _MyMillingSet.MillingDeep
         Speed.MyValue = _MyMillingSet.Speed
         LowSpeed.MyValue = _MyMillingSet.LowToolSpeed
