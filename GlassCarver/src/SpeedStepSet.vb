@@ -2,15 +2,16 @@ Public Class SpeedStepSet
     Private _MyMillingSet As xMillingSet = New xMillingSet
 
     ''' <summary>
-    ''' The speeds and both steps are all written at once, before the dialog returns OK.
+    ''' The speeds and the steps are all written at once, before the dialog returns OK. A step box
+    ''' left as it opened keeps the set's own bands.
     ''' </summary>
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
         _MyMillingSet.Speed = Speed.MyValue
         _MyMillingSet.LowToolSpeed = LowSpeed.MyValue
         _MyMillingSet.UpToolSpeed = UpSpeed.MyValue
         _MyMillingSet.SpaceSpeed = SpaceSpeed.MyValue
-        _MyMillingSet.LineStep.SetAllData(LineStep.MyValue)
-        _MyMillingSet.ArcStep.SetAllData(ArcStep.MyValue)
+        If LineStep.MyValue <> _MyMillingSet.LineStep.Other Then _MyMillingSet.LineStep.SetAllData(LineStep.MyValue)
+        If ArcStep.MyValue <> _MyMillingSet.ArcStep.Other Then _MyMillingSet.ArcStep.SetAllData(ArcStep.MyValue)
         Me.DialogResult = Windows.Forms.DialogResult.OK
 
         Me.Close()
@@ -45,10 +46,9 @@ Public Class SpeedStepSet
         LowSpeed.MyValue = _MyMillingSet.LowToolSpeed
         UpSpeed.MyValue = _MyMillingSet.UpToolSpeed
         SpaceSpeed.MyValue = _MyMillingSet.SpaceSpeed
-        ' Both step boxes always open at 10. The milling set's current line and arc steps are not
-        ' loaded back into them.
-        LineStep.MyValue = 10
-        ArcStep.MyValue = 10
+        ' Each step box opens at the step of the set's longest band.
+        LineStep.MyValue = _MyMillingSet.LineStep.Other
+        ArcStep.MyValue = _MyMillingSet.ArcStep.Other
     End Sub
 
     ''' <summary>
