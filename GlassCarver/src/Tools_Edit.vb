@@ -16,8 +16,8 @@ Partial Public Class Tools_Edit
 
     Private Sub Cancel_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cancel_Button.Click
         ' The handlers on this form change Tools entries in place as the operator edits. Cancel
-        ' therefore skips only the WriteTools call, and edits already made stay in the Tools
-        ' array.
+        ' therefore reads Tools back from the tool file, as it was last written.
+        ReadTools("")
         Me.DialogResult = Windows.Forms.DialogResult.Cancel
         Me.Close()
     End Sub
