@@ -78,8 +78,8 @@ Public Class GcodeList
                 Dim Rp, Up As Double
                 Rp = 0 : Up = 0
                 Dim Fv As Double
-                ' The G number is reset on every line, so a line with no G or M word gets no
-                ' shape. G and M both write Active_Gn, so the last one on the line decides.
+                ' The G number is reset on every line, so a line with no G word gets no shape.
+                ' An M word (spindle, coolant, end) draws nothing and leaves the G number as it is.
                 Active_Gn = -1
                 For Each C As String In Cmds
                     ' SplitCode never returns an empty word, so Chars(0) always exists.
@@ -89,7 +89,6 @@ Public Class GcodeList
                             ' 0.
                             Active_Gn = Val(C.Substring(1))
                         Case "M"c
-                            Active_Gn = Val(C.Substring(1))
                         Case "X"c
                             NGx = Val(C.Substring(1))
                         Case "Y"c
