@@ -354,8 +354,10 @@ Partial Public Class xPart
                         If Not GotoNext Then listIndex = listIndex + 1
                     Loop
                 End If
-                ' Kerf pieces are joined whether or not they are closed, and GotoNext stays False
-                ' in this block, so each kerf is scanned once as the base.
+                ' Kerf pieces are tried whether or not they are closed (AddaPolylinetoMe refuses a
+                ' closed one), and GotoNext stays False in this block, so each kerf is scanned once
+                ' as the base. A left and a right piece meet head to head, two of one side end to
+                ' start.
                 If Kerfs.Count > 1 Then
                     listIndex = 0
                     Do While listIndex <= Kerfs.Count - 2
@@ -376,18 +378,20 @@ Partial Public Class xPart
                                             Kerfs.RemoveAt(i) : Kerfs.Insert(i, Chang)
                                         End If
                                     ElseIf (Duan.Layer = "KERFLEFT" And Chang.Layer = "KERFRIGHT") Or (Duan.Layer = "KERFRIGHT" And Chang.Layer = "KERFLEFT") Then
-                                        If (Duan.StartPoint.Distance(Duan.StartPoint) <= MySet.MaxJoinClearance) Or (Duan.EndPoint.Distance(Duan.EndPoint) <= MySet.MaxJoinClearance) Then
-                                            Duan.AddaPolylinetoMe(Chang)
-                                            Chang.Note = "Del"
-                                            Kerfs.RemoveAt(listIndex) : Kerfs.Insert(listIndex, Duan)
-                                            Kerfs.RemoveAt(i) : Kerfs.Insert(i, Chang)
+                                        If (Duan.StartPoint.Distance(Chang.StartPoint) <= MySet.MaxJoinClearance) Or (Duan.EndPoint.Distance(Chang.EndPoint) <= MySet.MaxJoinClearance) Then
+                                            If Duan.AddaPolylinetoMe(Chang) Then
+                                                Chang.Note = "Del"
+                                                Kerfs.RemoveAt(listIndex) : Kerfs.Insert(listIndex, Duan)
+                                                Kerfs.RemoveAt(i) : Kerfs.Insert(i, Chang)
+                                            End If
                                         End If
                                     Else
-                                        If (Duan.StartPoint.Distance(Duan.EndPoint) <= MySet.MaxJoinClearance) Or (Duan.EndPoint.Distance(Duan.StartPoint) <= MySet.MaxJoinClearance) Then
-                                            Duan.AddaPolylinetoMe(Chang)
-                                            Chang.Note = "Del"
-                                            Kerfs.RemoveAt(listIndex) : Kerfs.Insert(listIndex, Duan)
-                                            Kerfs.RemoveAt(i) : Kerfs.Insert(i, Chang)
+                                        If (Duan.StartPoint.Distance(Chang.EndPoint) <= MySet.MaxJoinClearance) Or (Duan.EndPoint.Distance(Chang.StartPoint) <= MySet.MaxJoinClearance) Then
+                                            If Duan.AddaPolylinetoMe(Chang) Then
+                                                Chang.Note = "Del"
+                                                Kerfs.RemoveAt(listIndex) : Kerfs.Insert(listIndex, Duan)
+                                                Kerfs.RemoveAt(i) : Kerfs.Insert(i, Chang)
+                                            End If
                                         End If
                                     End If
                                 End If
