@@ -123,9 +123,7 @@ Public Class xCircle
                 End If
             ElseIf ArTb ^ 2 - 4 * ArTa * ArTc = 0 Then
                 If Ka = 0 Then
-                    ' Exit Function before any Return leaves the result as Nothing, not an empty
-                    ' list, so callers must check for both.
-                    Exit Function
+                    Return p
                 End If
                 Dim Px As New xPoint(0, 0)
                 Px.X = ArTb * -1 / (2 * ArTa)
@@ -135,7 +133,8 @@ Public Class xCircle
                     p.Add(New xPoint(Px.X, Px.Y))
                 End If
             Else
-                Exit Function
+                ' A line that misses the circle gives the empty list, as the other cases do.
+                Return p
             End If
         End If
         Return p
