@@ -277,5 +277,14 @@ Public Class FileAndDrawingTests
                        Assert.False(Links(0.5, -1.5, flips(0), flips(1)))
                    Next
                End Sub)
+        ' Kerf pieces of a part: a left and a right one meet head to head, two left ones end to
+        ' start, and a closed one takes none in.
+        Dim part As New xPart
+        part.AddObj(New xPolyline(New ArrayList From {New xPoint(0, 0), New xPoint(0, -50), New xPoint(-50, -50)}, New ArrayList From {0.0, 0.0}) With {.Layer = "KERFLEFT", .Closed = True})
+        For Each piece In {("KERFLEFT", 0.0, 0.0, 100.0, 0.0), ("KERFRIGHT", 200.0, 50.0, 300.0, 50.0), ("KERFLEFT", 100.0, 0.0, 100.0, 80.0)}
+            part.AddObj(New xPolyline(New ArrayList From {New xPoint(piece.Item2, piece.Item3), New xPoint(piece.Item4, piece.Item5)}, New ArrayList From {0.0}) With {.Layer = piece.Item1})
+        Next
+        part.LinkPolylines()
+        Assert.Equal({"KERFLEFT 4", "KERFLEFT 3", "KERFRIGHT 2"}, part.Shapes.Cast(Of xPolyline).Select(Function(p) p.Layer & " " & p.Points.Count))
     End Sub
 End Class

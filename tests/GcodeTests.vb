@@ -184,7 +184,7 @@ Public Class GcodeTests
     Public Sub TheListReadsG0AsARapidMoveG1AsACutAndG2G3AsArcsAboutIJ_AnAxisLeftOutKeepsItsValue()
         Dim main = Program.Main()
         Drawing.Open(Drawing.Dxf(Drawing.Line(0, 0, 200, 100)))
-        Ui.Run(Sub() main.MillingGcodeList.Gcodes = New ArrayList From {"G0X10Y10", "g1 x30", "N5 G01 Y30 F35", "G03 X10 Y30 I-10 J0", "G02 X30 Y30 I10 J0", "X50 Y50"})
+        Ui.Run(Sub() main.MillingGcodeList.Gcodes = New ArrayList From {"G0X10Y10", "g1 x30", "N5 G01 Y30 F35 M08", "G03 X10 Y30 I-10 J0", "G02 X30 Y30 I10 J0", "X50 Y50"})
         Ui.Run(Sub() main.MillingGcodeList.SelectedIndex = 3)
         Assert.Equal("10,30", Tool(main))
         Ui.Run(Sub() main.MillingGcodeList.SelectedIndex = 4)

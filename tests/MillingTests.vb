@@ -74,7 +74,7 @@ Public Class MillingTests
         Dim main = Program.Main()
         Drawing.Open(Drawing.Dxf(Drawing.Line(0, 0, 100, 0), Drawing.Line(0, 30, 60, 80)))
         Dim depths = {General.Tools(4).Normal_Deep, General.Tools(6).Normal_Deep}
-        Dim fifth, seventh As Double, picked As Integer
+        Dim fifth, seventh, reopened As Double, picked As Integer
         Try
             General.Tools(4).Normal_Deep = 0.8
             General.Tools(6).Normal_Deep = 1.2
@@ -86,14 +86,17 @@ Public Class MillingTests
                                 dialog.SelectToolByItem.PerformClick()
                                 picked = dialog.ToolsBox1.SelectedIndex
                                 seventh = dialog.MillingDeep.MyValue
+                                dialog.MillingDeep.MyValue = 0.9
                             End Sub)
             Ui.Expect("确定", Sub(f) CType(f, ToolSelect).ToolsList1.Items(6).Selected = True)
             Ui.Run(Sub() main.SetLineToolStripMenuItem.PerformClick())
+            ' Opened again, the path shows the depth typed for it, not the tool's.
+            reopened = Shown(main).MillingDeep.MyValue
         Finally
             General.Tools(4).Normal_Deep = depths(0)
             General.Tools(6).Normal_Deep = depths(1)
         End Try
-        Assert.Equal({0.8, 6, 1.2}, {fifth, picked, seventh})
+        Assert.Equal({0.8, 6, 1.2, 0.9}, {fifth, picked, seventh, reopened})
         ' The selected line became a path with its groove; the other line is left as it was.
         Ui.Run(Sub() Assert.Equal({1, 1, 1}, {Ids(main, 1).Count, Ids(main, 12).Count, Ids(main, 22).Count}))
     End Sub
@@ -173,11 +176,24 @@ Public Class MillingTests
                             Dim dialog = CType(f, SpeedStepSet)
                             dialog.Speed.MyValue = 2000
                             dialog.LineStep.MyValue = 20
+                            dialog.ArcStep.MyValue = 10
                         End Sub)
         Ui.Run(Sub() main.SetSpeedToolStripMenuItem.PerformClick())
+        ' Opened again, the step boxes show the steps set; a speed changed alone leaves the steps.
+        Dim steps As Double() = Nothing
+        Ui.Expect("确定", Sub(f)
+                            Dim dialog = CType(f, SpeedStepSet)
+                            steps = {dialog.LineStep.MyValue, dialog.ArcStep.MyValue}
+                            dialog.Speed.MyValue = 1500
+                        End Sub)
+        Ui.Run(Sub()
+                   SelectOnly(main, Ids(main, 12))
+                   main.SetSpeedToolStripMenuItem.PerformClick()
+               End Sub)
+        Assert.Equal({20.0, 10}, steps)
         Dim again = Shown(main)
         ' The shortest bands keep their upper limits: lines under 30 at most 5, arcs under 20 at most 4.
-        Assert.Equal({2000.0, 5, 20, 20, 4, 5, 10, 10},
+        Assert.Equal({1500.0, 5, 20, 20, 4, 5, 10, 10},
                      {again.Speed.MyValue, again.StepL0_30.MyValue, again.StepL30_50.MyValue, again.StepL70.MyValue,
                       again.StepR0_20.MyValue, again.StepR20_30.MyValue, again.StepR30_50.MyValue, again.StepR500.MyValue})
     End Sub
@@ -274,7 +290,7 @@ Public Class MillingTests
     End Sub
 
     <Fact>
-    Public Sub APathKeepsEachCornerAndEachSegmentsBulgeWhenSplitShortenedClosedOrOpened()
+    Public Sub APathKeepsEachCornerAndEachSegmentsBulgeWhenSplitShortenedOffsetClosedOrOpened()
         Program.Main()
         Dim make = Function(ps As Double()(), bulges As Double()) New xPolyline(New ArrayList(ps.Select(Function(p) New xPoint(p(0), p(1))).ToArray()), New ArrayList(bulges)) With {.MillingSet = New xMillingSet}
         ' Split into steps, a segment far shorter than its step still ends at its own corner.
@@ -284,6 +300,9 @@ Public Class MillingTests
         Dim shortened = make({({0.0, 0}), ({10.0, 0}), ({11.0, 0}), ({21.0, 0})}, {0.0, 0, 0.5})
         shortened.DeleteShortLine()
         Assert.Equal({0.0, 0.5}, shortened.Bulges.Cast(Of Double))
+        ' Offset by 5 where the offset line misses the next arc's circle, the corner is bridged.
+        Dim offset = make({({0.0, 0}), ({40.0, 30}), ({52.8, 39.6})}, {0.0, -1}).Offset(5)
+        Assert.Equal({"3,-4", "43,26"}, offset.Points.Cast(Of xPoint).Take(2).Select(Function(p) Math.Round(p.X, 6) & "," & Math.Round(p.Y, 6)))
         ' Closing adds one straight segment and opening takes it away again.
         Dim path = make({({0.0, 0}), ({10.0, 0}), ({10.0, 10})}, {0.0, 0})
         path.Closed = True

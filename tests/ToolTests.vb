@@ -42,6 +42,10 @@ Public Class ToolTests
             Assert.Contains("TOOLNAME=T3" & vbLf & "MATERIAL=0", blocks(2))
             Assert.Contains(cutters(2), blocks(2))
             Assert.Contains("DIAMETER=120", blocks(19))
+            ' A material changed and then cancelled is not kept.
+            Ui.Expect("取消", Sub(f) CType(f, Tools_Edit).T4MaterialBox.SelectedIndex = EmeryMaterial.树脂轮)
+            Ui.Run(Sub() main.ToolsToolStripMenuItem.PerformClick())
+            Assert.Equal(EmeryMaterial.抛光轮, General.Tools(3).Material)
         Finally
             IO.File.WriteAllText(file, original)
             General.ReadTools("")
