@@ -378,20 +378,16 @@ Partial Public Class xPart
                                             Kerfs.RemoveAt(i) : Kerfs.Insert(i, Chang)
                                         End If
                                     ElseIf (Duan.Layer = "KERFLEFT" And Chang.Layer = "KERFRIGHT") Or (Duan.Layer = "KERFRIGHT" And Chang.Layer = "KERFLEFT") Then
-                                        If (Duan.StartPoint.Distance(Chang.StartPoint) <= MySet.MaxJoinClearance) Or (Duan.EndPoint.Distance(Chang.EndPoint) <= MySet.MaxJoinClearance) Then
-                                            If Duan.AddaPolylinetoMe(Chang) Then
-                                                Chang.Note = "Del"
-                                                Kerfs.RemoveAt(listIndex) : Kerfs.Insert(listIndex, Duan)
-                                                Kerfs.RemoveAt(i) : Kerfs.Insert(i, Chang)
-                                            End If
+                                        If ((Duan.StartPoint.Distance(Chang.StartPoint) <= MySet.MaxJoinClearance) Or (Duan.EndPoint.Distance(Chang.EndPoint) <= MySet.MaxJoinClearance)) AndAlso Duan.AddaPolylinetoMe(Chang) Then
+                                            Chang.Note = "Del"
+                                            Kerfs.RemoveAt(listIndex) : Kerfs.Insert(listIndex, Duan)
+                                            Kerfs.RemoveAt(i) : Kerfs.Insert(i, Chang)
                                         End If
                                     Else
-                                        If (Duan.StartPoint.Distance(Chang.EndPoint) <= MySet.MaxJoinClearance) Or (Duan.EndPoint.Distance(Chang.StartPoint) <= MySet.MaxJoinClearance) Then
-                                            If Duan.AddaPolylinetoMe(Chang) Then
-                                                Chang.Note = "Del"
-                                                Kerfs.RemoveAt(listIndex) : Kerfs.Insert(listIndex, Duan)
-                                                Kerfs.RemoveAt(i) : Kerfs.Insert(i, Chang)
-                                            End If
+                                        If ((Duan.StartPoint.Distance(Chang.EndPoint) <= MySet.MaxJoinClearance) Or (Duan.EndPoint.Distance(Chang.StartPoint) <= MySet.MaxJoinClearance)) AndAlso Duan.AddaPolylinetoMe(Chang) Then
+                                            Chang.Note = "Del"
+                                            Kerfs.RemoveAt(listIndex) : Kerfs.Insert(listIndex, Duan)
+                                            Kerfs.RemoveAt(i) : Kerfs.Insert(i, Chang)
                                         End If
                                     End If
                                 End If
