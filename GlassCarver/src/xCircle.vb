@@ -132,9 +132,6 @@ Public Class xCircle
                     p = New ArrayList
                     p.Add(New xPoint(Px.X, Px.Y))
                 End If
-            Else
-                ' A line that misses the circle gives the empty list, as the other cases do.
-                Return p
             End If
         End If
         Return p
